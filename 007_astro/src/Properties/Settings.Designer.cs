@@ -1,0 +1,30 @@
+#pragma warning disable
+namespace astro.Properties
+{
+  [global::System.Runtime.CompilerServices.CompilerGenerated()]
+  [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "17.7.0.0")]
+  internal sealed class Settings : global::System.Configuration.ApplicationSettingsBase
+  {
+    public static Settings Default
+    {
+      get
+      {
+        return defaultInstance;
+      }
+    }
+
+    public Settings() : base()
+    {
+     }
+
+    private void SettingChangingEventHandler(object sender, global::System.Configuration.SettingChangingEventArgs e)
+    {
+    }
+
+    private void SettingsSavingEventHandler(object sender, global::System.ComponentModel.CancelEventArgs e)
+    {
+    }
+
+    private static Settings defaultInstance = ((Settings)(global::System.Configuration.SettingsBase.Synchronized(new Settings())));
+  }
+}

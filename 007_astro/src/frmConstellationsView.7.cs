@@ -1,0 +1,43 @@
+using System.Runtime.CompilerServices;
+using System.Windows.Forms;
+using System.Data;
+using astro.Constellations;
+using astro.Common;
+using astro.Scripting;
+using astro.PlanetariumCls;
+using astro.DataSources;
+
+namespace astro;
+
+public partial class frmConstellationsView : Form
+{
+    internal virtual DataSet DataSetConstellations
+    {
+        // Synchronized locks on this form instance, so reads and writes of the data set from
+        // different threads are serialized against each other and against other synchronized
+        // instance members.
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _DataSetConstellations;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            _DataSetConstellations = value;
+        }
+    }
+
+    /// <summary>
+    /// Static, so every open window shares this one polar projection instance.
+    /// </summary>
+    private static readonly polarProjectionConst plr = new polarProjectionConst();
+
+    private static readonly rectangularProjectionConst rct = new rectangularProjectionConst();
+
+    private enum zoomDirection
+    {
+        zoomin = 0,
+        zoomout = 1
+    }
+}
