@@ -267,6 +267,17 @@ public sealed class ChartObjectsDataSets
 
     public static ChartObjectsDataSets.AllNGC2021 NGC2021;
 
+    public struct NGC2021Type
+    {
+        public string code;
+
+        public string Description;
+    }
+
+    public static ChartObjectsDataSets.NGC2021Type[] NGC2021Types;
+    public static bool NGC2021TypeLoaded = false;
+    public static int totalNGC2021Type = 0;
+
     public struct AllNGCFinest
     {
         public ChartObjectsDataSets.AllNGCFinestPositions[] pos;
@@ -615,6 +626,8 @@ public sealed class ChartObjectsDataSets
         public string Extension;
 
         public string Components;
+
+        public int Status;
 
         public string chartObjectType;
 

@@ -1,6 +1,5 @@
 using System;
-using static EvroRio.ValrilinMsg;
-using static EvroRio.GeneralSubs;
+using static EvroRio.AwbMsg;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using static Microsoft.VisualBasic.Information;

@@ -77,6 +77,27 @@ Public NotInheritable Class AwbMsg
       ' the result against MsgBoxResult values cast the same way.
       Return CShort(MsgBox(pMsg, pStyle, vTitle))
    End Function
+
+   ''' <summary>
+   ''' An unexpected error caught in pMethod: shown through UtlErr.
+   ''' </summary>
+   Public Shared Sub MsgFatal(pMsg As String, pMethod As String)
+      UtlErr(pMsg, pMethod)
+   End Sub
+
+   ''' <summary>
+   ''' An OK message with the information icon; the result is the button pressed.
+   ''' </summary>
+   Public Shared Function MsgOK(pMsg As String, Optional pTitle As String = "") As DialogResult
+      Return CType(AwbMsgOK(pMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, pTitle), DialogResult)
+   End Function
+
+   ''' <summary>
+   ''' A Yes/No question; the result is DialogResult.Yes or DialogResult.No.
+   ''' </summary>
+   Public Shared Function MsgYesNo(pMsg As String, Optional pTitle As String = "") As DialogResult
+      Return CType(AwbMsgOK(pMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, pTitle), DialogResult)
+   End Function
 #End Region
 End Class
 End Namespace

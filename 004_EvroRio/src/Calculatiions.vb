@@ -106,6 +106,14 @@ Public Class Calculatiions
     End Sub
 
     ''' <summary>
+    ''' The fraction of a decimal value taken as seconds: 12.5 minutes gives 30. The sign of
+    ''' pVal is kept.
+    ''' </summary>
+    Public Function GetFractionalAsSeconds(pVal As Double) As Double
+        Return (pVal - Math.Truncate(pVal)) * 60
+    End Function
+
+    ''' <summary>
     ''' A negative value in any part makes the whole result negative. So minus half an hour can be
     ''' passed as (0, -30, 0), giving -0.5.
     ''' </summary>

@@ -4,7 +4,7 @@ Public Class Coordinates
 
 
 	Private ReadOnly calc As New Calculatiions
-	Private ReadOnly radec As New RADecToAltAz
+	Private ReadOnly radec As New RADecToAltAzType
 
 	''' <summary>
 	''' Azimuth is measured from north through east. Example: at altitude 90 this gives Dec equal to

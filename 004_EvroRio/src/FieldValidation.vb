@@ -258,8 +258,8 @@ Public NotInheritable Class FieldValidation
     Public Shared Function ValNbrRange(pStr As String, pLow As Double, pHigh As Double, pVal As Double) As Boolean
         ' ****** check that value is between low and high limits and display value if error
         If pVal < pLow Or pVal > pHigh Then
-            ValrilinMsg.Show(pStr & " must be between " & Str(pLow) & " and " &
-            Str(pHigh), "Validation", ValrilinMsg.MsgType.Errors)
+            AwbMsg.AwbOKMsg(pStr & " must be between " & Str(pLow) & " and " &
+            Str(pHigh), "Validation", AwbMsg.MsgType.Errors)
             Return False
         Else
             Return True

@@ -10,7 +10,7 @@ namespace ValroMex
 	public class Moon
 	{
 		readonly Calculatiions calc = new();
-		readonly Calendar cal = new();
+		readonly EvroRio.Calendar cal = new();
 
 		public const string MOONRISE = "RISE";
 		public const string MOONSET = "SET";
