@@ -8,7 +8,6 @@ using System.Linq;
 using System.Reflection;
 using System.Threading.Tasks;
 using RalroMex;
-using astro.Classes;
 using EvroRio;
 using RenroNex;
 using System.Globalization;
@@ -2893,9 +2892,9 @@ namespace astro
 											ngcType.ToUpper(CultureInfo.InvariantCulture) == "BOTH")
 									{
 										// Only kept rows get a description built.
-										// GetNGC2021Description takes the array index, so the row
+										// getNGC2021Description takes the array index, so the row
 										// must already sit in its final slot.
-										ChartObjectsDataSets.NGC2021.pos[seq].desc = ngc.GetNGC2021Description(seq);
+										ChartObjectsDataSets.NGC2021.pos[seq].desc = ngc.getNGC2021Description(seq);
 									}
 									else
 									{
@@ -3100,7 +3099,7 @@ namespace astro
 							(ngcType.ToUpper(CultureInfo.InvariantCulture) == "IC" && ChartObjectsDataSets.NGC2021.pos[seq].NGCorIC == "I") ||
 							ngcType.ToUpper(CultureInfo.InvariantCulture) == "BOTH")
 					{
-						ChartObjectsDataSets.NGC2021.pos[seq].desc = ngc.GetNGC2021Description(seq);
+						ChartObjectsDataSets.NGC2021.pos[seq].desc = ngc.getNGC2021Description(seq);
 					}
 					else
 					{
@@ -3361,7 +3360,7 @@ namespace astro
 					if ((row["Ysize"].ToString() ?? "").Length > 0)
 						size = size + "x" + row["Ysize"].ToString();
 
-					var description = ngc.GetNGC2021Description(row);
+					var description = ngc.getNGC2021Description(row);
 					NGCList item = new NGCList(
 																 Convert.ToInt32(row["nbr"].ToString() ?? ""),
 																 row["objtype"].ToString(),

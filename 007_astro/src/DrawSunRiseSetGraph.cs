@@ -4,7 +4,6 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using ObneFen;
 using EvroRio;
-using AWBSunLib;
 
 namespace astro
 {
@@ -86,7 +85,7 @@ namespace astro
                 mGraphicsSun.Clear(Color.Black);
                 
 
-                drawSun.AwbEmptyRectangle(mMargin, mMargin, 
+                drawSun.ValrilinEmptyRectangle(mMargin, mMargin, 
                                            pBmpWidth - 2 * mMargin, pBmpHeight - 2 * mMargin, 
                                            Color.White, 2);
 
@@ -102,7 +101,7 @@ namespace astro
                 //draw column labels
                 for(var i = 1; i <= mLastDay; i++)
                 {
-                    drawSun.AwbPrintText(i.ToString(), mMargin + (i-1)*mSunDayXAxisSpacing - 5, pBmpHeight - mMargin, 
+                    drawSun.ValrilinPrintText(i.ToString(), mMargin + (i-1)*mSunDayXAxisSpacing - 5, pBmpHeight - mMargin, 
                                     Color.White, null);
                 }
 
@@ -112,9 +111,9 @@ namespace astro
                     // The Y axis runs upward, so hour 0 sits on the bottom border and hour 24 at
                     // the top.
                     var hr = pBmpHeight - (mMargin + i * mSunHrYAxisSpacing);
-                    drawSun.AwbPrintText(i.ToString("00"),2, hr - 8,  Color.White, null);
-                    drawSun.AwbPrintText(i.ToString("00"),pBmpWidth - mMargin + 5, hr - 8, Color.White, null);
-                    drawSun.AwbDrawLine(mMargin, hr, pBmpWidth-mMargin, hr, Color.White, 1, DashStyle.Dot, null);
+                    drawSun.ValrilinPrintText(i.ToString("00"),2, hr - 8,  Color.White, null);
+                    drawSun.ValrilinPrintText(i.ToString("00"),pBmpWidth - mMargin + 5, hr - 8, Color.White, null);
+                    drawSun.ValrilinDrawLine(mMargin, hr, pBmpWidth-mMargin, hr, Color.White, 1, DashStyle.Dot, null);
                 }
                
 
@@ -130,8 +129,8 @@ namespace astro
 
                     // Only the day rows this month reaches are rewritten; later rows keep values
                     // from an earlier, longer month.
-                    mSunRiseSetTimes[day, 0] = sun.HorizonSunRise.eventTimeDbl;
-                    mSunRiseSetTimes[day, 1] = sun.HorizonSunSet.eventTimeDbl;
+                    mSunRiseSetTimes[day, 0] = sun.RiseDblHorizon;
+                    mSunRiseSetTimes[day, 1] = sun.SetDblHorizon;
                 }
                 
             
@@ -143,7 +142,7 @@ namespace astro
                     // px above the bottom border.
                     var y1 = (int)Math.Round((pBmpHeight - (mMargin + mSunRiseSetTimes[day, 0]*mSunHrYAxisSpacing)));
                     var y2 = (int)Math.Round((pBmpHeight - (mMargin + mSunRiseSetTimes[day, 1] * mSunHrYAxisSpacing)));
-                    drawSun.AwbDrawLine(x1, y1, x1, y2, Color.Yellow, 6, DashStyle.Solid, null);
+                    drawSun.ValrilinDrawLine(x1, y1, x1, y2, Color.Yellow, 6, DashStyle.Solid, null);
                 }
             }
             catch (Exception e)

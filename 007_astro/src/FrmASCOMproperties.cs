@@ -92,7 +92,7 @@ namespace astro
                 // field empty.
                 if (!scopeCtl.isConnected())
                 {
-                    EvroRio.ValrilinMsg.MsgOK("The scope must be connected to read the ASCOM properties", "");
+                    EvroRio.AwbMsg.MsgOK("The scope must be connected to read the ASCOM properties", "");
                 }
                 else
                 {
@@ -106,7 +106,7 @@ namespace astro
             {
                 // MethodBase.GetCurrentMethod names the handler that failed, so the message shows
                 // where it came from.
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -274,7 +274,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -294,7 +294,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 

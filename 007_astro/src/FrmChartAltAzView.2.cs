@@ -39,7 +39,7 @@ namespace astro
                 // Cleared before anything is drawn, so stale screen positions from the previous
                 // frame cannot be hit-tested.
                 gChartObjects.Clear();
-                gGraphics.AwbClear(globalSettings.ColourChartBackground);
+                gGraphics.ValrilinClear(globalSettings.ColourChartBackground);
                 if (chkDisplayObjectImage.Checked)
                 {
                     gbObjectImage.Visible = true;
@@ -249,9 +249,9 @@ namespace astro
                                 gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_QUASAR, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
                                 newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_QUASARS, I, currX, currY);
                                 gChartObjects.Add(newObject);
-                                gGraphics.AWBCurrentX = newObject.Xpos + TEXT_OFF;
-                                gGraphics.AWBCurrentY = newObject.YPos - TEXT_OFF;
-                                gGraphics.AwbPrintText("Qsr " + RalroMex.ChartObjectsDataSets.brightQuasars[I].ObjectName + " m" + RalroMex.ChartObjectsDataSets.brightQuasars[I].mag, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
+                                gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
+                                gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;
+                                gGraphics.ValrilinPrintText("Qsr " + RalroMex.ChartObjectsDataSets.brightQuasars[I].ObjectName + " m" + RalroMex.ChartObjectsDataSets.brightQuasars[I].mag, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                             } 
                         } 
                     }
@@ -305,29 +305,29 @@ namespace astro
                         if (I == 0d & dec == -75)
                         {
                             // MOVE to start point 
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                         }
 
                         if (alt > 0)
                         {
-                            gGraphics.AwbDrawLineTo(X, Y, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines));
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.ValrilinDrawLineTo(X, Y, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines));
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                         }
                         else
                         {
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                         }
 
                         // only write once, close to the horizon
                         if (alt >= 0d & alt < 5d & !drawnRaDecLineLabel)
                         {
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                             gCalc.DecimalToHMS(I, ref currRAhour, ref currRAmin, ref currRAsec);
-                            gGraphics.AwbPrintText(currRAhour.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + currRAmin.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " Hr", gGraphics.AWBCurrentX - 20, gGraphics.AWBCurrentY, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
+                            gGraphics.ValrilinPrintText(currRAhour.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + currRAmin.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " Hr", gGraphics.VALRILINCurrentX - 20, gGraphics.VALRILINCurrentY, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
                             drawnRaDecLineLabel = true;
                         }
                     } // for dec
@@ -353,21 +353,21 @@ namespace astro
                         if (ra == 0d & dec == -75)
                         {
                             // MOVE to start point 
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                         } 
                         
                         calcXYfromRADec(ra, dec, ref X, ref Y, ref az, ref alt);
                         if (alt > 0)
                         {
-                            gGraphics.AwbDrawLineTo(X, Y, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines));
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.ValrilinDrawLineTo(X, Y, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines));
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                         }
                         else
                         {
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                         }
                     } // ra 
                 } // dec
@@ -390,8 +390,8 @@ namespace astro
                         calcXYfromRADec(ra, dec, ref X, ref Y, ref az, ref alt);
                         if (alt >= 0d)
                         {
-                            gGraphics.AWBCurrentX = X;
-                            gGraphics.AWBCurrentY = Y;
+                            gGraphics.VALRILINCurrentX = X;
+                            gGraphics.VALRILINCurrentY = Y;
                             string lblTxt;
                             if (gZoomAmount > 1d)
                             {
@@ -403,7 +403,7 @@ namespace astro
                                 lblTxt = dec.ToString("+00;-00", System.Globalization.CultureInfo.InvariantCulture) + globalConsts.gDeg;
                             }
 
-                            gGraphics.AwbPrintText(lblTxt, gGraphics.AWBCurrentX - 25, gGraphics.AWBCurrentY, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
+                            gGraphics.ValrilinPrintText(lblTxt, gGraphics.VALRILINCurrentX - 25, gGraphics.VALRILINCurrentY, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
                         }
                     }
                 }
@@ -479,8 +479,8 @@ namespace astro
                             // draw zenith symbol at altitude 90
                             if (altitude == 90)
                             {
-                                gGraphics.AwbDrawLine((int)Math.Round(currX - 5d), (int)Math.Round(currY), (int)Math.Round(currX + 5d), (int)Math.Round(currY), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
-                                gGraphics.AwbDrawLine((int)Math.Round(currX), (int)Math.Round(currY - 5d), (int)Math.Round(currX), (int)Math.Round(currY + 5d), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
+                                gGraphics.ValrilinDrawLine((int)Math.Round(currX - 5d), (int)Math.Round(currY), (int)Math.Round(currX + 5d), (int)Math.Round(currY), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
+                                gGraphics.ValrilinDrawLine((int)Math.Round(currX), (int)Math.Round(currY - 5d), (int)Math.Round(currX), (int)Math.Round(currY + 5d), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
                             }
 
                             // Altitude labels go only on every second grid column. Example: with
@@ -497,7 +497,7 @@ namespace astro
                                 labelYPos += gEndOfDragOffset.Y;
                                 if (showAltAzGrid.Checked)
                                 {
-                                    gGraphics.AwbPrintText(altitude.ToString("+00;-00", System.Globalization.CultureInfo.InvariantCulture) + globalConsts.gDeg, labelXPos - 5, labelYPos - 15, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                                    gGraphics.ValrilinPrintText(altitude.ToString("+00;-00", System.Globalization.CultureInfo.InvariantCulture) + globalConsts.gDeg, labelXPos - 5, labelYPos - 15, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                                 }
                             }
 
@@ -561,7 +561,7 @@ namespace astro
                                 // print the AZIMUTH angle on the horizon line, or on every line when zoomed in
                                 if (altitude == 0 || gZoomAmount > 1d)
                                 {
-                                    gGraphics.AwbPrintText(azimuth.ToString("#00", System.Globalization.CultureInfo.InvariantCulture) + globalConsts.gDeg, (int)Math.Round(currX - 10d), (int)Math.Round(currY + 15d), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                                    gGraphics.ValrilinPrintText(azimuth.ToString("#00", System.Globalization.CultureInfo.InvariantCulture) + globalConsts.gDeg, (int)Math.Round(currX - 10d), (int)Math.Round(currY + 15d), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                                 }
 
                                 if (altitude == 0)
@@ -571,27 +571,27 @@ namespace astro
                                     // cardinal point that falls on a grid column.
                                     if (az == 0)
                                     {
-                                        gGraphics.AwbPrintText(gAltText, (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gFont);
+                                        gGraphics.ValrilinPrintText(gAltText, (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gFont);
                                     }
                                     
                                     if (azimuth == 90)
                                     {
-                                        gGraphics.AwbPrintText("EAST", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
+                                        gGraphics.ValrilinPrintText("EAST", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
                                     }
 
                                     if (azimuth == 180)
                                     {
-                                        gGraphics.AwbPrintText("SOUTH", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
+                                        gGraphics.ValrilinPrintText("SOUTH", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
                                     }
 
                                     if (azimuth == 270)
                                     {
-                                        gGraphics.AwbPrintText("WEST", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
+                                        gGraphics.ValrilinPrintText("WEST", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
                                     }
 
                                     if (azimuth == 360 | azimuth == 0)
                                     {
-                                        gGraphics.AwbPrintText("NORTH", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
+                                        gGraphics.ValrilinPrintText("NORTH", (int)Math.Round(currX - 20d), (int)Math.Round(currY + 2d), globalSettings.ColourChartGridAxisLines, gFont);
                                     }
                                 }
                             }
@@ -869,16 +869,16 @@ namespace astro
                                 // print name of the star
                                 if (showStars.Checked && RalroMex.ChartObjectsDataSets.starsMag9.pos[I].MagVisual <= Convert.ToSingle(txtDisplayStarNamesToMag.Text) & showStarNames.Checked)
                                 {
-                                    gGraphics.AWBCurrentX = currX + TEXT_OFF;
-                                    gGraphics.AWBCurrentY = currY - TEXT_OFF;
-                                    gGraphics.AwbPrintText(RalroMex.ChartObjectsDataSets.starsMag9.pos[I].Name, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
+                                    gGraphics.VALRILINCurrentX = currX + TEXT_OFF;
+                                    gGraphics.VALRILINCurrentY = currY - TEXT_OFF;
+                                    gGraphics.ValrilinPrintText(RalroMex.ChartObjectsDataSets.starsMag9.pos[I].Name, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                                 } 
 
                                 if (menuDisplaySkyScanAlignStars.Checked & RalroMex.ChartObjectsDataSets.starsMag9.pos[I].skyscanAlignYN == "Y")
                                 {
-                                    gGraphics.AWBCurrentX = newObject.Xpos + TEXT_OFF;
-                                    gGraphics.AWBCurrentY = newObject.YPos - TEXT_OFF;
-                                    gGraphics.AwbPrintText(RalroMex.ChartObjectsDataSets.starsMag9.pos[I].Name + " ALIGN", gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
+                                    gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
+                                    gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;
+                                    gGraphics.ValrilinPrintText(RalroMex.ChartObjectsDataSets.starsMag9.pos[I].Name + " ALIGN", gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                                 } 
                             } 
                         } 
@@ -930,9 +930,9 @@ namespace astro
                                 gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_G2V_STAR, "G2V", false, currX, currY, (float)(int)Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[I].Mag));
                                 newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_G2V_STAR, I, currX, currY);
                                 gChartObjects.Add(newObject);
-                                gGraphics.AWBCurrentX = newObject.Xpos + TEXT_OFF;
-                                gGraphics.AWBCurrentY = newObject.YPos - TEXT_OFF;
-                                gGraphics.AwbPrintText("G2V Mag " + RalroMex.ChartObjectsDataSets.G2VStars[I].Mag.ToString(System.Globalization.CultureInfo.InvariantCulture), gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
+                                gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
+                                gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;
+                                gGraphics.ValrilinPrintText("G2V Mag " + RalroMex.ChartObjectsDataSets.G2VStars[I].Mag.ToString(System.Globalization.CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                             } 
                         } 
                     }

@@ -5,7 +5,6 @@ using ObneFen;
 using EvroRio;
 using ValroMex;
 using DalnoLor;
-using VALRILINSunLib;
 using System;
 using System.Drawing;
 using System.Drawing.Drawing2D;
@@ -75,7 +74,7 @@ public partial class FrmChartAltAzView : Form
         {
             // Any exception stops this layer: the remaining items are not drawn and the message is
             // reported as fatal with the method name.
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -112,7 +111,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -142,7 +141,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -190,7 +189,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -221,7 +220,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -260,7 +259,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -293,7 +292,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -336,7 +335,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -359,7 +358,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -424,7 +423,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -449,7 +448,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -504,12 +503,12 @@ public partial class FrmChartAltAzView : Form
             gCalc.DecimalToHMS(dec, ref Dech, ref Decm, ref Decs);
 
             // add to chartObjects list
-            newObject = currentDSOobject.setSunValues(CatalogueType.SUNOBJECT, outX, outY, "Sun", RAh.ToString("00", CultureInfo.InvariantCulture) + ":" + RAm.ToString("00", CultureInfo.InvariantCulture), Dech.ToString("00", CultureInfo.InvariantCulture) + ":" + Decm.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + sun.HorizonSunRise.eventTimeStr + ", set: " + sun.HorizonSunSet.eventTimeStr, (-26.74d).ToString(), "31'27 - 32'32", "", ra, dec);
+            newObject = currentDSOobject.setSunValues(CatalogueType.SUNOBJECT, outX, outY, "Sun", RAh.ToString("00", CultureInfo.InvariantCulture) + ":" + RAm.ToString("00", CultureInfo.InvariantCulture), Dech.ToString("00", CultureInfo.InvariantCulture) + ":" + Decm.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + sun.RiseStrHorizon + ", set: " + sun.SetStrHorizon, (-26.74d).ToString(), "31'27 - 32'32", "", ra, dec);
             gChartObjects.Add(newObject);
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -557,7 +556,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -603,7 +602,7 @@ public partial class FrmChartAltAzView : Form
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 }

@@ -44,7 +44,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 
 			return false;
@@ -68,7 +68,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -129,7 +129,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -149,7 +149,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -173,7 +173,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		/// <summary>
@@ -215,7 +215,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -227,7 +227,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -239,7 +239,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -253,7 +253,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -265,7 +265,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -337,7 +337,7 @@ namespace astro
 									if (tmpAltAz.Alt < 0.0d)
 									{
 										tmpRes += "\r\n\r\nBELOW HORIZON.";
-										ValrilinMsg.MsgOK(tmpRes);
+										AwbMsg.MsgOK(tmpRes);
 									}
 									else
 									{
@@ -347,7 +347,7 @@ namespace astro
 										ResetViewToStartupView();
 										showUserSelectedConstellation(frm.findObjectConst, false);
 										// MUST be before show find location
-										ValrilinMsg.MsgOK(tmpRes);
+										AwbMsg.MsgOK(tmpRes);
 										// This runs after the message box closes, so the flash
 										// happens while the user is looking at the chart.
 										showFindLocation(frm.findObjectRA, frm.findObjectDec);
@@ -369,7 +369,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -416,7 +416,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -446,18 +446,18 @@ namespace astro
 					}
 					catch (Exception f)
 					{
-						ValrilinMsg.MsgFatal("An error has been encountered attempting to access ASCOM components. Have you installed the ASCOM platform?" + "\r\n\r\n" + f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+						AwbMsg.MsgFatal("An error has been encountered attempting to access ASCOM components. Have you installed the ASCOM platform?" + "\r\n\r\n" + f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 					}
 				}
 				catch (Exception)
 				{
-					ValrilinMsg.MsgOK("Scope is not connected");
+					AwbMsg.MsgOK("Scope is not connected");
 					return;
 				}
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -469,7 +469,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -482,7 +482,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -495,7 +495,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -558,7 +558,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		/// <summary>
@@ -598,7 +598,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -611,7 +611,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -758,7 +758,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -788,7 +788,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -906,7 +906,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -937,7 +937,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -961,7 +961,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -987,7 +987,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1008,7 +1008,7 @@ namespace astro
 			}
 			catch (Exception f)
 			{
-				ValrilinMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(f.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 			}
 		}
 	}

@@ -7,19 +7,12 @@ using ASCOM;
 using ASCOM.Common.DeviceInterfaces;
 using ASCOM.DeviceInterface;
 using ASCOM.Utilities;
-using VALRILINAstroUtils;
 using RalroMex;
 using ObneFen;
 using EvroRio;
-using EvroRio.My;
-using VALRILINSunLib;
-using astrocs;
-using _1.ObservationList;
 using t = EvroRio.astrocsPreferences;
 using dsoObject = astrocs.astrocsDeepSkyObject;
 using RenroNex;
-using VALRILINCatalogueDataSets;
-using VALRILINConstellations;
 
 namespace astro
 {
@@ -44,7 +37,7 @@ namespace astro
             }
 
             catch (Exception ex) {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -63,7 +56,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -87,7 +80,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -103,7 +96,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -115,7 +108,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -146,7 +139,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -171,7 +164,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -300,7 +293,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -332,7 +325,7 @@ namespace astro
                 // disconnected.
                 if (!scopeCtl.isConnected())
                 {
-                    ValrilinMsg.MsgOK("Scope is not connected", "");
+                    AwbMsg.MsgOK("Scope is not connected", "");
                     return;
                 }
 
@@ -412,13 +405,13 @@ namespace astro
                 }
                 else
                 {
-                    ValrilinMsg.MsgOK("No current object selected to slew to, select an object in the chart", "");
+                    AwbMsg.MsgOK("No current object selected to slew to, select an object in the chart", "");
                 }
             }
             catch (Exception ex)
             {
                 scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -431,7 +424,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -443,7 +436,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -458,7 +451,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -478,7 +471,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -499,7 +492,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -516,7 +509,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -538,7 +531,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -566,7 +559,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -757,7 +750,7 @@ namespace astro
 
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -778,7 +771,7 @@ namespace astro
             {
                 // A failure clears the slewed-to record so the chart does not show a stale target.
                 scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -792,7 +785,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -808,7 +801,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
     }

@@ -3,7 +3,7 @@ using System.Collections;
 using System.Drawing;
 using System.Windows.Forms;
 using ObneFen;
-using RalroMex.ChartObjectsDataSets;
+using static RalroMex.ChartObjectsDataSets;
 using DalnoLor;
 using EvroRio;
 

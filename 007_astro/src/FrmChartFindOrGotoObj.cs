@@ -435,7 +435,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -462,7 +462,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -514,7 +514,7 @@ namespace astro
 
 							default:
 								{
-									ValrilinMsg.MsgOK("Object Type must be specified for LOV context");
+									AwbMsg.MsgOK("Object Type must be specified for LOV context");
 									break;
 								}
 						}
@@ -565,7 +565,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -580,7 +580,7 @@ namespace astro
 				Cursor.Current = Cursors.WaitCursor;
 				if (cmbObjectType.Text.Length == 0 | TxtObjectNbr.Text.Length == 0)
 				{
-					ValrilinMsg.MsgOK("Object type and designation must be populated (enter values or use List Of Values button)");
+					AwbMsg.MsgOK("Object type and designation must be populated (enter values or use List Of Values button)");
 					// On empty input the outputs are reset, but the object type is left unchanged.
 					_findObjectNbr = "";
 					_findObjectConst = "";
@@ -719,7 +719,7 @@ namespace astro
 					}
 					else
 					{
-						ValrilinMsg.MsgOK("Object type and designation combination is invalid");
+						AwbMsg.MsgOK("Object type and designation combination is invalid");
 					}
 				}
 			}
@@ -728,7 +728,7 @@ namespace astro
 				// The cursor is reset here too, because an exception skips the reset after the
 				// lookup.
 				Cursor.Current = Cursors.Default;
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -740,7 +740,7 @@ namespace astro
 				// value reports a fatal message and closes the dialog.
 				if (CallingMode != "GOTO" && CallingMode != "FIND")
 				{
-					ValrilinMsg.MsgFatal("Mode muse be FIND or GOTO", MethodBase.GetCurrentMethod().Name);
+					AwbMsg.MsgFatal("Mode muse be FIND or GOTO", MethodBase.GetCurrentMethod().Name);
 					Close();
 				}
 
@@ -770,7 +770,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 

@@ -60,7 +60,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
 
         }
@@ -96,7 +96,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
 
         }
@@ -109,7 +109,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
 
         }
@@ -235,7 +235,7 @@ namespace astro
                         default:
                             // The grid is still built after this. All eight columns stay hidden
                             // and the list is empty, so no column is set to Fill.
-                            ValrilinMsg.MsgOK("Invalid type passed to FrmLOV", "");
+                            AwbMsg.MsgOK("Invalid type passed to FrmLOV", "");
                             break;
                     }
 
@@ -302,7 +302,7 @@ namespace astro
                 }
                 catch (Exception ex)
                 {
-                    ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                    AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                     return;
                 }
             }
@@ -320,7 +320,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
 
         }

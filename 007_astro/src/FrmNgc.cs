@@ -1,7 +1,6 @@
 using ASCOM.Tools;
 using RalroMex;
 using EvroRio;
-using AWBSunLib;
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -340,7 +339,7 @@ namespace astro
                 PictureBox graphBox = altAzGraph;
                 _drawAltAzGraph = new ObneFen.AltAzGraph(ref graphBox, "NGC Altitude / Azimuth", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground, globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines, globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd, globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
                 altAzGraph = graphBox;
-                _drawAltAzGraph.Init12to12AltAzChart( sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, false, false);
+                _drawAltAzGraph.Init12to12AltAzChart( sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false);
 
                 // Display Best NGC or all NGC
                 PopulateGrid();
@@ -521,7 +520,7 @@ namespace astro
 
                 // The night band uses the rise and set times from the last ShowSunRiseSet, which
                 // is the picked date.
-                _drawAltAzGraph.DrawAltAzChart( sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, false, false, false);
+                _drawAltAzGraph.DrawAltAzChart( sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false, false);
 
                 if (!string.IsNullOrEmpty(GrdNGC.Rows[e.RowIndex].Cells["ConstCode"].Value.ToString()))
                 {
@@ -560,8 +559,8 @@ namespace astro
                 // The offset is passed as whole hours plus a separate 0 or 1 daylight flag, not as
                 // a combined offset.
                 sun.SunRiseSet(pDate, dst, (double)globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
-                f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", sun.HorizonSunRise.eventTimeHrs) + ":" + string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.HorizonSunRise.eventTimeMins);
-                f_sun_set.Text = string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.HorizonSunSet.eventTimeHrs) + ":" + string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.HorizonSunSet.eventTimeMins);
+                f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", sun.RiseHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.RiseMinsHorizon);
+                f_sun_set.Text = string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.SetHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.SetMinsHorizon);
             }
             catch (Exception ex)
             {

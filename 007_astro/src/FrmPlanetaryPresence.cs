@@ -1,7 +1,6 @@
 #pragma warning disable IDE1006, IDE0079
 using RalroMex;
 using EvroRio;
-using AWBSunLib;
 
 namespace astro
 {
@@ -126,56 +125,56 @@ namespace astro
                     globalSettings.ColourAltAzAltGraphLabel);
                 // Every chart gets the Sun's rise and set times, so the night shading lines up
                 // across all nine charts.
-                _sunAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _sunAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _mercuryAltAzGraph = new(ref pbMercury, "Mercury", globalSettings.ColourAltAzGraphBorderLine,
                     globalSettings.ColourAltAzGphBackground, globalSettings.ColourAltAzGph3DBorder,
                     globalSettings.ColourAltAzGraphDataLines, globalSettings.ColourAltAzGraphContainerBackgroundStart,
                     globalSettings.ColourAltAzGraphContainerBackgroundEnd, globalSettings.ColourAltAzGraphNight,
                     globalSettings.ColourAltAzAltGraphLabel);
-                _mercuryAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _mercuryAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _venusAltAzGraph = new(ref pbVenus, "Venus", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _venusAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _venusAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _marsAltAzGraph = new(ref pbMars, "Mars", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _marsAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _marsAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _jupiterAltAzGraph = new(ref pbJupiter, "Jupiter", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _jupiterAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _jupiterAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _saturnAltAzGraph = new(ref pbSaturn, "Saturn", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _saturnAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _saturnAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _uranusAltAzGraph = new(ref pbUranus, "Uranus", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _uranusAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _uranusAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _neptuneAltAzGraph = new(ref pbNeptune, "Neptune", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _neptuneAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _neptuneAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
 
                 _plutoAltAzGraph = new(ref pbPluto, "Pluto", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground,
                     globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines,
                     globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
-                _plutoAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, false);
+                _plutoAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, false);
             }
             catch (Exception ex)
             {
@@ -207,7 +206,7 @@ namespace astro
                     globalSettings.UserLongitude, globalSettings.UserLatitude);
                 // Set comes before Rise because the chart is centred on midnight: the evening set
                 // is followed by the next morning's rise.
-                txtSunInfo.Text = "Sun: Set " + sun.HorizonSunSet.eventTimeStr + "  Rise " + sun.HorizonSunRise.eventTimeStr;
+                txtSunInfo.Text = "Sun: Set " + sun.SetStrHorizon + "  Rise " + sun.RiseStrHorizon;
                 // get the RA Dec
                 sun.SunRADec(
                     pDate.Day,
@@ -225,7 +224,7 @@ namespace astro
                 // The Sun's RA/Dec was taken once for the date at hour 0, minute 0, so every
                 // hourly point on this chart uses that one position.
                 _sunAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _sunAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _sunAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
                 // get the current date's planet's info
                 planets.CalcPlanetPositions(pDate, daylightSavings, currDateTime.timeZone,
@@ -292,7 +291,7 @@ namespace astro
                 // Each chart takes its points before it is drawn. gAltAzArrayData is reassigned
                 // for the next planet only after this draw.
                 _mercuryAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _mercuryAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _mercuryAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -302,7 +301,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _venusAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _venusAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _venusAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -312,7 +311,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _marsAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _marsAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _marsAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -322,7 +321,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _jupiterAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _jupiterAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _jupiterAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -332,7 +331,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _saturnAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _saturnAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _saturnAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -342,7 +341,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _uranusAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _uranusAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _uranusAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -352,7 +351,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _neptuneAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _neptuneAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _neptuneAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
 
                 gAltAzArrayData =
@@ -362,7 +361,7 @@ namespace astro
                     daylightSavings,
                     currDateTime.latitudeDegrees, currDateTime.longitudeDegrees);
                 _plutoAltAzGraph.PlotXYPoints = gAltAzArrayData;
-                _plutoAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false,
+                _plutoAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
             }
             catch (Exception ex)

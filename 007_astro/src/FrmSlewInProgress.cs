@@ -1,7 +1,6 @@
 using ASCOM.Common.DeviceInterfaces;
 using ASCOM.Tools;
 using EvroRio;
-using VALRILINSunLib;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Reflection;
@@ -35,7 +34,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -77,7 +76,7 @@ namespace astro
 
                 if (mSlewAborted)
                 {
-                    ValrilinMsg.MsgOK("Slew cancelled", "");
+                    AwbMsg.MsgOK("Slew cancelled", "");
                 }
                 // Slew complete
                 Close();
@@ -87,7 +86,7 @@ namespace astro
                 // On any error the mount is stopped rather than left slewing with nothing watching
                 // it.
                 scopeCtl.abortSlew();
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             finally
             {

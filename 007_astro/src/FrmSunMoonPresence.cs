@@ -1,6 +1,5 @@
 using EvroRio;
 using ValroMex;
-using VALRILINSunLib;
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -40,7 +39,7 @@ namespace astro
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(this.dtpDate.Value))
                     daylightSaving = 1;
                 sun.SunRiseSet(this.dtpDate.Value, daylightSaving, (double)globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
-                _drawAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, false, false);
+                _drawAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false);
                 _drawAltAzGraph.ShowAzimuthLabels = true;
                 this.drawSunGraph();
                 this.txtMoonDayOfMonth.BorderStyle = BorderStyle.None;
@@ -54,7 +53,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -108,8 +107,8 @@ namespace astro
             sun.SunRiseSet(pDate, gDateLatLong.daylightSaving, gDateLatLong.timeZone, gDateLatLong.longitudeDegrees, gDateLatLong.latitudeDegrees);
             // Seconds are passed as zero, so sunrise and sunset reach the chart only to the
             // minute.
-            gRise = calc.HmsToDecimal(sun.HorizonSunRise.eventTimeHrs, sun.HorizonSunRise.eventTimeMins, 0.0);
-            gSet = calc.HmsToDecimal(sun.HorizonSunSet.eventTimeHrs, sun.HorizonSunSet.eventTimeMins, 0.0);
+            gRise = calc.HmsToDecimal(sun.RiseHrsHorizon, sun.RiseMinsHorizon, 0.0);
+            gSet = calc.HmsToDecimal(sun.SetHrsHorizon, sun.SetMinsHorizon, 0.0);
             gAltAzarrayMoon = altAzData.GetMoon12to12AltAz(pDate, daylightSaving, gDateLatLong.timeZone, gDateLatLong.latitudeDegrees, gDateLatLong.longitudeDegrees);
 
             _drawAltAzGraph.PlotXYPoints = this.gAltAzarrayMoon;
@@ -129,7 +128,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
     }

@@ -3,7 +3,6 @@ using System;
 using System.Data;
 using System.Reflection;
 using System.Windows.Forms;
-using static astro.DSOChart;
 
 namespace astro
 {
@@ -20,7 +19,7 @@ namespace astro
 
                 if (pObjectsDS.Tables.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no object records To export");
+                    AwbMsg.MsgOK("There are no object records To export");
                     return;
                 }
 
@@ -39,17 +38,17 @@ namespace astro
                     // WriteXml writes the dataset with its table name as the element name per row.
                     // The import methods read those same column names back.
                     pObjectsDS.WriteXml(saveFileDialog.FileName);
-                    ValrilinMsg.MsgOK("Data saved to file " + saveFileDialog.FileName);
+                    AwbMsg.MsgOK("Data saved to file " + saveFileDialog.FileName);
                 }
                 else
                 {
-                    ValrilinMsg.MsgOK("Data Not saved as no file was specified");
+                    AwbMsg.MsgOK("Data Not saved as no file was specified");
                 }
                 saveFileDialog.Dispose();
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }//try
         }//exportMyObjectsToXML
 
@@ -116,7 +115,7 @@ namespace astro
                                 }
                                 else
                                 {
-                                    ValrilinMsg.MsgOK("Data not loaded as XML data is in invalid format");
+                                    AwbMsg.MsgOK("Data not loaded as XML data is in invalid format");
                                     // Import stops at the first invalid row. Rows already added
                                     // before it remain in the stored list.
                                     return false;
@@ -125,7 +124,7 @@ namespace astro
                         }
                         else
                         {
-                            ValrilinMsg.MsgOK("Data not loaded as there is no XML data in the file");
+                            AwbMsg.MsgOK("Data not loaded as there is no XML data in the file");
                             result = false;
                         }
                     }
@@ -133,14 +132,14 @@ namespace astro
                 else
                 {
                     result = false;
-                    ValrilinMsg.MsgOK("Data not loaded as no file was specified");
+                    AwbMsg.MsgOK("Data not loaded as no file was specified");
                 }
                 openFileDialog.Dispose();
                 return result;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                 return false;
             }
         }
@@ -323,7 +322,7 @@ namespace astro
                             name = "Meteor shower ";
                             break;
                         default:
-                            ValrilinMsg.MsgFatal("Invalid chartCatalogueType of " +
+                            AwbMsg.MsgFatal("Invalid chartCatalogueType of " +
                                 ((int)currentDSOobject.chartCatalogueType).ToString() +
                                 "passed to AddCurrentObjectToList()",
                                 "AddOCurrentbjectToList");
@@ -383,7 +382,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }//try
         }//AddCurrentObjectToObsListXMLFile
 
@@ -395,7 +394,7 @@ namespace astro
 
                 if (pObjectsDS.Tables.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no meteor shower records To export");
+                    AwbMsg.MsgOK("There are no meteor shower records To export");
                     return;
                 }
 
@@ -410,17 +409,17 @@ namespace astro
                 if (saveFileDialog.FileName.Length > 0)
                 {
                     pObjectsDS.WriteXml(saveFileDialog.FileName);
-                    ValrilinMsg.MsgOK("Data saved to file " + saveFileDialog.FileName);
+                    AwbMsg.MsgOK("Data saved to file " + saveFileDialog.FileName);
                 }
                 else
                 {
-                    ValrilinMsg.MsgOK("Data Not saved as no file was specified", "No file specified");
+                    AwbMsg.MsgOK("Data Not saved as no file was specified", "No file specified");
                 }
                 saveFileDialog.Dispose();
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }//try
         }//exportMeteorListToXML
 
@@ -475,14 +474,14 @@ namespace astro
                                     }//if
                                     else
                                     {
-                                        ValrilinMsg.MsgOK("Data not loaded as XML data is in invalid format");
+                                        AwbMsg.MsgOK("Data not loaded as XML data is in invalid format");
                                         return false;
                                     }//if                            
                                 }//foreach
                             }//if
                             else
                             {
-                                ValrilinMsg.MsgOK("Data not loaded as there is no XML data in the file");
+                                AwbMsg.MsgOK("Data not loaded as there is no XML data in the file");
                                 result = false;
                             }//if
                         }//using
@@ -490,7 +489,7 @@ namespace astro
                     else
                     {
                         result = false;
-                        ValrilinMsg.MsgOK("Data not loaded as no file was specified");
+                        AwbMsg.MsgOK("Data not loaded as no file was specified");
                     }//if
                     openFileDialog.Dispose();
                 }//using
@@ -498,7 +497,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                 return false;
             }//try
         }
@@ -573,7 +572,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }//try
         }
 
@@ -647,7 +646,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                 return false;
             }//try
         }
@@ -749,7 +748,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }//try
         }
 
@@ -843,14 +842,14 @@ namespace astro
                                     }//if
                                     else
                                     {
-                                        ValrilinMsg.MsgOK("Data not loaded as XML data is in invalid format", "Invalid XML");
+                                        AwbMsg.MsgOK("Data not loaded as XML data is in invalid format", "Invalid XML");
                                         return false;
                                     }//if                            
                                 }//foreach
                             }//if
                             else
                             {
-                                ValrilinMsg.MsgOK("Data not loaded as there is no XML data in the file");
+                                AwbMsg.MsgOK("Data not loaded as there is no XML data in the file");
                                 result = false;
                             }//if
                         }//using
@@ -858,7 +857,7 @@ namespace astro
                     else
                     {
                         result = false;
-                        ValrilinMsg.MsgOK("Data not loaded as no file was specified");
+                        AwbMsg.MsgOK("Data not loaded as no file was specified");
                     }//if
                     openFileDialog.Dispose();
                 }//using
@@ -866,7 +865,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                 return false;
             }//try
         }//importNGCBest
@@ -901,7 +900,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                 return false;
             }//try
         }//isNGCBestRecordValid
@@ -913,14 +912,14 @@ namespace astro
             {
                 if (pValue.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("Name is mandatory");
+                    AwbMsg.MsgOK("Name is mandatory");
                     return false;
                 }
                 return true;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -938,7 +937,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -952,7 +951,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -963,20 +962,20 @@ namespace astro
             {
                 if (pNGCnbr.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("NGC number is mandatory");
+                    AwbMsg.MsgOK("NGC number is mandatory");
                     return false;
 
                 }
                 try { int.Parse(pNGCnbr, System.Globalization.CultureInfo.InvariantCulture); }
                 catch (FormatException)
                 {
-                    ValrilinMsg.MsgOK("NGC number must be a valid number");
+                    AwbMsg.MsgOK("NGC number must be a valid number");
                     return false;
                 }
                 // NGC numbers from 0 to 99999 inclusive are accepted.
                 if (!XMLHelper.valNbrRange(0, 99999, Convert.ToInt32(pNGCnbr)))
                 {
-                    ValrilinMsg.MsgOK("NGC number must be between 0 and 99999");
+                    AwbMsg.MsgOK("NGC number must be between 0 and 99999");
                     return false;
                 }
 
@@ -984,7 +983,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1001,20 +1000,20 @@ namespace astro
                 try { double.Parse(pMag, System.Globalization.CultureInfo.InvariantCulture); }
                 catch (FormatException)
                 {
-                    ValrilinMsg.MsgOK("Magnitude number must be a valid number");
+                    AwbMsg.MsgOK("Magnitude number must be a valid number");
                     return false;
                 }
                 // Magnitudes from -1 to 30 inclusive are accepted.
                 if (!XMLHelper.valNbrRange(-1, 30, Convert.ToDouble(pMag)))
                 {
-                    ValrilinMsg.MsgOK("Magnitude must be between -1 and 30");
+                    AwbMsg.MsgOK("Magnitude must be between -1 and 30");
                     return false;
                 }
                 return true;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1042,7 +1041,7 @@ namespace astro
                         ngccic = "N";
                         break;
                     default:
-                        ValrilinMsg.MsgOK("Invalid parameter sent to checkNGCObjectNotPreset(): " + pNGCorIc);
+                        AwbMsg.MsgOK("Invalid parameter sent to checkNGCObjectNotPreset(): " + pNGCorIc);
                         return false;
                 }//switch
 
@@ -1060,7 +1059,7 @@ namespace astro
                     {
                         // A duplicate produces a message and a false result, which makes the whole
                         // import stop at that row.
-                        ValrilinMsg.MsgOK("An object with name " + (ngccic == "N" ? "NGC" : "IC") + pNbr + " already exixts in the NGC best list.");
+                        AwbMsg.MsgOK("An object with name " + (ngccic == "N" ? "NGC" : "IC") + pNbr + " already exixts in the NGC best list.");
                         return false;
                     }
                 }//for
@@ -1069,7 +1068,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1085,7 +1084,7 @@ namespace astro
                 // passes without lookup.
                 if (pConstCode.Length == 0 & pMandatory == true)
                 {
-                    ValrilinMsg.MsgOK("Constellation code is mandatory");
+                    AwbMsg.MsgOK("Constellation code is mandatory");
                     return false;
                 }
                 if (pConstCode.Length == 0 & pMandatory == false)
@@ -1102,14 +1101,14 @@ namespace astro
                     result = validateCodes.validateConstCode(pConstCode, ref descr);
                     if (result == false)
                     {
-                        ValrilinMsg.MsgOK("Constellation code is invalid");
+                        AwbMsg.MsgOK("Constellation code is invalid");
                     }
                 }
                 return result;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1120,7 +1119,7 @@ namespace astro
             {
                 if (pDSOType.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("DSO object type is mandatory");
+                    AwbMsg.MsgOK("DSO object type is mandatory");
                     return false;
                 }
 
@@ -1128,13 +1127,13 @@ namespace astro
                 bool result = validateCodes.validateDSOType(pDSOType, validateCodes.DSOtype.observationList);
                 if (result == false)
                 {
-                    ValrilinMsg.MsgOK("Object type is invalid - correct or use the List Of Values button");
+                    AwbMsg.MsgOK("Object type is invalid - correct or use the List Of Values button");
                 }
                 return result;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1145,7 +1144,7 @@ namespace astro
             {
                 if (pRAhrs.Length == 0 | pRAMins.Length == 0 | pRAsecs.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("RA Hours, mins and secs are mandatory");
+                    AwbMsg.MsgOK("RA Hours, mins and secs are mandatory");
                     return false;
                 }
 
@@ -1164,7 +1163,7 @@ namespace astro
                 }
                 catch (FormatException)
                 {
-                    ValrilinMsg.MsgOK("RA must be a number");
+                    AwbMsg.MsgOK("RA must be a number");
                     return false;
                 }
 
@@ -1172,24 +1171,24 @@ namespace astro
                 // seconds 0–59.9.
                 if (!XMLHelper.valNbrRange(0, 23, Convert.ToDouble(pRAhrs)))
                 {
-                    ValrilinMsg.MsgOK("RA Hours must be between 0 and 23");
+                    AwbMsg.MsgOK("RA Hours must be between 0 and 23");
                     return false;
                 }
                 if (!XMLHelper.valNbrRange(0, 59, Convert.ToDouble(pRAMins)))
                 {
-                    ValrilinMsg.MsgOK("RA Mins must be between 0 and 59");
+                    AwbMsg.MsgOK("RA Mins must be between 0 and 59");
                     return false;
                 }
                 if (!XMLHelper.valNbrRange(0, 59.9, Convert.ToDouble(pRAsecs)))
                 {
-                    ValrilinMsg.MsgOK("RA secs must be between 0 and 59.9");
+                    AwbMsg.MsgOK("RA secs must be between 0 and 59.9");
                     return false;
                 }
                 return true;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1200,7 +1199,7 @@ namespace astro
             {
                 if (pDecDegs.Length == 0 | pDecMins.Length == 0 | pDecsecs.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("Dec is mandatory");
+                    AwbMsg.MsgOK("Dec is mandatory");
                     return false;
                 }
 
@@ -1213,24 +1212,24 @@ namespace astro
                 }
                 catch (FormatException)
                 {
-                    ValrilinMsg.MsgOK("Dec must be a number");
+                    AwbMsg.MsgOK("Dec must be a number");
                     return false;
                 }
 
                 // Test Dec is valid
                 if (!XMLHelper.valNbrRange(-90, 90, Math.Abs(Convert.ToDouble(pDecDegs))))
                 {
-                    ValrilinMsg.MsgOK("Dec degrees must be between 0 and 90");
+                    AwbMsg.MsgOK("Dec degrees must be between 0 and 90");
                     return false;
                 }
                 if (!XMLHelper.valNbrRange(0, 59, Convert.ToDouble(pDecMins)))
                 {
-                    ValrilinMsg.MsgOK("Dec mins must be between 0 and 59");
+                    AwbMsg.MsgOK("Dec mins must be between 0 and 59");
                     return false;
                 }
                 if (!XMLHelper.valNbrRange(0, 59.9, Convert.ToDouble(pDecsecs)))
                 {
-                    ValrilinMsg.MsgOK("Dec secs must be between 0 and 59.9");
+                    AwbMsg.MsgOK("Dec secs must be between 0 and 59.9");
                     return false;
                 }
 
@@ -1238,7 +1237,7 @@ namespace astro
                 double val = calc.HmsToDecimal(Convert.ToInt32(pDecDegs), Convert.ToInt32(pDecMins), Convert.ToDouble(pDecsecs));
                 if (val < -90 || val > 90)
                 {
-                    ValrilinMsg.MsgOK("Dec must be between -90 and +90 (value is " + val.ToString("+00.00000;-00.00000") + ")");
+                    AwbMsg.MsgOK("Dec must be between -90 and +90 (value is " + val.ToString("+00.00000;-00.00000") + ")");
                     return false;
                 }
 
@@ -1246,7 +1245,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
 
@@ -1301,7 +1300,7 @@ namespace astro
                     }//if
                     if (result == false)
                     {
-                        ValrilinMsg.MsgOK("If size is specified it must be a single number or of format NxN e.g. 12x5");
+                        AwbMsg.MsgOK("If size is specified it must be a single number or of format NxN e.g. 12x5");
                     }
                     return result;
                 }
@@ -1309,7 +1308,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1322,7 +1321,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1339,21 +1338,21 @@ namespace astro
                 try { int.Parse(pMsrNumber, System.Globalization.CultureInfo.InvariantCulture); }
                 catch (FormatException)
                 {
-                    ValrilinMsg.MsgOK("Messier number must be a valid number");
+                    AwbMsg.MsgOK("Messier number must be a valid number");
                     return false;
                 }
                 // Messier numbers are optional. When given, they must be whole numbers from 1 to
                 // 110.
                 if (!XMLHelper.valNbrRange(1, 110, Convert.ToDouble(pMsrNumber)))
                 {
-                    ValrilinMsg.MsgOK("Messier number must be between 1 and 110");
+                    AwbMsg.MsgOK("Messier number must be between 1 and 110");
                     return false;
                 }
                 return true;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1372,28 +1371,28 @@ namespace astro
                     try { int.Parse(pCaldwellNbr, System.Globalization.CultureInfo.InvariantCulture); }
                     catch (FormatException)
                     {
-                        ValrilinMsg.MsgOK("Caldwell number must be a valid number");
+                        AwbMsg.MsgOK("Caldwell number must be a valid number");
                         return false;
                     }
                     // Caldwell numbers follow the same rule: optional, and when given, whole
                     // numbers from 1 to 110.
                     if (!XMLHelper.valNbrRange(1, 110, Convert.ToDouble(pCaldwellNbr)))
                     {
-                        ValrilinMsg.MsgOK("Caldwell number must be between 1 and 110");
+                        AwbMsg.MsgOK("Caldwell number must be between 1 and 110");
                         return false;
                     }
                     return true;
                 }
                 catch (Exception ex)
                 {
-                    ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                    AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
                 }
                 return true;
 
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1404,19 +1403,19 @@ namespace astro
             {
                 if (pValue.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("Object type is mandatory");
+                    AwbMsg.MsgOK("Object type is mandatory");
                     return false;
                 }
                 if (!validateCodes.validateDSOType(pValue, validateCodes.DSOtype.observationList))
                 {
-                    ValrilinMsg.MsgOK("Invalid object type code of '" + pValue + "'", "Error");
+                    AwbMsg.MsgOK("Invalid object type code of '" + pValue + "'", "Error");
                     return false;
                 }
                 return true;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -1437,7 +1436,7 @@ namespace astro
                 }//if
                 return true;
             }
-            catch (Exception ex) { ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name); }
+            catch (Exception ex) { AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name); }
             return false;
 
         }//valNbrRange 
@@ -1478,7 +1477,7 @@ namespace astro
                 // strings.
                 pRAStr = "";
                 pDecStr = "";
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 

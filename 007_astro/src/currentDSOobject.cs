@@ -170,7 +170,7 @@ public sealed class currentDSOobject
                     NGCorIC = RalroMex.ChartObjectsDataSets.NGC2021.pos[objectIndex].NGCorIC;
                     NGCSubType = RalroMex.ChartObjectsDataSets.NGC2021.pos[objectIndex].Type;
                     // The full description comes from the NGC2021 helper for the same index.
-                    fullDescription = ngc.GetNGC2021Description(objectIndex);
+                    fullDescription = ngc.getNGC2021Description(objectIndex);
                     // An NGCorIC value of "N" selects the "NGC " prefix; any other value,
                     // including empty, is shown as "IC ".
                     if (NGCorIC == "N")
@@ -613,7 +613,7 @@ public sealed class currentDSOobject
                 default:
                     // For an unknown catalogue type, the user is told. The method still goes on to
                     // return an object built from the reset, empty fields.
-                    ValrilinMsg.MsgOK("Invalid object type sent to currentObject.setValues() : " + pStarChartCatalogueObjectType.ToString(), "");
+                    AwbMsg.MsgOK("Invalid object type sent to currentObject.setValues() : " + pStarChartCatalogueObjectType.ToString(), "");
                     break;
             }
 
@@ -656,7 +656,7 @@ public sealed class currentDSOobject
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
         }
         // This is reached only after an exception. Callers then get a fresh, uninitialised object
         // instead of partial values.
@@ -729,7 +729,7 @@ public sealed class currentDSOobject
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
         }
         return new RalroMex.ChartObjectsDataSets.AllChartObjects();
     }
@@ -795,7 +795,7 @@ public sealed class currentDSOobject
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
         }
         return new RalroMex.ChartObjectsDataSets.AllChartObjects();
 
@@ -950,7 +950,7 @@ public sealed class currentDSOobject
                     default:
                         // For an unrecognised type, the error is reported and the summary starts
                         // without a label. The remaining parts are still appended.
-                        ValrilinMsg.MsgFatal("Invalid pchartObjectType of '" + pchartObjectType + "' passed to constructOneLineDescription()", "constructOneLineDescription");
+                        AwbMsg.MsgFatal("Invalid pchartObjectType of '" + pchartObjectType + "' passed to constructOneLineDescription()", "constructOneLineDescription");
                         break;
                 }
 
@@ -1036,7 +1036,7 @@ public sealed class currentDSOobject
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
         }
         // After an exception this returns a default tuple, so both strings are null rather than
         // empty.

@@ -88,7 +88,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -101,7 +101,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -120,7 +120,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
         return false;
     }
@@ -140,7 +140,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
         return false;
     }
@@ -169,7 +169,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
         return false;
     }
@@ -222,7 +222,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
         return false;
     }
@@ -251,7 +251,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -270,7 +270,7 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
         }
         catch (Exception ex)
         {
-            EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -286,6 +286,6 @@ public partial class frmAddNewMeteorShower : System.Windows.Forms.Form
     {
         // The message stays in the status bar after the box is dismissed.
         txtStatus.Text = pErrMsg;
-        EvroRio.ValrilinMsg.MsgOK(pErrMsg, "");
+        EvroRio.AwbMsg.MsgOK(pErrMsg, "");
     }
 }

@@ -129,7 +129,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -143,7 +143,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -168,7 +168,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
                 return false;
             }
         }
@@ -180,7 +180,7 @@ namespace astro
                 // Only an empty name is rejected; a name of spaces passes.
                 if (txtDesignation.Text.Length == 0)
                 {
-                    ValrilinMsg.MsgOK("Name is mandatory", "");
+                    AwbMsg.MsgOK("Name is mandatory", "");
                     txtDesignation.Focus();
                     return false;
                 }
@@ -189,7 +189,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
                 return false;
             }
         }
@@ -212,7 +212,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -236,7 +236,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -258,7 +258,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 

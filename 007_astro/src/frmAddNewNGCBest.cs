@@ -125,7 +125,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		
@@ -151,7 +151,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		
@@ -173,7 +173,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		
@@ -194,7 +194,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		
@@ -251,7 +251,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		
@@ -284,7 +284,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 				// Returning false keeps the form open after the fatal message.
 				return false;
 			}
@@ -293,7 +293,7 @@ namespace astro
 		private void showError(string pErrMsg)
 		{
 			this.txtStatus.Text = pErrMsg;
-			ValrilinMsg.MsgOK(pErrMsg, "");
+			AwbMsg.MsgOK(pErrMsg, "");
 		}
 		
 		private void btnCancel_Click(object sender, EventArgs e)
@@ -307,7 +307,7 @@ namespace astro
 			catch (Exception ex)
 			{
 				// signal fatal error
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 

@@ -117,7 +117,7 @@ public class frmBrightestStars : System.Windows.Forms.Form
 		{
 			// Errors while restoring the logo are reported, not rethrown, so closing still
 			// completes.
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -130,7 +130,7 @@ public class frmBrightestStars : System.Windows.Forms.Form
 		}
 		catch (System.Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 		}
 
 	}
@@ -192,7 +192,7 @@ public class frmBrightestStars : System.Windows.Forms.Form
 		}
 		catch (System.Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -297,7 +297,7 @@ public class frmBrightestStars : System.Windows.Forms.Form
 		}
 		catch (System.Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
 		}
 	}
 }

@@ -1,7 +1,6 @@
 using RalroMex;
 using ObneFen;
 using EvroRio;
-using VALRILINSunLib;
 using astro.My;
 using astro.My.Resources;
 using System;
@@ -840,7 +839,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -859,7 +858,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -879,7 +878,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -896,13 +895,13 @@ namespace astro
           string strConstName = "";
           if (!validateCodes.validateConstCode(this.f_find_const.Text, ref strConstName))
           {
-            int num2 = (int) ValrilinMsg.MsgOK("Invalid Constellation Code");
+            int num2 = (int) AwbMsg.MsgOK("Invalid Constellation Code");
             return;
           }
         }
         if (!string.IsNullOrEmpty(this.f_find_type.Text) && !validateCodes.validateDSOType(this.f_find_type.Text, validateCodes.DSOtype.caldwell))
         {
-          int num2 = (int) ValrilinMsg.MsgOK("Invalid deep sky object type");
+          int num2 = (int) AwbMsg.MsgOK("Invalid deep sky object type");
         }
         else
         {
@@ -914,7 +913,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -936,13 +935,13 @@ namespace astro
         string strConstName = "";
         if (validateCodes.validateConstCode(this.f_find_const.Text, ref strConstName))
           return;
-        int num = (int) ValrilinMsg.MsgOK("Invalid Constellation Code");
+        int num = (int) AwbMsg.MsgOK("Invalid Constellation Code");
         // Cancelling keeps focus in the field until the code is valid or the field is emptied.
         e.Cancel = true;
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -967,7 +966,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -977,12 +976,12 @@ namespace astro
       {
         if (string.IsNullOrEmpty(this.f_find_type.Text) || validateCodes.validateDSOType(this.f_find_type.Text, validateCodes.DSOtype.caldwell))
           return;
-        int num = (int) ValrilinMsg.MsgOK("Invalid deep sky object type");
+        int num = (int) AwbMsg.MsgOK("Invalid deep sky object type");
         e.Cancel = true;
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -995,7 +994,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1010,7 +1009,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1027,7 +1026,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1043,7 +1042,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1067,12 +1066,12 @@ namespace astro
         this._altAzGraph = altAzGraph;
         // The chart starts empty with only the sun times. An object's points are added when a row
         // is entered.
-        this._drawAltAzGraph.Init12to12AltAzChart(this.sun.HorizonSunRise.eventTimeDbl, this.sun.HorizonSunSet.eventTimeDbl, false, false, false);
+        this._drawAltAzGraph.Init12to12AltAzChart(this.sun.RiseDblHorizon, this.sun.SetDblHorizon, false, false, false);
         this.GrdCaldwell2.Select();
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1151,7 +1150,7 @@ namespace astro
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -1163,7 +1162,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1176,7 +1175,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1204,7 +1203,7 @@ namespace astro
         }
         // The sun times come from the last ShowSunRiseSet call, so they match the date shown in
         // the picker.
-        this._drawAltAzGraph.DrawAltAzChart(this.sun.HorizonSunRise.eventTimeDbl, this.sun.HorizonSunSet.eventTimeDbl, false, false, false, false);
+        this._drawAltAzGraph.DrawAltAzChart(this.sun.RiseDblHorizon, this.sun.SetDblHorizon, false, false, false, false);
         if (!string.IsNullOrEmpty(this.GrdCaldwell2.Rows[e.RowIndex].Cells["ConstCode"].Value.ToString()))
         {
           // Converting through Int32 turns the cell into a plain number string before the image
@@ -1232,12 +1231,12 @@ namespace astro
         this.sun.SunRiseSet(pDate, num, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
         // Invariant "00" formatting pads each part to two digits. For example, 6 and 5 give
         // "06:05".
-        this.f_sun_rise.Text = string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.HorizonSunRise.eventTimeHrs) + ":" + string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.HorizonSunRise.eventTimeMins);
-        this.f_sun_set.Text = string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.HorizonSunSet.eventTimeHrs) + ":" + string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.HorizonSunSet.eventTimeMins);
+        this.f_sun_rise.Text = string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseHrsHorizon) + ":" + string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseMinsHorizon);
+        this.f_sun_set.Text = string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetHrsHorizon) + ":" + string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetMinsHorizon);
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1251,7 +1250,7 @@ namespace astro
         }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
         }
     }
 
@@ -1281,7 +1280,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1293,7 +1292,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1321,11 +1320,11 @@ namespace astro
         currentDSOobject.decDouble = Convert.ToDouble(row.Cells["dec"].Value);
         currentDSOobject.fullDescription = Convert.ToString(row.Cells["notes"].Value);
         this.xmlh.AddCurrentObjectToObsListXMLFile();
-        int num = (int) ValrilinMsg.MsgOK("C" + currentDSOobject.nbr + " added to the observation list");
+        int num = (int) AwbMsg.MsgOK("C" + currentDSOobject.nbr + " added to the observation list");
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
 
@@ -1405,7 +1404,7 @@ namespace astro
       }
       catch (Exception ex)
       {
-        ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+        AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
       }
     }
   }

@@ -8,7 +8,6 @@ using System.Threading.Tasks;
 using System.Runtime.ExceptionServices;
 using ObneFen;
 using DalnoLor;
-using VALRILINSunLib;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Reflection;
@@ -91,7 +90,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -111,7 +110,7 @@ namespace astro
                     {
                         // When both regions are off, the declination range keeps the value from
                         // the previous draw and drawMilkyWay draws nothing.
-                        ValrilinMsg.MsgOK("The options to show inner and outer Milky Way regions are both switched off. See the Setup->Preferences screen, colours and fonts tab.");
+                        AwbMsg.MsgOK("The options to show inner and outer Milky Way regions are both switched off. See the Setup->Preferences screen, colours and fonts tab.");
                     }
                     else
                     {
@@ -233,7 +232,7 @@ namespace astro
             {
                 // Restores the cursor so a failed draw does not leave the wait cursor showing.
                 Cursor.Current = Cursors.Default;
-                ValrilinMsg.MsgOK(ex.Message + "\r\nIn Sub: " + MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgOK(ex.Message + "\r\nIn Sub: " + MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -253,7 +252,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -323,7 +322,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -365,7 +364,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -409,7 +408,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -529,7 +528,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -568,7 +567,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -604,7 +603,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -634,7 +633,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -668,7 +667,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -702,7 +701,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -743,7 +742,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -758,7 +757,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -772,7 +771,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -801,7 +800,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -825,7 +824,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
     }

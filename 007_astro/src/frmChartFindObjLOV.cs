@@ -112,7 +112,7 @@ namespace astro
 
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -336,7 +336,7 @@ namespace astro
                         // An unknown type still reaches the column loop below, which leaves eight
                         // hidden columns bound to an empty list.
                         default:
-                            ValrilinMsg.MsgOK("Invalid type passed to FrmChartFindObjLOV", "");
+                            AwbMsg.MsgOK("Invalid type passed to FrmChartFindObjLOV", "");
                             break;
                     }
                 }
@@ -399,7 +399,7 @@ namespace astro
 
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
 
         }
@@ -442,7 +442,7 @@ namespace astro
                 {
                     _ra = 0d;
                     _dec = 0d;
-                    ValrilinMsg.MsgOK("Error", "Invalid object type");
+                    AwbMsg.MsgOK("Error", "Invalid object type");
                 }
                 // No DialogResult is set before closing. After OK the properties hold the selected
                 // row; after Cancel they are empty and zero.
@@ -450,7 +450,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -465,7 +465,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -483,7 +483,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 

@@ -7,7 +7,6 @@ using System.Windows.Forms;
 using astro.BAL;
 using EvroRio;
 using ObneFen;
-using VALRILINSunLib;
 using ValroMex;
 
 namespace astro
@@ -418,7 +417,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal($"{ex.Message}", System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal($"{ex.Message}", System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -438,40 +437,40 @@ namespace astro
                 // and 179°59'59" passes.
                 if (nudLongDeg1.Value == 180 | nudLongDeg1.Value == -180 && nudLongMins1.Value > 0 | nudLongSecs1.Value > 0)
                 {
-                    ValrilinMsg.MsgOK("Longitude for location 1 must be between 180.0 and -180.0", "");
+                    AwbMsg.MsgOK("Longitude for location 1 must be between 180.0 and -180.0", "");
                     OK = false;
                 }
                 if (nudLongDeg2.Value == 180 | nudLongDeg2.Value == -180 && nudLongMins2.Value > 0 | nudLongSecs2.Value > 0)
                 {
-                    ValrilinMsg.MsgOK("Longitude for location 2 must be between 180.0 and -180.0", "");
+                    AwbMsg.MsgOK("Longitude for location 2 must be between 180.0 and -180.0", "");
                     OK = false;
                 }
                 if (nudLongDeg3.Value == 180 | nudLongDeg3.Value == -180 && nudLongMins3.Value > 0 | nudLongSecs3.Value > 0)
                 {
-                    ValrilinMsg.MsgOK("Longitude for location 3 must be between 180.0 and -180.0", "");
+                    AwbMsg.MsgOK("Longitude for location 3 must be between 180.0 and -180.0", "");
                     OK = false;
                 }
                 // Same grouping for latitude: -90°0'0" passes and -90°30'0" fails.
                 if (nudLatDegs1.Value == 90 | nudLatDegs1.Value == -90 && nudLatMins1.Value > 0 | nudLatSecs1.Value > 0)
                 {
-                    ValrilinMsg.MsgOK("Latitude for location 1 must be between 90.0 and -90.0", "");
+                    AwbMsg.MsgOK("Latitude for location 1 must be between 90.0 and -90.0", "");
                     OK = false;
                 }
                 if (nudLatDegs2.Value == 90 | nudLatDegs2.Value == -90 && nudLatMins2.Value > 0 | nudLatSecs2.Value > 0)
                 {
-                    ValrilinMsg.MsgOK("Latitude for location 2 must be between 90.0 and -90.0", "");
+                    AwbMsg.MsgOK("Latitude for location 2 must be between 90.0 and -90.0", "");
                     OK = false;
                 }
                 if (nudLatDegs3.Value == 90 | nudLatDegs3.Value == -90 && nudLatMins3.Value > 0 | nudLatSecs3.Value > 0)
                 {
-                    ValrilinMsg.MsgOK("Latitude for location 3 must be between 90.0 and -90.0", "");
+                    AwbMsg.MsgOK("Latitude for location 3 must be between 90.0 and -90.0", "");
                     OK = false;
                 }
                 return OK;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal($"{ex.Message}", System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal($"{ex.Message}", System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
             // Reached only after an exception, so a check that cannot finish never lets the save
             // go ahead.
@@ -525,7 +524,7 @@ namespace astro
             catch (Exception ex)
             {
                 // After any failure in saving or reloading, the dialog stays open.
-                ValrilinMsg.MsgFatal($"{ex.Message}", System.Reflection.MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal($"{ex.Message}", System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
     }

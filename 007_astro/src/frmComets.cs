@@ -2,7 +2,6 @@ using System;
 using ObneFen;
 using RenroNex;
 using EvroRio;
-using VALRILINSunLib;
 using Microsoft.VisualBasic;
 using astro.My;
 
@@ -59,14 +58,14 @@ namespace astro
                 }
                 else
                 {
-                    EvroRio.ValrilinMsg.MsgOK("The comet data file at location " + dal.cometFilename + " does not match expected IAU MPC format.","");
+                    EvroRio.AwbMsg.MsgOK("The comet data file at location " + dal.cometFilename + " does not match expected IAU MPC format.","");
                 }
 
             }
 
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
 
         }
@@ -81,7 +80,7 @@ namespace astro
             }
         catch (Exception ex)
         {
-            ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+            AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
         }
     }
 
@@ -200,7 +199,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -215,12 +214,12 @@ namespace astro
                 // Reloading the grid discards unsaved checkbox toggles, so saving is disabled
                 // until the user toggles again.
                 btnSaveChanges.Enabled = false;
-                if (ValrilinMsg.MsgYesNo("This will attempt to download the text file " + txtCometDataURL.Text + "\r\n\r\n" +
+                if (AwbMsg.MsgYesNo("This will attempt to download the text file " + txtCometDataURL.Text + "\r\n\r\n" +
                     "Ensure you have an internet connection and your firewall allows such a download.\r\n\r\n" +
                     "The IAU MPC servers may block this request if you perform it too frequently (see IAU MPC T&C's).\r\n\r\n" +
                     "Do you wish to proceed?","") != System.Windows.Forms.DialogResult.Yes)
                 {
-                     ValrilinMsg.MsgOK("Download cancelled","");
+                     AwbMsg.MsgOK("Download cancelled","");
                     return;
                 }
 
@@ -253,7 +252,7 @@ namespace astro
                         }
                         else
                         {
-                            EvroRio.ValrilinMsg.MsgOK("The new downloaded comet data file does not match expected IAU MPC format. Any previous file will be retained.","");
+                            EvroRio.AwbMsg.MsgOK("The new downloaded comet data file does not match expected IAU MPC format. Any previous file will be retained.","");
                         }
                     }
 
@@ -264,22 +263,22 @@ namespace astro
                     }
                     else
                     {
-                        EvroRio.ValrilinMsg.MsgOK("The comet data file at location " + dal.cometFilename + " does not match expected IAU MPC format.","");
+                        EvroRio.AwbMsg.MsgOK("The comet data file at location " + dal.cometFilename + " does not match expected IAU MPC format.","");
                     }
-                    EvroRio.ValrilinMsg.MsgOK("Download complete","");
+                    EvroRio.AwbMsg.MsgOK("Download complete","");
                 }
                 catch (Exception err)
                 {
                     // Download and file errors are shown as an ordinary message, not through
                     // MsgFatal.
-                    EvroRio.ValrilinMsg.MsgOK("Download failed with error: " + err.Message,"");
+                    EvroRio.AwbMsg.MsgOK("Download failed with error: " + err.Message,"");
                     btnSaveChanges.Enabled = false;
                 }
 
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
                 btnSaveChanges.Enabled = false;
             }
         }
@@ -300,7 +299,7 @@ namespace astro
                 }
                 else
                 {
-                    EvroRio.ValrilinMsg.MsgOK("The comet data file at location " + dal.cometFilename + " does not match expected IAU MPC format.","");
+                    EvroRio.AwbMsg.MsgOK("The comet data file at location " + dal.cometFilename + " does not match expected IAU MPC format.","");
                 }
                 // The grid has just been reloaded from the file, so there are no unsaved toggles
                 // left to save.
@@ -309,7 +308,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
 
         }
@@ -326,7 +325,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
 
 
@@ -341,7 +340,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -434,14 +433,14 @@ namespace astro
                     sun.SunRiseSet(dtpDateLocal.Value, nIDST, globalSettings.UserTZ.Hours,  globalSettings.UserLongitude,  globalSettings.UserLatitude);
                     // Sunrise and sunset are turned into decimal hours for the chart; 06:30, for
                     // example, gives 6.5.
-                    double dblSunRise = calc.HmsToDecimal(sun.HorizonSunRise.eventTimeHrs,sun.HorizonSunRise.eventTimeMins, 0);
-                    double dblSunSet = calc.HmsToDecimal(sun.HorizonSunSet.eventTimeHrs,sun.HorizonSunSet.eventTimeMins, 0);
-                    txtSunRise.Text = sun.HorizonSunRise.eventTimeStr;
-                    txtSunSet.Text = sun.HorizonSunSet.eventTimeStr;
+                    double dblSunRise = calc.HmsToDecimal(sun.RiseHrsHorizon,sun.RiseMinsHorizon, 0);
+                    double dblSunSet = calc.HmsToDecimal(sun.SetHrsHorizon,sun.SetMinsHorizon, 0);
+                    txtSunRise.Text = sun.RiseStrHorizon;
+                    txtSunSet.Text = sun.SetStrHorizon;
 
                     // The chart must be initialised with sunrise and sunset before points are
                     // assigned and drawn.
-                    gCometAltAzGraph.Init12to12AltAzChart(calc.HmsToDecimal(sun.HorizonSunRise.eventTimeHrs,sun.HorizonSunRise.eventTimeMins, 0),calc.HmsToDecimal(sun.HorizonSunSet.eventTimeHrs,sun.HorizonSunSet.eventTimeMins, 0),includeDawnDates: false, includeHalfHrs: true, showAllDay: false);
+                    gCometAltAzGraph.Init12to12AltAzChart(calc.HmsToDecimal(sun.RiseHrsHorizon,sun.RiseMinsHorizon, 0),calc.HmsToDecimal(sun.SetHrsHorizon,sun.SetMinsHorizon, 0),includeDawnDates: false, includeHalfHrs: true, showAllDay: false);
                     // This replaces the 24x3 array created with the field, so that array's shape
                     // does not constrain this result.
                     _altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, RAFORUTC, DecFORUTC, globalSettings.UserTZ.Hours,nIDST,globalSettings.UserLatitude,globalSettings.UserLongitude);
@@ -455,7 +454,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -471,7 +470,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
 
         }
@@ -503,7 +502,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -515,11 +514,11 @@ namespace astro
                 // shows the file's state. Any unsaved toggles are lost.
                 cometFileOps.setDisplayOnChartColumnInFile(dal.cometFilename,true);
                 DisplayCometDataInGrid(dal.cometFilename, txtCometSearch.Text);
-                EvroRio.ValrilinMsg.MsgOK("All records updated", "");
+                EvroRio.AwbMsg.MsgOK("All records updated", "");
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -529,11 +528,11 @@ namespace astro
             {
                 cometFileOps.setDisplayOnChartColumnInFile(dal.cometFilename, false);
                 DisplayCometDataInGrid(dal.cometFilename, txtCometSearch.Text);
-                EvroRio.ValrilinMsg.MsgOK("All records updated", "");
+                EvroRio.AwbMsg.MsgOK("All records updated", "");
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -563,11 +562,11 @@ namespace astro
                 currentDSOobject.decDouble = Convert.ToDouble(txtDecDbl.Text);
                 currentDSOobject.fullDescription = Convert.ToString(currentRow.Cells["DesignationAndName"].Value);
                 xmlh.AddCurrentObjectToObsListXMLFile();
-                EvroRio.ValrilinMsg.MsgOK(currentDSOobject.nbr + " added to the observation list","");
+                EvroRio.AwbMsg.MsgOK(currentDSOobject.nbr + " added to the observation list","");
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
 
         }

@@ -30,7 +30,7 @@ public partial class frmConstObjectsList : Form {
 		try {
 			My.MyProject.Forms.frmMDI.RestablishMDILogo();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -38,7 +38,7 @@ public partial class frmConstObjectsList : Form {
 		try {
 			KeyExit();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -46,7 +46,7 @@ public partial class frmConstObjectsList : Form {
 		try {
 			Close();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -59,7 +59,7 @@ public partial class frmConstObjectsList : Form {
 				e.Handled = false;
 			}
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -97,7 +97,7 @@ public partial class frmConstObjectsList : Form {
 			FieldValidation.UtlChangeCursor(1);
 			dgvObjects.Focus();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 
 	}
@@ -106,7 +106,7 @@ public partial class frmConstObjectsList : Form {
 		try {
 			PopulateConstObjectsGrid();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -156,7 +156,7 @@ public partial class frmConstObjectsList : Form {
 			gConstList = [];
 			populateConstList();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 }

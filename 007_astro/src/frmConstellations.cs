@@ -27,7 +27,7 @@ public partial class frmConstellations : Form {
 		try {
 			My.MyProject.Forms.frmMDI.RestablishMDILogo();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -36,7 +36,7 @@ public partial class frmConstellations : Form {
 			My.MyProject.Forms.frmMDI.utlCenterForm(this, true);
 			PopulateGrid();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 
 		}
 	}
@@ -74,7 +74,7 @@ public partial class frmConstellations : Form {
 			grdDataGrid2.DataSource = dt;
 			grdDataGrid2.Focus();
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 
 	}
@@ -131,7 +131,7 @@ public partial class frmConstellations : Form {
 
 
 		} catch (Exception ex) {
-			ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 }

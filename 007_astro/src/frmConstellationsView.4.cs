@@ -14,9 +14,6 @@ using System.Windows.Forms;
 using System.Xml.Linq;
 using System.Xml.Serialization;
 using static RalroMex.ChartObjectsDataSets;
-using static RalroMex.myGraphics;
-using static EvroRio.ValrilinGlobalVariables;
-using static EvroRio.Constants;
 using Analysis = Microsoft.VisualBasic.Devices.Analysis;
 using Application = System.Windows.Forms.Application;
 using Color = System.Drawing.Color;
@@ -82,7 +79,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -136,7 +133,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -165,7 +162,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -179,7 +176,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -192,7 +189,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -205,7 +202,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -221,7 +218,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -246,7 +243,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -275,7 +272,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
                 // Returns null on failure, so prtFormImage can be null when the print page handler
                 // later draws it.
                 return null;
@@ -304,7 +301,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -326,7 +323,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -363,18 +360,18 @@ namespace astro
                     {
                         // Failures from the connection dialog are taken to be missing ASCOM
                         // components.
-                        ValrilinMsg.MsgFatal(@"An error has been encountered attempting to access ASCOM components. Have you installed the ASCOM platform?" + "\r\n\r\n" + ex.Message, MethodInfo.GetCurrentMethod().Name);
+                        AwbMsg.MsgFatal(@"An error has been encountered attempting to access ASCOM components. Have you installed the ASCOM platform?" + "\r\n\r\n" + ex.Message, MethodInfo.GetCurrentMethod().Name);
                     }
                 }
                 catch (Exception ex)
                 {
-                    ValrilinMsg.MsgOK("Scope is not connected");
+                    AwbMsg.MsgOK("Scope is not connected");
                     return;
                 }
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -387,7 +384,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -400,7 +397,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -414,7 +411,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -427,7 +424,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -487,7 +484,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -529,7 +526,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
         #endregion
@@ -653,7 +650,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -679,7 +676,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -829,7 +826,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
         }
     }

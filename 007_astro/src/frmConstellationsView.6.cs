@@ -8,12 +8,6 @@ using System.Windows.Forms;
 using RalroMex;
 using EvroRio;
 using static RalroMex.ChartObjectsDataSets;
-using static RalroMex.Helper;
-using static RalroMex.ObservingListDataSets;
-using static ObneFen.GlobalConstants;
-using static EvroRio.usefulCode;
-using static astro.SavedScopeSettings;
-using static astro.globalCode;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
@@ -47,7 +41,7 @@ namespace astro
                 // Returning here leaves the slewed-to object and its label untouched.
                 if (scopeCtl.isConnected() == false)
                 {
-                    ValrilinMsg.MsgOK("Scope is not connected");
+                    AwbMsg.MsgOK("Scope is not connected");
                     return;
                 }
 
@@ -146,7 +140,7 @@ namespace astro
                         // is left looking current.
                         scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.none;
                         lblLastObjectSlewedTo.Text = "Last object slewed to: None";
-                        ValrilinMsg.MsgOK("Slew aborted");
+                        AwbMsg.MsgOK("Slew aborted");
                     }
 
                     // Redraws the current constellation with its stored bounds and virtual bitmap
@@ -155,7 +149,7 @@ namespace astro
                 }
                 else
                 {
-                    ValrilinMsg.MsgOK("No current object selected to slew to, select an object in the chart");
+                    AwbMsg.MsgOK("No current object selected to slew to, select an object in the chart");
                 }
             }
             catch (Exception e_)
@@ -163,7 +157,7 @@ namespace astro
                 // Any exception also clears the slewed-to object, for the same reason as a failed
                 // slew.
                 scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.none;
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -175,7 +169,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -191,7 +185,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -210,7 +204,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -244,7 +238,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -267,7 +261,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -302,7 +296,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -323,7 +317,7 @@ namespace astro
             {
                 // An exception from the selection or the slew clears the slewed-to object.
                 scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.none;
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -337,7 +331,7 @@ namespace astro
             }
             catch (Exception e_)
             {
-                ValrilinMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
     }

@@ -1,11 +1,6 @@
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using System.Data;
-using astro.Constellations;
-using astro.Common;
-using astro.Scripting;
-using astro.PlanetariumCls;
-using astro.DataSources;
 
 namespace astro;
 

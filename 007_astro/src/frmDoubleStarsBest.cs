@@ -89,7 +89,7 @@ namespace astro
             {
                 // DataSource was cleared before the fetch, so a failure leaves the grid unbound
                 // and reports the error.
-                ValrilinMsg.MsgFatal(e.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(e.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
         private void frmDoubleStarsBest_FormClosed(object sender, FormClosedEventArgs e)
@@ -100,7 +100,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
         #endregion

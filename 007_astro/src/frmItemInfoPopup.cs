@@ -181,7 +181,7 @@ namespace astro
             {
                 // Any failure lands here, and boxes filled before it keep their new text beside
                 // the old text of the rest.
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 

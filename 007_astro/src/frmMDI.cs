@@ -15,8 +15,6 @@ using astro.My;
 using RalroMex;
 using EvroRio;
 using Microsoft.VisualBasic;
-using static astro.utlFile;
-using static EvroRio.Database;
 
 namespace astro
 {
@@ -954,8 +952,8 @@ namespace astro
                 Y = pDate.Year;
                 obSun.SunRiseSet(pDate, DS, TZ, Lon, Lat);
                 // "00" pads to two digits, so 7:05 shows as "07:05" in any culture.
-                strRiseSet = obSun.HorizonSunRise.eventTimeHrs.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + obSun.HorizonSunRise.eventTimeMins.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
-                strRiseSet = strRiseSet + " / " + obSun.HorizonSunSet.eventTimeHrs.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + obSun.HorizonSunSet.eventTimeMins.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
+                strRiseSet = obSun.RiseHrsHorizon.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + obSun.RiseMinsHorizon.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
+                strRiseSet = strRiseSet + " / " + obSun.SetHrsHorizon.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + obSun.SetMinsHorizon.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
                 StatusStripSunRiseSet.Text = "Sun Rise/Set: " + strRiseSet;
                 ValroMex.Moon.MoonData ret;
                 ret = obMoon.CalcMoonData(D, M, Y, TZ, DS, Lat, Lon, 0);

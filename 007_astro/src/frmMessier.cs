@@ -4,7 +4,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.Reflection;
 using EvroRio;
-using VALRILINSunLib;
 using ObneFen;
 
 namespace astro
@@ -834,7 +833,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 
 		}
@@ -848,7 +847,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 
 		}
@@ -871,7 +870,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 
 		}
@@ -896,7 +895,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 
 			}
 		}
@@ -920,7 +919,7 @@ namespace astro
 					string buf = "";
 					if (!validateCodes.validateConstCode(f_find_const.Text, ref buf))
 					{
-						ValrilinMsg.MsgOK("Invalid Constellation Code", "");
+						AwbMsg.MsgOK("Invalid Constellation Code", "");
 						return ;
 					}
 				}
@@ -928,7 +927,7 @@ namespace astro
 				{
 					if (!(validateCodes.validateDSOType(f_find_type.Text, validateCodes.DSOtype.messier)))
 					{
-						ValrilinMsg.MsgOK("Invalid deep sky object type", "");
+						AwbMsg.MsgOK("Invalid deep sky object type", "");
 						return ;
 					}
 				}
@@ -939,7 +938,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -957,7 +956,7 @@ namespace astro
 					string buf = "";
 					if (!validateCodes.validateConstCode(f_find_const.Text, ref buf))
 					{
-						ValrilinMsg.MsgOK("Invalid Constellation Code", "");
+						AwbMsg.MsgOK("Invalid Constellation Code", "");
 						// Cancel keeps focus in the field until the code is valid or the field is
 						// emptied.
 						e.Cancel = true;
@@ -966,7 +965,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void f_find_nbr_Enter(object sender, EventArgs e)
@@ -995,7 +994,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void f_find_type_Validating(object sender, System.ComponentModel.CancelEventArgs e)
@@ -1006,14 +1005,14 @@ namespace astro
 				{
 					if (!(validateCodes.validateDSOType(f_find_type.Text, validateCodes.DSOtype.messier)))
 					{
-						ValrilinMsg.MsgOK("Invalid deep sky object type", "");
+						AwbMsg.MsgOK("Invalid deep sky object type", "");
 						e.Cancel = true;
 					}
 				}
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1025,7 +1024,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 
 			}
 
@@ -1047,7 +1046,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void f_find_nbr_KeyPress(object sender, KeyPressEventArgs e)
@@ -1068,7 +1067,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void f_find_nbr_Validating(object sender, System.ComponentModel.CancelEventArgs e)
@@ -1086,7 +1085,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void frmMessier_Activated(object sender, System.EventArgs e)
@@ -1098,7 +1097,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1121,13 +1120,13 @@ namespace astro
 				// AltAzGraph takes the PictureBox by ref, so whatever it leaves in graphBox is
 				// stored back.
 				altAzGraph = graphBox;
-				_drawAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, false, false);
+				_drawAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false);
 
 				GrdMessier2.Select();
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 
 		}
@@ -1141,7 +1140,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void PopulateGrid(string pFindNbr = "", string pFindConstCode = "", string pFindTypeCode = "", string pSortByCol = "nbr", string pSortDirection = "ASC")
@@ -1209,7 +1208,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		public void KeyExit()
@@ -1221,7 +1220,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		private void DisplayNotes(int pRowIndex)
@@ -1233,7 +1232,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1266,7 +1265,7 @@ namespace astro
 				}
 				// Redrawn for every row. On a row with no constellation code the previous points
 				// and title are kept and only the sun times can change.
-				_drawAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, false, false, false);
+				_drawAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false, false);
 				if (!string.IsNullOrEmpty(GrdMessier2.Rows[e.RowIndex].Cells["ConstCode"].Value.ToString()))
 				{
 					string nbr = GrdMessier2.Rows[e.RowIndex].Cells["nbr"].Value.ToString();
@@ -1295,12 +1294,12 @@ namespace astro
 				sun.SunRiseSet(pDate, isDST, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
 				// "{0:00}" pads each part to two digits under the invariant culture, so 6 h 5 min
 				// shows as "06:05".
-				f_sun_rise.Text = String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.HorizonSunRise.eventTimeHrs) + ":" + String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.HorizonSunRise.eventTimeMins);
-				f_sun_set.Text = String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.HorizonSunSet.eventTimeHrs) + ":" + String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.HorizonSunSet.eventTimeMins);
+				f_sun_rise.Text = String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.RiseHrsHorizon) + ":" + String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.RiseMinsHorizon);
+				f_sun_set.Text = String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.SetHrsHorizon) + ":" + String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.SetMinsHorizon);
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1319,7 +1318,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1332,7 +1331,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1347,7 +1346,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1374,11 +1373,11 @@ namespace astro
 				currentDSOobject.decDouble = Convert.ToDouble(currRow.Cells["dec"].Value);
 				currentDSOobject.fullDescription = Convert.ToString(currRow.Cells["notes"].Value);
 				xmlh.AddCurrentObjectToObsListXMLFile();
-				ValrilinMsg.MsgOK("M" + currentDSOobject.nbr + " added to the observation list", "");
+				AwbMsg.MsgOK("M" + currentDSOobject.nbr + " added to the observation list", "");
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -1475,7 +1474,7 @@ namespace astro
 			}
 			catch (Exception ex)
 			{
-				ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 

@@ -57,7 +57,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -107,7 +107,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -115,13 +115,13 @@ public class frmMeteorShowers : Form
 	{
 		try
 		{
-			EvroRio.ValrilinMsg.MsgOK("Data Error, please change value or cancel editing via the Escape Key. " + Environment.NewLine + Environment.NewLine + "Error Text: " + e.Exception.Message, "");
+			EvroRio.AwbMsg.MsgOK("Data Error, please change value or cancel editing via the Escape Key. " + Environment.NewLine + Environment.NewLine + "Error Text: " + e.Exception.Message, "");
 			// this suppresses the default error alert message box display so as to allow correction
 			e.ThrowException = false;
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -133,7 +133,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -143,7 +143,7 @@ public class frmMeteorShowers : Form
 		{
 			if (DataSetMeteorShowers.Tables.Count == 0 | dgvMeteorShowers.Rows.Count == 0)
 			{
-				EvroRio.ValrilinMsg.MsgOK("There are no meteor shower records to delete", "");
+				EvroRio.AwbMsg.MsgOK("There are no meteor shower records to delete", "");
 			}
 			else
 			{
@@ -154,7 +154,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -166,7 +166,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgOK(ex.Message, "");
+			EvroRio.AwbMsg.MsgOK(ex.Message, "");
 		}
 	}
 
@@ -176,7 +176,7 @@ public class frmMeteorShowers : Form
 		{
 			if (DataSetMeteorShowers.Tables.Count == 0)
 			{
-				EvroRio.ValrilinMsg.MsgOK("There are no meteor shower records", "");
+				EvroRio.AwbMsg.MsgOK("There are no meteor shower records", "");
 			}
 			else
 			{
@@ -186,7 +186,7 @@ public class frmMeteorShowers : Form
 				if (doesGridHaveErrors())
 				{
 					// stops save to xml error
-					EvroRio.ValrilinMsg.MsgOK("Correct errors before attempting a save", "");
+					EvroRio.AwbMsg.MsgOK("Correct errors before attempting a save", "");
 				}
 				else
 				{
@@ -198,14 +198,14 @@ public class frmMeteorShowers : Form
 					// records.
 					this.dal.getAllMeteorShowerRadiantsAsChartData(true);
 					// refresh chart data
-					EvroRio.ValrilinMsg.MsgOK("All changes saved", "");
+					EvroRio.AwbMsg.MsgOK("All changes saved", "");
 					DGVAnyChanges = false;
 				}
 			}
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgOK(ex.Message, "");
+			EvroRio.AwbMsg.MsgOK(ex.Message, "");
 		}
 	}
 
@@ -243,7 +243,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -274,7 +274,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -285,7 +285,7 @@ public class frmMeteorShowers : Form
 			if (DGVAnyChanges)
 			{
 				// The close goes ahead whatever the answer. Answering No discards the grid edits.
-				if (EvroRio.ValrilinMsg.MsgYesNo("Save changes?", "") == DialogResult.Yes)
+				if (EvroRio.AwbMsg.MsgYesNo("Save changes?", "") == DialogResult.Yes)
 				{
 					saveAllChanges();
 				}
@@ -296,7 +296,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -320,7 +320,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -404,7 +404,7 @@ public class frmMeteorShowers : Form
 		{
 			if (DataSetMeteorShowers.Tables.Count == 0)
 			{
-				EvroRio.ValrilinMsg.MsgOK("There are no observation records to edit", "");
+				EvroRio.AwbMsg.MsgOK("There are no observation records to edit", "");
 			}
 			else
 			{
@@ -454,7 +454,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -466,7 +466,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -484,7 +484,7 @@ public class frmMeteorShowers : Form
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 
@@ -500,16 +500,16 @@ public class frmMeteorShowers : Form
 				dal.getAllMeteorShowerRadiantsAsChartData(true);
 
 				displayAllMeteorShowList();
-				EvroRio.ValrilinMsg.MsgOK("Successfully loaded data from export file", "");
+				EvroRio.AwbMsg.MsgOK("Successfully loaded data from export file", "");
 			}
 			else
 			{
-				EvroRio.ValrilinMsg.MsgOK("Data not loaded due to data format errors in the file", "");
+				EvroRio.AwbMsg.MsgOK("Data not loaded due to data format errors in the file", "");
 			}
 		}
 		catch (Exception ex)
 		{
-			EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
 		}
 	}
 

@@ -22,7 +22,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -34,7 +34,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -46,7 +46,7 @@ namespace astro
                 {
                     // saveAllChanges reports its own failures and returns, so the form still
                     // closes when the save did not happen.
-                    if (ValrilinMsg.MsgYesNo("Save changes?", "") == DialogResult.Yes)
+                    if (AwbMsg.MsgYesNo("Save changes?", "") == DialogResult.Yes)
                         saveAllChanges();
                 }
 
@@ -57,7 +57,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -139,7 +139,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -167,7 +167,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -195,7 +195,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -205,7 +205,7 @@ namespace astro
             {
                 if (DataSetNGCBest.Tables.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no best NGC records to edit", "");
+                    AwbMsg.MsgOK("There are no best NGC records to edit", "");
                     return;
                 }
 
@@ -260,7 +260,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -272,7 +272,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -285,7 +285,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -298,7 +298,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgOK(ex.Message, "");
+                AwbMsg.MsgOK(ex.Message, "");
             }
         }
 
@@ -308,7 +308,7 @@ namespace astro
             {
                 if (DataSetNGCBest.Tables.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no NGC best records", "");
+                    AwbMsg.MsgOK("There are no NGC best records", "");
                     return;
                 }
 
@@ -317,7 +317,7 @@ namespace astro
                 Validate();
                 if (doesGridHaveErrors())
                 {
-                    ValrilinMsg.MsgOK("Correct errors before attempting a save", "");
+                    AwbMsg.MsgOK("Correct errors before attempting a save", "");
                     return;
                 }
 
@@ -326,14 +326,14 @@ namespace astro
                 // return without throwing.
                 dal.writeNGCFinestDStoXML(ref DataSetNGCBest);
                 dal.getAllNGCFinestAsChartData(true);  // sets StaticData.XMLNGCBest;
-                ValrilinMsg.MsgOK("All changes saved", "");
+                AwbMsg.MsgOK("All changes saved", "");
                 DGVAnyChanges = false;
             }
             catch (Exception ex)
             {
                 // Errors are shown rather than rethrown, so callers such as FormClosing cannot
                 // tell that the save failed.
-                ValrilinMsg.MsgOK(ex.Message, "");
+                AwbMsg.MsgOK(ex.Message, "");
             }
         }
 
@@ -386,7 +386,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -396,7 +396,7 @@ namespace astro
             {
                 if (DataSetNGCBest.Tables.Count == 0 || dgvNGCBest.Rows.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no NGC best records to delete", "");
+                    AwbMsg.MsgOK("There are no NGC best records to delete", "");
                     return;
                 }
 
@@ -406,7 +406,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -421,14 +421,14 @@ namespace astro
                     // save data and update underlying static data to use.
                     dal.getAllNGCFinestAsChartData(true);
                     displayAllNGCBestList();
-                    ValrilinMsg.MsgOK("Successfully loaded data from export file", "");
+                    AwbMsg.MsgOK("Successfully loaded data from export file", "");
                 }
                 else
-                    ValrilinMsg.MsgOK("Data not loaded due to data format errors in the file", "Error");
+                    AwbMsg.MsgOK("Data not loaded due to data format errors in the file", "Error");
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 

@@ -7,7 +7,6 @@ using System.Reflection;
 using System.Windows.Forms;
 using ObneFen;
 using EvroRio;
-using VALRILINSunLib;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
@@ -54,12 +53,12 @@ namespace astro
                 _drawAltAzGraph = new AltAzGraph(ref altAzGraph, "Messier Altitude / Azimuth", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground, globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines, globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd, globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
                 // This uses today's horizon sunrise and sunset from the call above, so SunRiseSet
                 // has to run first. RowEnter reuses the same two times when it redraws.
-                _drawAltAzGraph.Init12to12AltAzChart((double)sun.HorizonSunRise.eventTimeDbl, (double)sun.HorizonSunSet.eventTimeDbl, false, false, false);
+                _drawAltAzGraph.Init12to12AltAzChart((double)sun.RiseDblHorizon, (double)sun.SetDblHorizon, false, false, false);
                 displayAllObservationList();
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -122,7 +121,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -211,7 +210,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -223,12 +222,12 @@ namespace astro
         {
             try
             {
-                ValrilinMsg.MsgOK("Data Error, please change value or cancel editing via the Escape Key. \r\n\r\nError Text: " + e.Exception.Message);
+                AwbMsg.MsgOK("Data Error, please change value or cancel editing via the Escape Key. \r\n\r\nError Text: " + e.Exception.Message);
                 e.ThrowException = false;
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -266,7 +265,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -292,7 +291,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -326,7 +325,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -357,7 +356,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -398,7 +397,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -438,7 +437,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -477,7 +476,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -508,7 +507,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -547,7 +546,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -586,7 +585,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -625,7 +624,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -661,7 +660,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -693,7 +692,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -710,7 +709,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -727,7 +726,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             return false;
         }
@@ -740,7 +739,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -752,7 +751,7 @@ namespace astro
                 // changes only the grid and its data set; the file is updated on Save.
                 if (DataSetMyObjects.Tables.Count == 0 | MyObjectsDataGridView.Rows.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no observation records to delete");
+                    AwbMsg.MsgOK("There are no observation records to delete");
                 }
                 else
                 {
@@ -761,7 +760,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -776,7 +775,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgOK(ex.Message);
+                AwbMsg.MsgOK(ex.Message);
             }
         }
 
@@ -791,14 +790,14 @@ namespace astro
             {
                 if (DataSetMyObjects.Tables.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no observation records");
+                    AwbMsg.MsgOK("There are no observation records");
                 }
                 else
                 {
                     Validate();
                     if (doesGridHaveErrors())
                     {
-                        ValrilinMsg.MsgOK("Correct errors before attempting a save");
+                        AwbMsg.MsgOK("Correct errors before attempting a save");
                     }
                     else
                     {
@@ -810,14 +809,14 @@ namespace astro
                         // The data layer reloads its observation list after writing, as add, edit
                         // and import also do.
                         dal.getAllObservationList(true);
-                        ValrilinMsg.MsgOK("All changes saved");
+                        AwbMsg.MsgOK("All changes saved");
                         DGVAnyChanges = false;
                     }
                 }
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgOK(ex.Message);
+                AwbMsg.MsgOK(ex.Message);
             }
         }
 
@@ -845,7 +844,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -899,7 +898,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -914,7 +913,7 @@ namespace astro
             {
                 if (DGVAnyChanges)
                 {
-                    if (ValrilinMsg.MsgYesNo("Save changes?") == DialogResult.Yes)
+                    if (AwbMsg.MsgYesNo("Save changes?") == DialogResult.Yes)
                         this.saveAllChanges();
                 }
                 // The data set is disposed on every close, whether or not a save was made.
@@ -922,7 +921,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -959,14 +958,14 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
         /// <summary>
         /// Entering a row fills both notes boxes and redraws today's altitude/azimuth curve for
         /// that object. This handler has no try block, so exceptions from it are not routed through
-        /// ValrilinMsg.
+        /// AwbMsg.
         /// </summary>
         private void MyObjectsDataGridView_RowEnter(object sender, DataGridViewCellEventArgs e)
         {
@@ -1005,7 +1004,7 @@ namespace astro
                                                            sunDst, globalSettings.UserLatitude, globalSettings.UserLongitude);
                 _drawAltAzGraph.PlotXYPoints = _altAzarray;
                 _drawAltAzGraph.Title = "Alt & Az for " + MyObjectsDataGridView.Rows[e.RowIndex].Cells["name"].Value.ToString() + " on " + DateTime.Today.ToShortDateString();
-                _drawAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, false, false, false);
+                _drawAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false, false);
             }
         }
 
@@ -1019,7 +1018,7 @@ namespace astro
             {
                 if (DataSetMyObjects.Tables.Count == 0)
                 {
-                    ValrilinMsg.MsgOK("There are no observation records to edit");
+                    AwbMsg.MsgOK("There are no observation records to edit");
                     return;
                 }
                 var f = new frmAddNewMyObject();
@@ -1074,7 +1073,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -1086,7 +1085,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -1112,7 +1111,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -1129,16 +1128,16 @@ namespace astro
                 {
                     dal.getAllObservationList(true);
                     this.displayAllObservationList();
-                    ValrilinMsg.MsgOK("Successfully loaded data from export file", "Data Loaded");
+                    AwbMsg.MsgOK("Successfully loaded data from export file", "Data Loaded");
                 }
                 else
                 {
-                    ValrilinMsg.MsgOK("Data not loaded due to data format errors in the file");
+                    AwbMsg.MsgOK("Data not loaded due to data format errors in the file");
                 }
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
     }

@@ -6,14 +6,9 @@ using System.Reflection;
 using System.Timers;
 using System.Windows.Forms;
 using RalroMex;
-using RalroMex.ChartObjectsDataSets;
-using RalroMex.CorrectionsDataSetTableAdapters;
-using RalroMex.DataSetsTableAdapters;
-using RalroMex.Exceptions;
-using RalroMex.SkyCultures;
+using static RalroMex.ChartObjectsDataSets;
 using ObneFen;
 using EvroRio;
-using AWBSunLib;
 using astro.My;
 
 namespace astro;
@@ -382,7 +377,7 @@ public partial class frmPlanisphere : Form
     {
         try
         {
-            gGraphics.AwbClear(globalSettings.ColourChartBackground);
+            gGraphics.ValrilinClear(globalSettings.ColourChartBackground);
             // The radius is half the shorter side of the virtual bitmap, minus the margin. The
             // branch picks Y when the bitmap is wider than tall. For example, a virtual size of
             // 1200 × 900 with a margin of 50 gives a radius of 400.
@@ -395,7 +390,7 @@ public partial class frmPlanisphere : Form
                 gPlanesphereRadius = Convert.ToInt32(Math.Round(gBitmapVirtualSize.X / 2.0 - gPlanesphereMargin));
             }
 
-            gGraphics.AwbDrawCircle(gPlanesphereCp.X, gPlanesphereCp.Y, gPlanesphereRadius, globalSettings.ColourChartGridAxisLines);
+            gGraphics.ValrilinDrawCircle(gPlanesphereCp.X, gPlanesphereCp.Y, gPlanesphereRadius, globalSettings.ColourChartGridAxisLines);
         }
         catch (Exception ex)
         {
@@ -443,11 +438,11 @@ public partial class frmPlanisphere : Form
                 var p = calcPlanesphereXYfromAltAZ(res.Alt, res.Az);
                 if (res.Alt > 0)
                 {
-                    gGraphics.AwbDrawLine(p.Item1 - 5, p.Item2, p.Item1 + 5, p.Item2, globalSettings.ColourChartGridAltAzLines);
-                    gGraphics.AwbDrawLine(p.Item1, p.Item2 - 5, p.Item1, p.Item2 + 5, globalSettings.ColourChartGridAltAzLines);
+                    gGraphics.ValrilinDrawLine(p.Item1 - 5, p.Item2, p.Item1 + 5, p.Item2, globalSettings.ColourChartGridAltAzLines);
+                    gGraphics.ValrilinDrawLine(p.Item1, p.Item2 - 5, p.Item1, p.Item2 + 5, globalSettings.ColourChartGridAltAzLines);
                     // The label uses AWBCurrentX/Y, which this code does not set here. It relies
                     // on the last drawing call having left the pen at the pole.
-                    gGraphics.AwbPrintText(i.ToString("+00;-00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.AWBCurrentX + 2, gGraphics.AWBCurrentY - 5, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                    gGraphics.ValrilinPrintText(i.ToString("+00;-00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.VALRILINCurrentX + 2, gGraphics.VALRILINCurrentY - 5, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                 }
             }
 
@@ -474,7 +469,7 @@ public partial class frmPlanisphere : Form
                 // nPointsNum - 2.
                 if (nPointsNum > 2)
                 {
-                    gGraphics.AwbDrawCurve(points, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), nPointsNum - 2, 1, 0.5f);
+                    gGraphics.ValrilinDrawCurve(points, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), nPointsNum - 2, 1, 0.5f);
                     nPointsNum = 0;
                 }
             }
@@ -498,7 +493,7 @@ public partial class frmPlanisphere : Form
 
                 if (nPointsNum > 2)
                 {
-                    gGraphics.AwbDrawCurve(points, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), nPointsNum - 2, 1, 0.5f);
+                    gGraphics.ValrilinDrawCurve(points, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), nPointsNum - 2, 1, 0.5f);
                     nPointsNum = 0;
                 }
             }
@@ -524,9 +519,9 @@ public partial class frmPlanisphere : Form
                         continue;
 
                     var p = calcPlanesphereXYfromAltAZ(res.Alt, res.Az);
-                    gGraphics.AWBCurrentX = p.Item1;
-                    gGraphics.AWBCurrentY = p.Item2;
-                    gGraphics.AwbPrintText(i2.ToString("+00;-00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
+                    gGraphics.VALRILINCurrentX = p.Item1;
+                    gGraphics.VALRILINCurrentY = p.Item2;
+                    gGraphics.ValrilinPrintText(i2.ToString("+00;-00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
                 }
             }
 
@@ -554,9 +549,9 @@ public partial class frmPlanisphere : Form
                         continue;
 
                     var p = calcPlanesphereXYfromAltAZ(res.Alt, res.Az);
-                    gGraphics.AWBCurrentX = p.Item1;
-                    gGraphics.AWBCurrentY = p.Item2;
-                    gGraphics.AwbPrintText(j.ToString("00.0", CultureInfo.InvariantCulture) + " hr", gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
+                    gGraphics.VALRILINCurrentX = p.Item1;
+                    gGraphics.VALRILINCurrentY = p.Item2;
+                    gGraphics.ValrilinPrintText(j.ToString("00.0", CultureInfo.InvariantCulture) + " hr", gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), globalSettings.FontChartGridRADecLabels);
                 }
             }
         }
@@ -594,18 +589,18 @@ public partial class frmPlanisphere : Form
                 // diameters reach the rim.
                 p5 = calcPlanesphereXYfromAltAZ(-1.0, 0.0);
                 p6 = calcPlanesphereXYfromAltAZ(-1.0, 180.0);
-                gGraphics.AwbDrawLine(p5.Item1, p5.Item2, p6.Item1, p6.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines));
+                gGraphics.ValrilinDrawLine(p5.Item1, p5.Item2, p6.Item1, p6.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines));
                 p2 = calcPlanesphereXYfromAltAZ(-1.0, 90.0);
                 p3 = calcPlanesphereXYfromAltAZ(-1.0, 270.0);
-                gGraphics.AwbDrawLine(p2.Item1, p2.Item2, p3.Item1, p3.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines));
-                gGraphics.AwbPrintText("90" + globalConsts.gDeg, gPlanesphereCp.X, gPlanesphereCp.Y, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                gGraphics.ValrilinDrawLine(p2.Item1, p2.Item2, p3.Item1, p3.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines));
+                gGraphics.ValrilinPrintText("90" + globalConsts.gDeg, gPlanesphereCp.X, gPlanesphereCp.Y, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                 Az = 0;
                 while (Az <= 270)
                 {
                     for (alt = 10; alt <= 80; alt += 10)
                     {
                         p7 = calcPlanesphereXYfromAltAZ(alt, Az);
-                        gGraphics.AwbPrintText(alt.ToString(CultureInfo.InvariantCulture) + globalConsts.gDeg, p7.Item1, p7.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                        gGraphics.ValrilinPrintText(alt.ToString(CultureInfo.InvariantCulture) + globalConsts.gDeg, p7.Item1, p7.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                     }
 
                     Az += 90;
@@ -630,7 +625,7 @@ public partial class frmPlanisphere : Form
                     pe1 = calcPlanesphereXYfromAltAZ(-1.0, i2);
                 }
 
-                gGraphics.AwbDrawLine(ps.Item1, ps.Item2, pe1.Item1, pe1.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines));
+                gGraphics.ValrilinDrawLine(ps.Item1, ps.Item2, pe1.Item1, pe1.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines));
                 (int,int) pos;
                 if (gZoomAmount > 8.0)
                 {
@@ -641,16 +636,16 @@ public partial class frmPlanisphere : Form
                     pos = calcPlanesphereXYfromAltAZ(-4.0, i2);
                 }
 
-                gGraphics.AWBCurrentX = pos.Item1;
-                gGraphics.AWBCurrentY = pos.Item2;
+                gGraphics.VALRILINCurrentX = pos.Item1;
+                gGraphics.VALRILINCurrentY = pos.Item2;
                 // Labels on the left half are moved 20 px left, so the text grows away from the
                 // circle instead of over it.
-                if (gGraphics.AWBCurrentX < gPlanesphereCp.X)
+                if (gGraphics.VALRILINCurrentX < gPlanesphereCp.X)
                 {
-                    gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - 20;
+                    gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - 20;
                 }
 
-                gGraphics.AwbPrintText(i2.ToString(CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, globalSettings.ColourChartGridAxisLines, globalSettings.FontChartGridAxisLabels);
+                gGraphics.ValrilinPrintText(i2.ToString(CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartGridAxisLines, globalSettings.FontChartGridAxisLabels);
                 i2 += lineInterval;
             }
 
@@ -658,62 +653,62 @@ public partial class frmPlanisphere : Form
             // zoomed.
             defaultAltDegrees = Convert.ToInt32(gZoomAmount > 8.0 ? -4 : -10);
             p = calcPlanesphereXYfromAltAZ(defaultAltDegrees, 0.0);
-            gGraphics.AWBCurrentX = p.Item1;
-            gGraphics.AWBCurrentY = p.Item2;
+            gGraphics.VALRILINCurrentX = p.Item1;
+            gGraphics.VALRILINCurrentY = p.Item2;
             // These fixed pixel nudges keep each word clear of the circle for the rotation
             // quadrants that are handled. Other rotations use the projected point as it is.
             if (gRotationDegrees == 0)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - 30;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - 30;
             }
 
             if (gRotationDegrees > 0 & gRotationDegrees < 180)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - gPlanesphereMargin;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - gPlanesphereMargin;
             }
 
-            gGraphics.AwbPrintText("NORTH", gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
+            gGraphics.ValrilinPrintText("NORTH", gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
             p2 = calcPlanesphereXYfromAltAZ(defaultAltDegrees, 90.0);
-            gGraphics.AWBCurrentX = p2.Item1;
-            gGraphics.AWBCurrentY = p2.Item2;
+            gGraphics.VALRILINCurrentX = p2.Item1;
+            gGraphics.VALRILINCurrentY = p2.Item2;
             if (gRotationDegrees > 90 & gRotationDegrees < 270)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX + 10;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX + 10;
             }
             else
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - 50;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - 50;
             }
 
-            gGraphics.AwbPrintText("EAST", gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
+            gGraphics.ValrilinPrintText("EAST", gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
             p3 = calcPlanesphereXYfromAltAZ(defaultAltDegrees, 180.0);
-            gGraphics.AWBCurrentX = p3.Item1;
-            gGraphics.AWBCurrentY = p3.Item2;
+            gGraphics.VALRILINCurrentX = p3.Item1;
+            gGraphics.VALRILINCurrentY = p3.Item2;
             if (gRotationDegrees == 0)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - 30;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - 30;
             }
 
             if (gRotationDegrees > 180 & gRotationDegrees < 360)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - gPlanesphereMargin;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - gPlanesphereMargin;
             }
 
-            gGraphics.AwbPrintText("SOUTH", gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
+            gGraphics.ValrilinPrintText("SOUTH", gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
             p4 = calcPlanesphereXYfromAltAZ(defaultAltDegrees, 270.0);
-            gGraphics.AWBCurrentX = p4.Item1;
-            gGraphics.AWBCurrentY = p4.Item2;
+            gGraphics.VALRILINCurrentX = p4.Item1;
+            gGraphics.VALRILINCurrentY = p4.Item2;
             if (gRotationDegrees == 0)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX + 10;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX + 10;
             }
 
             if (gRotationDegrees > 90 & gRotationDegrees < 270)
             {
-                gGraphics.AWBCurrentX = gGraphics.AWBCurrentX - 50;
+                gGraphics.VALRILINCurrentX = gGraphics.VALRILINCurrentX - 50;
             }
 
-            gGraphics.AwbPrintText("WEST", gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
+            gGraphics.ValrilinPrintText("WEST", gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAxisLines), gNESWFont);
         }
         catch (Exception ex)
         {
@@ -743,14 +738,14 @@ public partial class frmPlanisphere : Form
                 azStep = 10;
             }
 
-            gGraphics.AwbDrawLine(gPlanesphereCp.X - 5, gPlanesphereCp.Y, gPlanesphereCp.X + 5, gPlanesphereCp.Y, globalSettings.ColourChartGridAltAzLines);
-            gGraphics.AwbDrawLine(gPlanesphereCp.X, gPlanesphereCp.Y - 5, gPlanesphereCp.X, gPlanesphereCp.Y + 5, globalSettings.ColourChartGridAltAzLines);
+            gGraphics.ValrilinDrawLine(gPlanesphereCp.X - 5, gPlanesphereCp.Y, gPlanesphereCp.X + 5, gPlanesphereCp.Y, globalSettings.ColourChartGridAltAzLines);
+            gGraphics.ValrilinDrawLine(gPlanesphereCp.X, gPlanesphereCp.Y - 5, gPlanesphereCp.X, gPlanesphereCp.Y + 5, globalSettings.ColourChartGridAltAzLines);
             // The zenith label uses the current pen position, not gPlanesphereCp.
-            gGraphics.AwbPrintText("90" + globalConsts.gDeg, gGraphics.AWBCurrentX + 2, gGraphics.AWBCurrentY - 5, globalSettings.ColourChartGridAltAzLines, globalSettings.FontChartGridAltAzLabels);
+            gGraphics.ValrilinPrintText("90" + globalConsts.gDeg, gGraphics.VALRILINCurrentX + 2, gGraphics.VALRILINCurrentY - 5, globalSettings.ColourChartGridAltAzLines, globalSettings.FontChartGridAltAzLabels);
             var last = 90 - altStep;
             for (i2 = altStep; altStep >= 0 ? i2 <= last : i2 >= last; i2 += altStep)
             {
-                gGraphics.AwbDrawCircle(gPlanesphereCp.X, gPlanesphereCp.Y, Convert.ToInt32(Math.Round(i2 * gPlanesphereMargin * scaleFactor)), Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
+                gGraphics.ValrilinDrawCircle(gPlanesphereCp.X, gPlanesphereCp.Y, Convert.ToInt32(Math.Round(i2 * gPlanesphereMargin * scaleFactor)), Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
             }
 
             // Spokes stop at 80° altitude (85° when zoomed), so they don't clutter the zenith.
@@ -767,7 +762,7 @@ public partial class frmPlanisphere : Form
                 }
 
                 var p = calcPlanesphereXYfromAltAZ(0.0, i2);
-                gGraphics.AwbDrawLine(ps.Item1, ps.Item2, p.Item1, p.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
+                gGraphics.ValrilinDrawLine(ps.Item1, ps.Item2, p.Item1, p.Item2, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines));
             }
 
             var first = true;
@@ -779,19 +774,19 @@ public partial class frmPlanisphere : Form
                 for (var j = 0; azStep >= 0 ? j <= 355 : j >= 355; j += azStep)
                 {
                     var p = calcPlanesphereXYfromAltAZ(i2, j + azStep / 2.0);
-                    gGraphics.AWBCurrentX = p.Item1;
-                    gGraphics.AWBCurrentY = p.Item2;
+                    gGraphics.VALRILINCurrentX = p.Item1;
+                    gGraphics.VALRILINCurrentY = p.Item2;
                     if (first & i2 < 80)
                     {
-                        gGraphics.AwbPrintText(i2.ToString("00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                        gGraphics.ValrilinPrintText(i2.ToString("00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                     }
 
                     if (first2 & first & i2 < 80)
                     {
                         var p2 = calcPlanesphereXYfromAltAZ(i2 + altStep / 2.0, j);
-                        gGraphics.AWBCurrentX = p2.Item1;
-                        gGraphics.AWBCurrentY = p2.Item2;
-                        gGraphics.AwbPrintText(j.ToString("000", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                        gGraphics.VALRILINCurrentX = p2.Item1;
+                        gGraphics.VALRILINCurrentY = p2.Item2;
+                        gGraphics.ValrilinPrintText(j.ToString("000", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                     }
 
                     first = Convert.ToBoolean(gZoomAmount > 8.0 || !first);
@@ -810,9 +805,9 @@ public partial class frmPlanisphere : Form
                 for (var k = 80; k <= 85; k += 5)
                 {
                     var p = calcPlanesphereXYfromAltAZ(k, j + azStep / 2.0);
-                    gGraphics.AWBCurrentX = p.Item1;
-                    gGraphics.AWBCurrentY = p.Item2;
-                    gGraphics.AwbPrintText(k.ToString("00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.AWBCurrentX, gGraphics.AWBCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
+                    gGraphics.VALRILINCurrentX = p.Item1;
+                    gGraphics.VALRILINCurrentY = p.Item2;
+                    gGraphics.ValrilinPrintText(k.ToString("00", CultureInfo.InvariantCulture) + globalConsts.gDeg, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, Color.FromArgb(128, globalSettings.ColourChartGridAltAzLines), globalSettings.FontChartGridAltAzLabels);
                 }
             }
         }

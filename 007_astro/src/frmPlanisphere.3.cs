@@ -2,10 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
 using System.Drawing;
-using EvroRio = EvroRio;
-using ObneFen = ObneFen;
-using VALRILINSunLib = VALRILINSunLib;
-using DalnoLor = DalnoLor;
 using ValroMex;
 using RalroMex;
 using RenroNex;
@@ -69,13 +65,13 @@ namespace astro
 				// RA and declaration are shown only as whole hours:minutes and degrees:minutes,
 				// and the seconds are dropped. The magnitude and apparent-diameter range are fixed
 				// text values.
-				DSOobject = currentDSOobject.setSunValues(ChartObjectsDataSets.CatalogueType.SUN, Xpos, YPos, "Sun", Hours.ToString("00", CultureInfo.InvariantCulture) + ":" + Mins.ToString("00", CultureInfo.InvariantCulture), DecDeg.ToString("00", CultureInfo.InvariantCulture) + ":" + DecMin.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + Sun.HorizonSunRise.eventTimeStr + ", set: " + Sun.HorizonSunSet.eventTimeStr, (-26.74d).ToString(CultureInfo.InvariantCulture), "31'27 - 32'32", "", SunRA, SunDec);
+				DSOobject = currentDSOobject.setSunValues(ChartObjectsDataSets.CatalogueType.SUN, Xpos, YPos, "Sun", Hours.ToString("00", CultureInfo.InvariantCulture) + ":" + Mins.ToString("00", CultureInfo.InvariantCulture), DecDeg.ToString("00", CultureInfo.InvariantCulture) + ":" + DecMin.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + Sun.RiseStrHorizon + ", set: " + Sun.SetStrHorizon, (-26.74d).ToString(CultureInfo.InvariantCulture), "31'27 - 32'32", "", SunRA, SunDec);
 
 				gChartObjects.Add(DSOobject);
 			}
 			catch (Exception exSun)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exSun.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exSun.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -95,7 +91,7 @@ namespace astro
 			}
 			catch (Exception exBoundaries)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exBoundaries.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exBoundaries.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 		/// <summary>
@@ -435,7 +431,7 @@ namespace astro
 			}
 			catch (Exception exConstellationObjects)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exConstellationObjects.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exConstellationObjects.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -501,7 +497,7 @@ namespace astro
 			}
 			catch (Exception exMoon)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exMoon.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exMoon.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -522,7 +518,7 @@ namespace astro
 			}
 			catch (Exception exAzAlt)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exAzAlt.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exAzAlt.Message, MethodBase.GetCurrentMethod().Name);
 				return (0, 0);
 			}
 		}
@@ -535,7 +531,7 @@ namespace astro
 			}
 			catch (Exception exClose)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exClose.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exClose.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -548,7 +544,7 @@ namespace astro
 			}
 			catch (Exception exStarNameLimit)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exStarNameLimit.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exStarNameLimit.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -560,7 +556,7 @@ namespace astro
 			}
 			catch (Exception exStarMag)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exStarMag.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exStarMag.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 
@@ -587,7 +583,7 @@ namespace astro
 			}
 			catch (Exception exReset)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(exReset.Message, MethodBase.GetCurrentMethod().Name);
+				EvroRio.AwbMsg.MsgFatal(exReset.Message, MethodBase.GetCurrentMethod().Name);
 			}
 		}
 	}

@@ -2,15 +2,11 @@ using RalroMex;
 using static RalroMex.ChartObjectsDataSets;
 using ObneFen;
 using EvroRio;
-using VALRILINSunLib;
 using System.Drawing.Drawing2D;
 using System.Globalization;
 using System.Runtime.Versioning;
-using static EvroRio.FileUtility;
 using static ASCOM.Com.ScopeControl;
-using VALRILINLibMP;
 using static System.Net.Mime.MediaTypeNames;
-using static astro.ObreFen.MainForm;
 using System;
 using System.Reflection;
 using System.Security.Policy;
@@ -26,7 +22,7 @@ namespace astro
 				double raD = 0.0;
 				double decD = 0.0;
 				RalroMex.ChartObjectsDataSets.AllChartObjects pChartObject = new();
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				int ctr = 1;
 				// The quasar array is 1-based. Indexes run 1 to brightQuasarsNbrLoaded inclusive,
 				// so slot 0 is never read.
@@ -61,7 +57,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 		private void drawMilkyWay()
@@ -134,7 +130,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 		private void drawMeteorShowerRadiants()
@@ -147,7 +143,7 @@ namespace astro
 				double raD = 0.0;
 				double decD = 0.0;
 				RalroMex.ChartObjectsDataSets.AllChartObjects pChartObject = new();
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				int ctr = 1;
 				while (ctr <= RalroMex.ChartObjectsDataSets.meteorShowersNbrLoaded)
 				{
@@ -171,7 +167,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 		private void drawG2Vstars()
@@ -181,7 +177,7 @@ namespace astro
 				double raD = 0.0;
 				double decD = 0.0;
 				RalroMex.ChartObjectsDataSets.AllChartObjects pChartObject = new();
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
                 // The G2V magnitude limit is an integer, so a star qualifies when its magnitude is
                 // at or below that whole number.
                 int limitTo = globalSettings.StarsG2StarMagLimit;
@@ -207,7 +203,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 		private void drawStars()
@@ -217,7 +213,7 @@ namespace astro
 			try
 			{
 				RalroMex.ChartObjectsDataSets.AllChartObjects pChartObject = new();
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				// The magnitude limits are parsed with the invariant culture, so a decimal point
 				// is expected regardless of the user's locale. Text that does not parse throws and
 				// ends the star drawing.
@@ -278,7 +274,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 		private void drawChart()
@@ -299,7 +295,7 @@ namespace astro
 				// stays on screen.
 				if (this.dtpDateLocal.Value.Year < 1900 || this.dtpDateLocal.Value.Year > 2100)
 				{
-					EvroRio.ValrilinMsg.MsgOK(("Date must be between years " + 1900.ToString(CultureInfo.InvariantCulture) + " and " + 2100.ToString(CultureInfo.InvariantCulture)), "");
+					EvroRio.AwbMsg.MsgOK(("Date must be between years " + 1900.ToString(CultureInfo.InvariantCulture) + " and " + 2100.ToString(CultureInfo.InvariantCulture)), "");
 					return;
 				}
 				// The clickable-object list is rebuilt on every draw, so entries from the previous
@@ -430,7 +426,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
             finally
             {
@@ -454,7 +450,7 @@ namespace astro
 					// No scope object.
 					this.lblScopePosition.Text = "Scope: No connection"; return;
 				}
-                EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+                GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
                 string connStatus = "";
 				scopeCtl.ScopePosition sPos = this.scopeCtl.getPositionFromASCOM();
 				connStatus = "RA " + sPos.RAStr + " Dec " + sPos.DecStr;
@@ -475,7 +471,7 @@ namespace astro
             }
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 
@@ -484,7 +480,7 @@ namespace astro
 			try
 			{
 				double RAdbl = 0.0;
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				// 240 steps of 0.1 h cover RA 0.0 to 23.9 hours around the equator (Dec 0). Only
 				// points above the horizon are plotted as dots, so no line joins across the
 				// horizon.
@@ -501,7 +497,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 
@@ -517,7 +513,7 @@ namespace astro
 				Sun meanOb = new();
 				Sun nutObl = new();
 				int ecPtsArrayCtr = 0;
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				for (int month = 1; month <= 12; month++)
 				{
 					// Days 1, 6, 11, 16, 21 and 26 give six samples per month, 72 over the year.
@@ -551,7 +547,7 @@ namespace astro
             }
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 
@@ -559,7 +555,7 @@ namespace astro
 		{
 			try
 			{
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				// The poles are Dec +90 and −90. RA is irrelevant there, so 0 is passed. At most
 				// one pole can be above the horizon except at latitude 0.
 				EvroRio.RADecToAltAzType.RADecResult posPt = this.radec.RADecToAltAz(0.0, 90.0d, localcoords.longitudeDegrees, localcoords.latitudeRads, localcoords.localDay, localcoords.localMonth, localcoords.localYear, localcoords.localTime, localcoords.daylightSaving, localcoords.timeZone);
@@ -577,7 +573,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 
@@ -587,7 +583,7 @@ namespace astro
 			{
 				double raD = 0.0;
 				double decD = 0.0;
-				EvroRio.GetDateTimeLocation.CurrDateTimeLatLong localcoords = EvroRio.GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
+				GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
 				if (RalroMex.ChartObjectsDataSets.totalConstFigPts > 0)
 				{
 					for (int ctr = 1, loopTo = RalroMex.ChartObjectsDataSets.totalConstFigPts; ctr <= loopTo; ctr++)
@@ -638,7 +634,7 @@ namespace astro
 			}
 			catch (Exception eX)
 			{
-				EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
+				EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name); 
 			}
 		}
 
@@ -694,7 +690,7 @@ namespace astro
             }
             catch (Exception eX)
             {
-                EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
         private void picConstVis_MouseDown(object sender, MouseEventArgs e)
@@ -719,7 +715,7 @@ namespace astro
             }
             catch (Exception eX)
             {
-                EvroRio.ValrilinMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(eX.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
 
         }

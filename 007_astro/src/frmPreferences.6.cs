@@ -9,8 +9,6 @@ using System.Windows.Forms;
 using ObneFen;
 using EvroRio;
 
-using static ObneFen.XYtoRADec;
-using static EvroRio.MiscAW;
 using System.IO.Compression;
 using System.Xml.Serialization;
 using System.Xml.XPath;

@@ -7,20 +7,18 @@ using System.Globalization;
 using astro.BAL;
 using astro.My;
 using RalroMex;
-using RalroMex.Common;
 using astro;
 using EvroRio;
 using RenroNex;
 using ValroMex;
 using DalnoLor;
-using VALRILINSunLib;
 
 
 namespace astro
 {
     public partial class frmPreferences : Form
     {
-        AstroCalcs calc = new AstroCalcs();
+        Calculatiions calc = new Calculatiions();
         /// <summary>
         /// Checks the location fields. Only when both coordinates are in range does it store the
         /// signed decimal latitude and longitude in globalSettings and echo them in the calculated
@@ -93,13 +91,13 @@ namespace astro
                 // result as ||.
                 if (dLongitude > 180 | dLongitude < -180)
                 {
-                    ValrilinMsg.MsgOK("Invalid Longitude of " + dLongitude.ToString(CultureInfo.InvariantCulture) + " - must be between -180 to +180 - please reenter", "");
+                    AwbMsg.MsgOK("Invalid Longitude of " + dLongitude.ToString(CultureInfo.InvariantCulture) + " - must be between -180 to +180 - please reenter", "");
                     return false;
                 }
 
                 if (dLatitude < -90 | dLatitude > 90)
                 {
-                    ValrilinMsg.MsgOK("Invalid Latitude of " + dLatitude.ToString(CultureInfo.InvariantCulture) + " - must be betwen -90 and +90 - please reenter", "");
+                    AwbMsg.MsgOK("Invalid Latitude of " + dLatitude.ToString(CultureInfo.InvariantCulture) + " - must be betwen -90 and +90 - please reenter", "");
                     return false;
                 }
 
@@ -120,7 +118,7 @@ namespace astro
             catch (Exception ex)
             {
                 functionReturnValue = false;
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
             }
 
             return functionReturnValue;
@@ -370,7 +368,7 @@ namespace astro
                 appSettings.StarsG2StarMagLimit = Convert.ToInt32(txtChartG2StarMagLimit.Text);
 
 
-                appSettings.Save(astro.BAL.globalConsts.MySettingsFile);
+                appSettings.Save(globalConsts.MySettingsFile);
 
                 // refresh setttings fields
                 globalSettings.InitGlobals();
@@ -380,12 +378,12 @@ namespace astro
 
                 if (!pSilent)
                 {
-                    ValrilinMsg.MsgOK("All preferences have been saved","");
+                    AwbMsg.MsgOK("All preferences have been saved","");
                 }
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -405,7 +403,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
             }
 
         }
@@ -426,7 +424,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
             }
 
         }
@@ -449,7 +447,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
             }
         }
 
@@ -468,7 +466,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
             }
 
         }
@@ -584,7 +582,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -611,7 +609,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -647,7 +645,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -673,7 +671,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -702,7 +700,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -728,7 +726,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -755,7 +753,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message,MethodInfo.GetCurrentMethod().Name);
 
             }
         }
@@ -773,7 +771,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodInfo.GetCurrentMethod().Name);
             }
 
         }

@@ -1,5 +1,4 @@
 using EvroRio;
-using VALRILINSunLib;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Reflection;
@@ -110,21 +109,21 @@ namespace astro
                     globalSettings.ColourAltAzGraphContainerBackgroundEnd,
                     globalSettings.ColourAltAzGraphNight,
                     globalSettings.ColourAltAzAltGraphLabel);
-                _drawAltAzGraph.Init12to12AltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, true);
+                _drawAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, true);
                 _altAzarray = altAzData.GetRADec12to12AltAz(DateTime.Now, objectRAValue, objectDecValue, globalSettings.UserTZ.Hours, nightTime, globalSettings.UserLatitude, globalSettings.UserLongitude);
                 // Points are assigned before DrawAltAzChart so that the draw call has data to
                 // plot.
                 _drawAltAzGraph.PlotXYPoints = _altAzarray;
                 _drawAltAzGraph.ShowAltitudeValues = false;
                 _drawAltAzGraph.BorderSize = 0;
-                _drawAltAzGraph.DrawAltAzChart(sun.HorizonSunRise.eventTimeDbl, sun.HorizonSunSet.eventTimeDbl, false, true, true, true);
+                _drawAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, true, true);
                 // Fills Alt and Az at once rather than leaving them blank until the first 2-second
                 // timer tick.
                 refreshPosition();
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -136,7 +135,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -159,7 +158,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
     }

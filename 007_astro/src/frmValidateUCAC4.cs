@@ -31,7 +31,7 @@ namespace astro
             }
             catch (System.Exception excep)
             {
-                ValrilinMsg.MsgFatal(excep.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(excep.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -58,7 +58,7 @@ namespace astro
             }
             catch (System.Exception excep)
             {
-                ValrilinMsg.MsgFatal(excep.Message, MethodBase.GetCurrentMethod().Name);
+                AwbMsg.MsgFatal(excep.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
     }

@@ -4,12 +4,7 @@ using System;
 using System.Drawing;
 using System.ComponentModel;
 using System.Reflection;
-using RalroMex.ConstellationBoundaries;
-using RalroMex.Tycho;
-using RalroMex.HubbleGSC;
 using astro.BAL;
-using ObneFen.UCAC4;
-using RalroMex.HyperLEDA;
 
 namespace astro
 {
@@ -427,7 +422,7 @@ namespace astro
             {
                 // The error is reported rather than thrown, so callers carry on with whatever
                 // values the fields hold.
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
 
         }
@@ -471,7 +466,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -511,7 +506,7 @@ namespace astro
             catch (Exception ex)
             {
                 // When an error occurs, execution falls through to the default return below.
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
             // only reached after an error, so return the default sizes.
             return new DrawConstObject.DSOSizes();
@@ -788,7 +783,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -863,7 +858,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -887,7 +882,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -910,7 +905,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -934,7 +929,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -960,7 +955,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -984,7 +979,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                EvroRio.ValrilinMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 

@@ -145,7 +145,7 @@ namespace astro
             }
             catch (Exception error)
             {
-                EvroRio.ValrilinMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
             }
           }
 
@@ -207,7 +207,7 @@ namespace astro
            }
             catch (Exception error)
             {
-                EvroRio.ValrilinMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
             }
 
         }
@@ -294,7 +294,7 @@ namespace astro
         }
             catch (Exception error)
             {
-                EvroRio.ValrilinMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
 
@@ -390,7 +390,7 @@ namespace astro
         }
             catch (Exception error)
             {
-                EvroRio.ValrilinMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
             }
             // Returned only after an exception has been reported, so callers must handle a null
             // outline.

@@ -83,7 +83,7 @@ namespace astro
         }
             catch (Exception e)
             {
-                EvroRio.ValrilinMsg.MsgFatal(e.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(e.Message, MethodBase.GetCurrentMethod().Name);
                 return Resources.NoImageAvailable;
             }
         }
@@ -98,7 +98,7 @@ namespace astro
             }
             catch (Exception error)
             {
-                EvroRio.ValrilinMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
+                EvroRio.AwbMsg.MsgFatal(error.Message, MethodBase.GetCurrentMethod().Name);
                 return Resources.NoImageAvailable;
             }
         }

@@ -713,15 +713,15 @@ namespace astro.My
             }
 
             /// <summary>
-            /// Մուտքն դեպի Form <see cref="frmG2vStars"/>-ի նախօրինակի տարբերակը։ Կարող է տեղի ունենալ, որ օբյեկտն ավտոմատ կերպով նախաձեռնարկվի։
+            /// Մուտքն դեպի Form <see cref="frmG2Stars"/>-ի նախօրինակի տարբերակը։ Կարող է տեղի ունենալ, որ օբյեկտն ավտոմատ կերպով նախաձեռնարկվի։
             /// </summary>
             [EditorBrowsable(EditorBrowsableState.Never)]
-            public frmG2vStars m_frmG2vStars;
+            public frmG2Stars m_frmG2vStars;
 
             /// <summary>
-            /// Access default instance of Form <see cref="frmG2vStars"/>. The object is automatically initialized (created) if necessary.
+            /// Access default instance of Form <see cref="frmG2Stars"/>. The object is automatically initialized (created) if necessary.
             /// </summary>
-            public frmG2vStars frmG2vStars
+            public frmG2Stars frmG2vStars
             {
                 [DebuggerHidden]
                 get
