@@ -6,7 +6,7 @@ Imports System.Drawing.Imaging
 Imports System.Globalization
 
 Imports EvroRio
-Imports EvroRio.ValrilinMsg
+Imports EvroRio.AwbMsg
 
 ''' <summary>
 ''' Paints sun, moon, star and deep-sky symbols onto the bitmap passed to SetGraphicsObject, which

@@ -2,7 +2,6 @@ Imports System
 Imports System.Drawing.Drawing2D
 Imports System.Drawing
 Imports System.Windows
-Imports EvroRio.VALRILINExceptionHandler
 
 ''' <summary>
 ''' Draws onto one bitmap through a Graphics object and keeps a current pen position for line-to
