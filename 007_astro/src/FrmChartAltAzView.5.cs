@@ -5,13 +5,9 @@ using System.Windows.Forms;
 using astro.My;
 using ASCOM;
 using ASCOM.Common.DeviceInterfaces;
-using ASCOM.DeviceInterface;
-using ASCOM.Utilities;
 using RalroMex;
 using ObneFen;
 using EvroRio;
-using t = EvroRio.astrocsPreferences;
-using dsoObject = astrocs.astrocsDeepSkyObject;
 using RenroNex;
 
 namespace astro

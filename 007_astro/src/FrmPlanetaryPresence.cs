@@ -1,6 +1,9 @@
 #pragma warning disable IDE1006, IDE0079
 using RalroMex;
 using EvroRio;
+using System;
+using System.Drawing;
+using System.Windows.Forms;
 
 namespace astro
 {

@@ -12,7 +12,7 @@ namespace astro
         private readonly RenroNex.Comet comets = new RenroNex.Comet();
         private readonly cometFileOperations cometFileOps = new cometFileOperations();
         private readonly EvroRio.Calculatiions calc = new EvroRio.Calculatiions();
-        private readonly VALRILINSunLib.Sun sun = new VALRILINSunLib.Sun();
+        private readonly EvroRio.Sun sun = new EvroRio.Sun();
         readonly AltAzData altAzData = new AltAzData();
         AltAzGraph gCometAltAzGraph;
         /// <summary>

@@ -182,8 +182,6 @@ namespace astro
 
         }
 
-        private static readonly polarProjectionConst plr;
-        private static readonly rectangularProjectionConst rct;
 
         /// <summary>
         /// Method to draw Messier objects within current chart.

@@ -15,8 +15,6 @@ namespace astro
     public partial class frmConstellationsView : System.Windows.Forms.Form
     {
 
-        private static readonly polarProjectionConst plr;
-        private static readonly rectangularProjectionConst rct; // how to calculate the RA and Dec from an XY, depends on whether it is polar or rectangular
 
         private void drawQuasars(double pRaMin, double pRAMax, double pDecMin, double pDecMax, int pMagMax)
         {

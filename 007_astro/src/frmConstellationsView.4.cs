@@ -14,7 +14,6 @@ using System.Windows.Forms;
 using System.Xml.Linq;
 using System.Xml.Serialization;
 using static RalroMex.ChartObjectsDataSets;
-using Analysis = Microsoft.VisualBasic.Devices.Analysis;
 using Application = System.Windows.Forms.Application;
 using Color = System.Drawing.Color;
 using Control = System.Windows.Forms.Control;

@@ -16,7 +16,6 @@ namespace astro
 {
     public partial class frmConstellationsView : Form
     {
-        private static readonly polarProjectionConst plr;
 
         /// <summary>
     /// Zoom or Unzoom.

@@ -28,7 +28,7 @@ public partial class frmConstellationsView : Form
     /// </summary>
     private static readonly polarProjectionConst plr = new polarProjectionConst();
 
-    private static readonly rectangularProjectionConst rct = new rectangularProjectionConst();
+    private static readonly rectangularProjectionConst rct = new rectangularProjectionConst(); // how to calculate the RA and Dec from an XY, depends on whether it is polar or rectangular
 
     private enum zoomDirection
     {

@@ -84,7 +84,6 @@ namespace astro
         private const double gHighZoomForAutoGrid = 2;     // auto set grid on if constellation is displayed bigger than this zoom level.
         private PrintDocument pd;
         private Bitmap prtFormImage;
-        static readonly polarProjectionConst plr = new polarProjectionConst();
 
         public PageSetupDialog prtPageSetup;
         private double gCurrRA;
@@ -96,8 +95,6 @@ namespace astro
         /// </summary>
         [DllImport("gdi32.DLL", EntryPoint = "BitBlt", ExactSpelling = true, CharSet = CharSet.Unicode, SetLastError = true, CallingConvention = CallingConvention.StdCall)]
         private static extern bool BitBlt(IntPtr hdcDest, int nXDest, int nYDest, int nWidth, int nHeight, IntPtr hdcSrc, int nXSrc, int nYSrc, int dwRop);
-
-        internal virtual DataSet DataSetConstellations { get; set; }
 
         #endregion
 

@@ -26,7 +26,7 @@ namespace astro
 			{
 				// A new Sun instance is created for each draw, so the rise/set times always belong
 				// to the current date and place.
-				VALRILINSunLib.Sun Sun = new VALRILINSunLib.Sun();
+				EvroRio.Sun Sun = new EvroRio.Sun();
 				double SunRA = 0.0d;
 				double SunDec = 0.0d;
 				double SunDistance = 0.0d;

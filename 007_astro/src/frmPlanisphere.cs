@@ -5,10 +5,10 @@ using EvroRio;
 using System.Drawing.Drawing2D;
 using System.Globalization;
 using System.Runtime.Versioning;
-using static ASCOM.Com.ScopeControl;
 using static System.Net.Mime.MediaTypeNames;
 using System;
 using System.Reflection;
+using System.Windows.Forms;
 using System.Security.Policy;
 
 namespace astro

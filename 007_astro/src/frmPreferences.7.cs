@@ -5,7 +5,6 @@ using System.Diagnostics;
 using System.Drawing;
 using System.Drawing.Imaging;
 using System.Linq;
-using System.Text.Unicode;
 using System.Timers;
 using System.Windows.Forms;
 using EvroRio;

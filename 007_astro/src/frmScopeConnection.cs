@@ -2,7 +2,6 @@ using System;
 using System.Windows.Forms;
 using ASCOM.Com;
 using ASCOM.Com.DriverAccess;
-using ASCOM.Common;
 using ASCOM.Tools;
 using EvroRio;
 using Microsoft.VisualBasic;

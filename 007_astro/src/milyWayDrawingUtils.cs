@@ -9,7 +9,6 @@ using ObneFen;
 using astro;
 using RalroMex;
 using static RalroMex.ChartObjectsDataSets;
-using ASCOM.Common;
 
 namespace astro
 {

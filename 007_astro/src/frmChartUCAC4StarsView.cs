@@ -1,0 +1,8 @@
+using System.Windows.Forms;
+
+namespace astro
+{
+    public partial class frmChartUCAC4StarsView : Form
+    {
+    }
+}

@@ -1,0 +1,6 @@
+namespace astro
+{
+    public class rectangularProjectionConst
+    {
+    }
+}
