@@ -147,6 +147,7 @@ Public Class DrawConstObject
         Public meteorShower As Integer
         Public varStarBrighterMag3 As Integer
         Public varStarDimmerMag3 As Integer
+        Public varStarDimmerMag8 As Integer
         Public dblStarBrighterMag3 As Integer
         Public dblStarDimmerMag3 As Integer
         Public g2Star As Integer
@@ -321,6 +322,7 @@ Public Class DrawConstObject
         mDSOObjectSize.meteorShower = pDSOSizes.meteorShower
         mDSOObjectSize.varStarBrighterMag3 = pDSOSizes.varStarBrighterMag3
         mDSOObjectSize.varStarDimmerMag3 = pDSOSizes.varStarDimmerMag3
+        mDSOObjectSize.varStarDimmerMag8 = pDSOSizes.varStarDimmerMag8
         mDSOObjectSize.dblStarBrighterMag3 = pDSOSizes.dblStarBrighterMag3
         mDSOObjectSize.dblStarDimmerMag3 = pDSOSizes.dblStarDimmerMag3
         mDSOObjectSize.g2Star = pDSOSizes.g2Star
@@ -708,6 +710,8 @@ Public Class DrawConstObject
         Dim sizeX As Integer
         If pMag <= 3 Then
             sizeX = mDSOObjectSize.varStarBrighterMag3
+        ElseIf pMag > 8 Then
+            sizeX = mDSOObjectSize.varStarDimmerMag8
         Else
             sizeX = mDSOObjectSize.varStarDimmerMag3
         End If
@@ -720,6 +724,21 @@ Public Class DrawConstObject
         xOrg = CInt(sizeX / 2)
         yOrg = CInt(sizeX / 2)
         draw.ValrilinDrawElipse(pX - xOrg, pY - yOrg, sizeX, sizeX, Color.White)
+
+    End Sub
+
+    ''' <summary>
+    ''' Marks a celestial pole with a ring and a cross pSize pixels across, centred on pX, pY, and
+    ''' prints pLabel ("NCP" or "SCP") to the right of the cross.
+    ''' </summary>
+    Public Sub DrawCelestialPole(ByVal pX As Integer, ByVal pY As Integer, ByVal pLabel As String, ByVal pSize As Integer)
+
+        Dim half As Integer = CInt(pSize / 2)
+        Dim radius As Integer = CInt(pSize / 4)
+        draw.ValrilinDrawLine(pX - half, pY, pX + half, pY, Color.White, 1, DashStyle.Solid, Nothing)
+        draw.ValrilinDrawLine(pX, pY - half, pX, pY + half, Color.White, 1, DashStyle.Solid, Nothing)
+        draw.ValrilinDrawCircle(pX, pY, radius, Color.White)
+        draw.ValrilinPrintText(pLabel, pX + half + 2, pY - 8, Color.White, Nothing)
 
     End Sub
 

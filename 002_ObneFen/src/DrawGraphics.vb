@@ -146,6 +146,19 @@ Public Class DrawGraphics
 
   End Sub
 
+  ''' <summary>
+  ''' Draws a cardinal spline through lpoints from the first point over pSegments segments, so
+  ''' pSegments + 1 points are joined; the points after them only shape the last segment's bend.
+  ''' </summary>
+  Public Sub ValrilinDrawCurve(ByVal lpoints() As Point, ByVal colour As Color, ByVal pSegments As Integer, Optional ByVal pLineWidth As Integer = 1, Optional ByVal pTension As Single = 0.5)
+
+    If mGrphicsSet = False Then Throw graphicsObjectNotSet
+    Using lPen As New Pen(colour, pLineWidth)
+      mGraphics.DrawCurve(lPen, lpoints, 0, pSegments, pTension)
+    End Using
+
+  End Sub
+
   Public Sub ValrilinDrawPoint(ByVal x As Integer, ByVal y As Integer, ByVal colour As Color, Optional ByVal pSize As Integer = 2)
 
     If mGrphicsSet = False Then

@@ -246,7 +246,7 @@ namespace astro
                             // currRA > 0 additionally drops objects lying exactly on the horizon.
                             if (isAltAzInProectionView((int)Math.Round(currRA), (int)Math.Round(currAlt)) && currRA > 0)
                             {
-                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_QUASAR, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
+                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Quasar, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
                                 newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_QUASARS, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
@@ -927,7 +927,7 @@ namespace astro
                             {
                                 // The magnitude is rounded to a whole number for the symbol size.
                                 // The label still shows the exact value.
-                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_G2V_STAR, "G2V", false, currX, currY, (float)(int)Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[I].Mag));
+                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Stars, "G2V", false, currX, currY, (float)(int)Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[I].Mag));
                                 newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_G2V_STAR, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;

@@ -128,7 +128,7 @@ public partial class FrmChartAltAzView : Form
                 calcXYfromRADec(ChartObjectsDataSets.messier[i].RA, ChartObjectsDataSets.messier[i].Dec, ref outX, ref outY, ref alt, ref az);
                 if (isAltAzInProectionView(az, alt))
                 {
-                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.MSR, ChartObjectsDataSets.messier[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.messier[i].Mag), ChartObjectsDataSets.messier[i].maxSizeArcMins, "");
+                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.Messier, ChartObjectsDataSets.messier[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.messier[i].Mag), ChartObjectsDataSets.messier[i].maxSizeArcMins, "");
                     gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
                     gGraphics.VALRILINCurrentY = outY - TEXT_OFF;
                     gGraphics.ValrilinPrintText("M " + ChartObjectsDataSets.messier[i].no.ToString(CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
@@ -176,7 +176,7 @@ public partial class FrmChartAltAzView : Form
                 calcXYfromRADec(ChartObjectsDataSets.planetData.RA[i], ChartObjectsDataSets.planetData.Dec[i], ref outX, ref outY, ref alt, ref azRounded);
                 if (isAltAzInProectionView((int)Math.Round(az), (int)Math.Round(alt)))
                 {
-                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.PLT, "PLT", chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.planetData.Mag[i]), (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");
+                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.Planets, "PLT", chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.planetData.Mag[i]), (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");
                     gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
                     gGraphics.VALRILINCurrentY = outY - TEXT_OFF;
                     gGraphics.ValrilinPrintText(ChartObjectsDataSets.planetData.pname[i], gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
@@ -209,7 +209,7 @@ public partial class FrmChartAltAzView : Form
                 calcXYfromRADec(loopTo.RA, loopTo.Dec, ref outX, ref outY, ref alt, ref az);
                 if (isAltAzInProectionView(az, alt))
                 {
-                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.CLD, ChartObjectsDataSets.caldwell[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.caldwell[i].Mag), ChartObjectsDataSets.caldwell[i].maxSizeArcMins, "");
+                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.Caldwell, ChartObjectsDataSets.caldwell[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.caldwell[i].Mag), ChartObjectsDataSets.caldwell[i].maxSizeArcMins, "");
                     gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
                     gGraphics.VALRILINCurrentY = outY - TEXT_OFF;
                     gGraphics.ValrilinPrintText("C " + ChartObjectsDataSets.caldwell[i].no.ToString(CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
@@ -242,7 +242,7 @@ public partial class FrmChartAltAzView : Form
                     calcXYfromRADec(ChartObjectsDataSets.NGCFinest.pos[i].RA, ChartObjectsDataSets.NGCFinest.pos[i].Dec, ref outX, ref outY, ref alt, ref az);
                     if (isAltAzInProectionView(az, alt))
                     {
-                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGCFINEST, ChartObjectsDataSets.NGCFinest.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.NGCFinest.pos[i].Magnitude), ChartObjectsDataSets.NGCFinest.pos[i].maxSizeArcMins, "");
+                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGCFinest, ChartObjectsDataSets.NGCFinest.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.NGCFinest.pos[i].Magnitude), ChartObjectsDataSets.NGCFinest.pos[i].maxSizeArcMins, "");
                         gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
                         gGraphics.VALRILINCurrentY = outY - TEXT_OFF;
                         if (ChartObjectsDataSets.NGCFinest.pos[i].ngcoric == "N")
@@ -279,7 +279,7 @@ public partial class FrmChartAltAzView : Form
                 calcXYfromRADec(ChartObjectsDataSets.ObsListObjects[i].RA, ChartObjectsDataSets.ObsListObjects[i].Dec, ref x, ref y, ref az, ref alt);
                 if (isAltAzInProectionView(alt, az))
                 {
-                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.MYOBJECTS, ChartObjectsDataSets.ObsListObjects[i].chartObjectType, chkDisplaySizeMagDSO.Checked, x, y, Convert.ToSingle(ChartObjectsDataSets.ObsListObjects[i].Mag), ChartObjectsDataSets.ObsListObjects[i].maxSizeArcMins, "");
+                    gdco.DrawDSO(DrawConstObject.DSOCatalogue.ObservingList, ChartObjectsDataSets.ObsListObjects[i].chartObjectType, chkDisplaySizeMagDSO.Checked, x, y, Convert.ToSingle(ChartObjectsDataSets.ObsListObjects[i].Mag), ChartObjectsDataSets.ObsListObjects[i].maxSizeArcMins, "");
                     gGraphics.VALRILINCurrentX = x + TEXT_OFF;
                     // This label is offset only to the right, level with the symbol, unlike the
                     // other catalogue labels.
@@ -317,7 +317,7 @@ public partial class FrmChartAltAzView : Form
                     calcXYfromRADec(ChartObjectsDataSets.NGC2021.pos[i].RA, ChartObjectsDataSets.NGC2021.pos[i].Dec, ref outX, ref outY, ref alt, ref az);
                     if (isAltAzInProectionView(az, alt))
                     {
-                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGC, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.NGC2021.pos[i].VMAG), (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins), "");
+                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGC2021, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.NGC2021.pos[i].VMAG), (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins), "");
                         gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
                         gGraphics.VALRILINCurrentY = outY - TEXT_OFF;
                         // An NGCorIC value of "N" labels the object as NGC; any other value,

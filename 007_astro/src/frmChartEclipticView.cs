@@ -658,7 +658,7 @@ namespace astro
                     // or below it with SolarSystemShowPlanetsAndSunBelowHorizon on.
                     if (excelData.Alt >= 0d | excelData.Alt < 0d & globalSettings.SolarSystemShowPlanetsAndSunBelowHorizon)
                     {
-                        dco.DrawDSO(DrawConstObject.DSOCatalogue.sun_planet_moon, "PLT", false, X, Y, (float)ChartObjectsDataSets.planetData.Mag[i], -99);
+                        dco.DrawDSO(DrawConstObject.DSOCatalogue.Planets, "PLT", false, X, Y, (float)ChartObjectsDataSets.planetData.Mag[i], -99);
                         gGraphics.VALRILINCurrentX = X + 12;
                         gGraphics.VALRILINCurrentY = Y - 12;
                         gGraphics.ValrilinPrintText(ChartObjectsDataSets.planetData.pname[i], gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);

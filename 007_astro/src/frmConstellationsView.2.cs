@@ -249,7 +249,7 @@ namespace astro
                     {
                         raDeg = ObsListObjects[i].RA;
                         decDeg = ObsListObjects[i].Dec;
-                        drawConstellationObject(DrawConstObject.DSOCatalogue.OBL, ObsListObjects[i].chartObjectType, raDeg, decDeg, ref starX, ref starY, ObsListObjects[i].Mag, ObsListObjects[i].maxSizeArcMins);
+                        drawConstellationObject(DrawConstObject.DSOCatalogue.ObservingList, ObsListObjects[i].chartObjectType, raDeg, decDeg, ref starX, ref starY, ObsListObjects[i].Mag, ObsListObjects[i].maxSizeArcMins);
                         gGraphics.VALRILINCurrentX = starX + 12;
                         gGraphics.VALRILINCurrentY = starY;
                         gGraphics.ValrilinPrintText("OBL: " + ObsListObjects[i].designation, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
@@ -390,7 +390,7 @@ namespace astro
                             // The size is rounded to whole arc minutes because
                             // drawConstellationObject takes an int. For example, 4.5 rounds to 4
                             // under banker's rounding.
-                            drawConstellationObject(DrawConstObject.DSOCatalogue.NGC, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, raDeg, decDeg, ref starX, ref starY, ChartObjectsDataSets.NGC2021.pos[i].VMAG, (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins));
+                            drawConstellationObject(DrawConstObject.DSOCatalogue.NGC2021, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, raDeg, decDeg, ref starX, ref starY, ChartObjectsDataSets.NGC2021.pos[i].VMAG, (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins));
                             gGraphics.VALRILINCurrentX = starX + 12;
                             gGraphics.VALRILINCurrentY = starY;
                             // The prefix is added to the same variable that holds the number. That
@@ -485,7 +485,7 @@ namespace astro
                 switch (pCatalogue)
                 {
 
-                    case DrawConstObject.DSOCatalogue.varStar:
+                    case DrawConstObject.DSOCatalogue.Stars:
                         {
                             var switchExpr = pChartObjectType;
                             // A null chart type becomes "" and matches no case, so nothing is
@@ -518,7 +518,7 @@ namespace astro
                                 case "G2V":
                                     {
                                         // Sol
-                                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.varStar, "G2V", false, TmpX, TmpY, (float)pMag, -99);
+                                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.Stars, "G2V", false, TmpX, TmpY, (float)pMag, -99);
                                         break;
                                     }
 
@@ -545,9 +545,9 @@ namespace astro
                             break;
                         }
 
-                    case DrawConstObject.DSOCatalogue.NGC:
+                    case DrawConstObject.DSOCatalogue.NGC2021:
                         {
-                            gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGC, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
+                            gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGC2021, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
                             break;
                         }
 
@@ -555,20 +555,20 @@ namespace astro
                         gdco.DrawDSO(DrawConstObject.DSOCatalogue.NGCFinest, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
                         break;
 
-                    case DrawConstObject.DSOCatalogue.OBL:
+                    case DrawConstObject.DSOCatalogue.ObservingList:
                         {
-                            gdco.DrawDSO(DrawConstObject.DSOCatalogue.OBL, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
+                            gdco.DrawDSO(DrawConstObject.DSOCatalogue.ObservingList, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
                             break;
                         }
-                    case DrawConstObject.DSOCatalogue.UCAC4:
+                    case DrawConstObject.DSOCatalogue.UCAC4stars:
                         {
                             gdco.DrawUCAC4Star((int)Math.Round(pMag), TmpX, TmpY);
                             break;
                         }
 
-                    case DrawConstObject.DSOCatalogue.Herschel400:
+                    case DrawConstObject.DSOCatalogue.Herschell:
                         {
-                            gdco.DrawDSO(DrawConstObject.DSOCatalogue.Herschel400, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
+                            gdco.DrawDSO(DrawConstObject.DSOCatalogue.Herschell, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
                             break;
                         }
 
@@ -771,7 +771,7 @@ namespace astro
                     if (isRAandDecInRange(raDeg, decDeg, pRaMin, pRAMax, pDecMin, pDecMax))
                     {
                         // drawing routine here
-                        drawConstellationObject(DrawConstObject.DSOCatalogue.varStar, "VS", raDeg, decDeg, ref starX, ref starY, Convert.ToInt32(mag));
+                        drawConstellationObject(DrawConstObject.DSOCatalogue.Stars, "VS", raDeg, decDeg, ref starX, ref starY, Convert.ToInt32(mag));
                         currentObj = currentDSOobject.setValues(CatalogueType.vsBestCatalogue, i, starX, starY);
                         gChartObjects.Add(currentObj);
                         // Variable star labels sit 12 pixels right and 12 pixels up from the

@@ -36,7 +36,7 @@ namespace astro
                         // Passing ref lx/ly gives back the screen position that
                         // drawConstellationObject worked out. That position is stored in
                         // gChartObjects so that checkForMouseObject can hit-test it later.
-                        drawConstellationObject(DSOCatalogue.QSR, "QSR", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
+                        drawConstellationObject(DSOCatalogue.Quasar, "QSR", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
                         // The catalogue type and the 1-based index lp are kept together so the
                         // object under the pointer can be traced back to brightQuasars[lp].
                         myAllChartObjects = currentDSOobject.setValues(CatalogueType.Quasars, lp, lx, ly);
@@ -72,7 +72,7 @@ namespace astro
                     Dec = G2VStars[lp].Dec;
                     if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax) & mag <= pMagMax)
                     {
-                        drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "G2V", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
+                        drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.Stars, "G2V", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
                         myAllChartObjects = currentDSOobject.setValues(CatalogueType.G2V, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                         gGraphics.VALRILINCurrentX = lx + 12;
@@ -118,7 +118,7 @@ namespace astro
                     // not tested.
                     if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax) & mag <= pMagMax && showStars.Checked | !showStars.Checked & showSkyScanAlignmentStars.Checked & starsMag9.pos[lp].skyscanAlignYN == "Y")
                     {
-                        drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "BS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, starsMag9.pos[lp].SpectralType);
+                        drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.Stars, "BS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, starsMag9.pos[lp].SpectralType);
                         myAllChartObjects = currentDSOobject.setValues(CatalogueType.ProperNamedStar, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                         // Names are printed only for stars at or below pMagNamesMax, which is a
@@ -195,7 +195,7 @@ namespace astro
                     {
                         BestDoubleStarsCt += 1;
                         mag = doubleStars[lp].Mag1;
-                        drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "DS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
+                        drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.Stars, "DS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
                         myAllChartObjects = currentDSOobject.setValues(CatalogueType.BestDoubleStars, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                     }
@@ -229,7 +229,7 @@ namespace astro
                         if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax))
                         {
                             GCVSCt += 1;
-                            drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "VS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
+                            drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.Stars, "VS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
                             myAllChartObjects = currentDSOobject.setValues(CatalogueType.GCVSCatalogue, lp, lx, ly);
                             gChartObjects.Add(myAllChartObjects);
                             if ((showStarNames.Checked))

@@ -200,7 +200,7 @@ namespace astro
 						if (radecResult.Alt > 0.0d)
 						{
 							var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
-							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.OBS_LIST, ChartObjectsDataSets.ObsListObjects[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.ObsListObjects[i].Mag, ChartObjectsDataSets.ObsListObjects[i].maxSizeArcMins, "");
+							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.ObservingList, ChartObjectsDataSets.ObsListObjects[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.ObsListObjects[i].Mag, ChartObjectsDataSets.ObsListObjects[i].maxSizeArcMins, "");
 							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.OBSLIST, i, Xpos, YPos);
 							gChartObjects.Add(DSOobject);
 							DSOobject.Xpos = Xpos;
@@ -227,7 +227,7 @@ namespace astro
 						// on the horizon is still drawn.
 						if (radecResult.Alt >= 0 | (radecResult.Alt < 0 & globalSettings.SolarSystemShowPlanetsAndSunBelowHorizon))
 						{
-							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.PLANET, "PLT", chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.planetData.Mag[i], (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");
+							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Planets, "PLT", chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.planetData.Mag[i], (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");
 							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.PLANETS, i, Xpos, YPos);
 							gChartObjects.Add(DSOobject);
 							gGraphics.VALRILINCurrentX = Xpos + 10;
@@ -331,7 +331,7 @@ namespace astro
 								var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
 								// Comets have no magnitude or size to draw, so -99 is passed for
 								// both and the size/magnitude display is forced off.
-								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.COMET, "CMT", false, Xpos, YPos, (float)-99.0d, -99, "");
+								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Comet, "CMT", false, Xpos, YPos, (float)-99.0d, -99, "");
 								// Clears what the last comet left in the shared DSOobject before
 								// the next setCometValues call fills it.
 								DSOobject.Initialize();            // Clear all old values
@@ -369,7 +369,7 @@ namespace astro
 							if (radecResult.Alt > 0.0d)
 							{
 								var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
-								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.NGCFINEST, ChartObjectsDataSets.NGCFinest.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.NGCFinest.pos[i].Magnitude, ChartObjectsDataSets.NGCFinest.pos[i].maxSizeArcMins, "");
+								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.NGCFinest, ChartObjectsDataSets.NGCFinest.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.NGCFinest.pos[i].Magnitude, ChartObjectsDataSets.NGCFinest.pos[i].maxSizeArcMins, "");
 								DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGCFINEST, i, Xpos, YPos);
 								gChartObjects.Add(DSOobject);
 								gGraphics.VALRILINCurrentX = Xpos + 10;
@@ -410,7 +410,7 @@ namespace astro
 							if (radecResult.Alt > 0.0d)
 							{
 								var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
-								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.NGC2020Billion, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.NGC2021.pos[i].VMAG, (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins), "");
+								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.NGC2021, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.NGC2021.pos[i].VMAG, (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins), "");
 								DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGC, i, Xpos, YPos);
 								gChartObjects.Add(DSOobject);
 								gGraphics.VALRILINCurrentX = Xpos + 10;

@@ -191,7 +191,7 @@ namespace astro
 						(int Xpos, int YPos) = this.calcPlanesphereXYfromAltAZ(posQ.Alt, posQ.Az);
 						if ((posQ.Alt > 0))
 						{
-							this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.G2Vstar, "G2V", false, Xpos, YPos, System.Convert.ToInt32(Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[ctr].Mag)), -99, "");
+							this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Stars, "G2V", false, Xpos, YPos, System.Convert.ToInt32(Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[ctr].Mag)), -99, "");
 							pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar, ctr, Xpos, YPos);
 							this.gChartObjects.Add(pChartObject);
 							this.gGraphics.VALRILINCurrentX = (pChartObject.Xpos + 10);

@@ -494,8 +494,8 @@ namespace astro
                 dsoSize.comet = DSOCometSize;
                 dsoSize.ngcObject = DSONGCSize;
                 dsoSize.meteorShower = DSOMeteorRadiantSize;
-                dsoSize.varStarBrighterMag5 = StarsVarStarBrighterMag5Size;
-                dsoSize.varStarDimmerMag5 = StarsVarStarDimmerMag5Size;
+                dsoSize.varStarBrighterMag3 = StarsVarStarBrighterMag5Size;
+                dsoSize.varStarDimmerMag3 = StarsVarStarDimmerMag5Size;
                 dsoSize.varStarDimmerMag8 = StarsVarStarDimmerMag8Size;
                 dsoSize.dblStarBrighterMag3 = StarsDblStarBrightestMag3Size;
                 dsoSize.dblStarDimmerMag3 = StarsDblStarDimmerMag3Size;
