@@ -930,7 +930,7 @@ namespace astro
             string strRiseSet = "";
 
             // Calculate the sun rise set
-            var obSun = new AWBSunLib.Sun();
+            var obSun = new EvroRio.Sun();
 
             // Calculate the moon rise set and phase
 
@@ -1247,27 +1247,9 @@ namespace astro
                     // Takes its resolution from the child's Graphics, so the capture matches the
                     // screen.
                     prtFormImage = new Bitmap(sFormSize.Width, sFormSize.Height, objGraphics);
-                    // Graphics on the new bitmap, used only as the destination of the BitBlt copy
-                    // below.
-                    var g1 = Graphics.FromImage(prtFormImage);
-                    IntPtr src = objGraphics.GetHdc();
-                    IntPtr dest = g1.GetHdc();
-                    // Lf is the left and right borders together, and Vf is the title bar plus the
-                    // top and bottom borders. One side border counts as the bottom border, so Vf
-                    // less that width is taken as the height above the client area.
-                    int Lf = frmActiveChild.Width - frmActiveChild.ClientRectangle.Width;
-                    int Vf = frmActiveChild.Height - frmActiveChild.ClientRectangle.Height;
-                    int horizBorders = Lf / 2;
-                    int vertBorders = Vf - horizBorders;
-                    // Copies the whole window into prtFormImage, starting at its outer top-left
-                    // corner. Example: an 816 x 639 window with an 800 x 600 client area gives Lf
-                    // 16, Vf 39, horizBorders 8 and vertBorders 31. So 816 x 639 pixels are copied
-                    // from (-8, -31), relative to the client origin, to (0, 0).
-                    BitBlt(dest, 0, 0, frmActiveChild.ClientRectangle.Width + Lf, frmActiveChild.ClientRectangle.Height + Vf, src, 0 - horizBorders, 0 - vertBorders, 13369376);
-                    // Both device contexts must be released before either Graphics is used again.
+                    // Draws the whole window, borders and title bar included, into prtFormImage.
                     // pd_PrintPage draws prtFormImage only after this method has returned true.
-                    objGraphics.ReleaseHdc(src);
-                    g1.ReleaseHdc(dest);
+                    frmActiveChild.DrawToBitmap(prtFormImage, new Rectangle(0, 0, sFormSize.Width, sFormSize.Height));
                     return true;
                 }
                 else
