@@ -35,6 +35,7 @@ namespace astro
 		private const string MessierXMLFile = @"DAL/messier.xml";
 		private const string CaldwellXMLFile = @"DAL/caldwell.xml";
 		private const string NGC2021XMLFile = @"DAL/NGC2021.xml";
+		private const string NGC2021TypesXMLFile = @"DAL/NGC2021types.xml";
 		private static readonly string objectImagesXMLFile = "DAL/objectimages.xml";		
 		private readonly string HyperLedaDataFile =  "DAL/HyperLedaPGC.dat";
 		private readonly string milkyWayInnerRegion = "DAL/milkyWayInnerRegion.dat";
@@ -2870,6 +2871,9 @@ namespace astro
 					return;
 				}
 
+				// getNGC2021Description looks each Status up in the type descriptions.
+				getAllNGC2021Types();
+
 				// The file is loaded once just to count rows so the array can be sized before
 				// streaming. The array is trimmed at the end, once the filtering is known.
 				int totalElements = countXMLelements(NGC2021XMLFile, "row");
@@ -2920,6 +2924,7 @@ namespace astro
 								ChartObjectsDataSets.NGC2021.pos[seq].Extension = "";
 								ChartObjectsDataSets.NGC2021.pos[seq].Components = "";
 								ChartObjectsDataSets.NGC2021.pos[seq].ConstCode = "";
+								ChartObjectsDataSets.NGC2021.pos[seq].Status = 0;
 								ChartObjectsDataSets.NGC2021.pos[seq].RA = 0;
 								ChartObjectsDataSets.NGC2021.pos[seq].Dec = 0;
 								ChartObjectsDataSets.NGC2021.pos[seq].BMAG = 0;
@@ -2965,6 +2970,10 @@ namespace astro
 
 								case "Extension":
 									ChartObjectsDataSets.NGC2021.pos[seq].Extension = rdr.ReadElementContentAsString();
+									break;
+
+								case "Status":
+									ChartObjectsDataSets.NGC2021.pos[seq].Status = rdr.ReadElementContentAsInt();
 									break;
 
 								case "ConstCode":
@@ -3122,6 +3131,41 @@ namespace astro
 				// Keeps slots 0 to seq plus one spare. Slot 0 is never used, because seq is
 				// incremented before the first row is written.
 				Array.Resize(ref ChartObjectsDataSets.NGC2021.pos, seq + 1 + 1);
+			}
+			catch (Exception ex)
+			{
+				AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+			}
+		}
+
+		/// <summary>
+		/// Loads the NGC 2021 type descriptions, keyed by the Status code of each object, from index 1.
+		/// </summary>
+		public void getAllNGC2021Types()
+		{
+			try
+			{
+				if (ChartObjectsDataSets.NGC2021TypeLoaded)
+					return;
+
+				var doc = new XmlDocument();
+
+				doc.Load(NGC2021TypesXMLFile);
+				XmlNodeList elemList = doc.DocumentElement.SelectNodes("/ngc_types_table/object");
+
+				var types = new ChartObjectsDataSets.NGC2021Type[elemList.Count + 1];
+				int seq = 0;
+
+				foreach (XmlNode node in elemList)
+				{
+					seq++;
+					types[seq].code = node.SelectSingleNode("code").InnerText;
+					types[seq].Description = node.SelectSingleNode("description").InnerText;
+				}
+
+				ChartObjectsDataSets.NGC2021Types = types;
+				ChartObjectsDataSets.totalNGC2021Type = seq;
+				ChartObjectsDataSets.NGC2021TypeLoaded = true;
 			}
 			catch (Exception ex)
 			{
@@ -3290,6 +3334,7 @@ namespace astro
 
 				var items = new List<NGCList>();
 
+				getAllNGC2021Types();
 				dt = getAllXMLDataAsDataTable(NGC2021XMLFile, true);
 
 				switch (pSortByCol)

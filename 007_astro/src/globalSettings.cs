@@ -597,7 +597,7 @@ namespace astro
                 mySettings.StartupFirstUse = true;
                 // This must be a system time zone id, because InitGlobals passes it to
                 // FindSystemTimeZoneById.
-                mySettings.UserTZID = "GMT Standard Time";
+                mySettings.UserTZID = "Europe/London";
                 mySettings.UserLatitudeDegs = 52;
                 mySettings.UserLatitudeMins = 0;
                 mySettings.UserLatitudeSecs = 0;
