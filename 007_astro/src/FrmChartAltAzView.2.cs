@@ -39,6 +39,7 @@ namespace astro
                 // Cleared before anything is drawn, so stale screen positions from the previous
                 // frame cannot be hit-tested.
                 gChartObjects.Clear();
+                gDrawnStereoSphereRadius = gStereoSphereRadius;
                 gGraphics.ValrilinClear(globalSettings.ColourChartBackground);
                 if (chkDisplayObjectImage.Checked)
                 {
@@ -674,6 +675,78 @@ namespace astro
                 // pixel.
                 pX = (int)Math.Round(lk * Math.Cos(pAlt) * Math.Sin(pAz - lXc));
                 pY = (int)Math.Round(lk * (Math.Cos(lYc) * Math.Sin(pAlt) - Math.Sin(lYc) * Math.Cos(pAlt) * Math.Cos(pAz - lXc)));
+            }
+            catch (Exception ex)
+            {
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Places an RA (hours) / Dec (degrees) on the chart bitmap for the chart's date, time and
+        /// observer. pAz returns the true azimuth and pAlt the altitude, which callers pass to
+        /// isAltAzInProectionView. pX and pY are bitmap pixels, placed by the same origin, offsets
+        /// and radius that drawAltAzGrid uses, so an object sits on its own alt/az grid point.
+        /// </summary>
+        private void calcXYfromRADec(double pRA, double pDec, ref int pX, ref int pY, ref double pAz, ref double pAlt)
+        {
+            try
+            {
+                int X = 0;
+                int Y = 0;
+                int daylightSaving = 0;
+                if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+                    daylightSaving = 1;
+                double decimalTime = gCalc.HmsToDecimal(dtpTimeLocal.Value.Hour, dtpTimeLocal.Value.Minute, dtpTimeLocal.Value.Second);
+                EvroRio.RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(pRA, pDec, gObserversLongitude, gCalc.DegreesToRads(gObserversLatitude), dtpDateLocal.Value.Day, dtpDateLocal.Value.Month, dtpDateLocal.Value.Year, decimalTime, daylightSaving, globalSettings.UserTZ.Hours);
+                pAlt = result.Alt;
+                pAz = result.Az;
+                // The projection takes the azimuth from the chart's centre line, in -180..180, so
+                // that an object behind the observer lands far off the chart rather than in view.
+                double relativeAz = pAz - gAzDegreesCentreLine;
+                if (relativeAz > 180d)
+                    relativeAz -= 360d;
+                if (relativeAz < -180d)
+                    relativeAz += 360d;
+                AltAzToStereoXY(pAlt, relativeAz, gStereoSphereRadius, ref X, ref Y);
+                pX = (int)Math.Round(gBitmapVirtualSize.X / 2d + X - gImgCurrOffset.X + gEndOfDragOffset.X);
+                pY = g90DegreeAltYPos - Y - gImgCurrOffset.Y + gEndOfDragOffset.Y;
+            }
+            catch (Exception ex)
+            {
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Sets the azimuth range that isAltAzInProectionView lets through: gFOVdegrees split
+        /// evenly about the centre line, kept in 0..359. Facing south with 240 degrees gives 60 to
+        /// 300; facing north gives 240 to 120, which wraps through 0.
+        /// </summary>
+        private void setFOVrange()
+        {
+            gAzDegreesFrom = (gAzDegreesCentreLine - gFOVdegrees / 2 + 360) % 360;
+            gAzDegreesTo = (gAzDegreesCentreLine + gFOVdegrees / 2) % 360;
+        }
+
+        /// <summary>
+        /// Redraws after the mouse wheel has changed gStereoSphereRadius. Every plane offset from
+        /// the projection origin grows with the radius, so the origin is moved by the drag offset
+        /// to keep the sky point under the pointer (pMousePosX/Y, picture box pixels) where it was.
+        /// </summary>
+        private void zoom(zoomDirection pDirection, int pMousePosX, int pMousePosY, double pOrigZoomAmount)
+        {
+            try
+            {
+                double scale = 1d;
+                if (gDrawnStereoSphereRadius > 0d)
+                    scale = gStereoSphereRadius / gDrawnStereoSphereRadius;
+                // The origin on screen: drawAltAzGrid's bitmap position plus the resting offset.
+                double originX = gBitmapVirtualSize.X / 2d + gEndOfDragOffset.X;
+                double originY = g90DegreeAltYPos + gEndOfDragOffset.Y;
+                gEndOfDragOffset.X += (int)Math.Round((pMousePosX - originX) * (1d - scale));
+                gEndOfDragOffset.Y += (int)Math.Round((pMousePosY - originY) * (1d - scale));
+                drawChart(false);
             }
             catch (Exception ex)
             {

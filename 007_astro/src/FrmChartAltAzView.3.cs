@@ -173,7 +173,7 @@ public partial class FrmChartAltAzView : Form
                 double decimalTime = gCalc.HmsToDecimal(h, n, s);
                 double lat = gCalc.DegreesToRads(gObserversLatitude);
                 double azRounded = (int)Math.Round(az);
-                calcXYfromRADec(ChartObjectsDataSets.planetData.RA[i], ChartObjectsDataSets.planetData.Dec[i], ref outX, ref outY, ref alt, ref azRounded);
+                calcXYfromRADec(ChartObjectsDataSets.planetData.RA[i], ChartObjectsDataSets.planetData.Dec[i], ref outX, ref outY, ref alt, ref az);
                 if (isAltAzInProectionView((int)Math.Round(az), (int)Math.Round(alt)))
                 {
                     gdco.DrawDSO(DrawConstObject.DSOCatalogue.PLT, "PLT", chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.planetData.Mag[i]), (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");

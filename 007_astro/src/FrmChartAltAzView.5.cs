@@ -800,5 +800,383 @@ namespace astro
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
+
+        /// <summary>
+        /// Click of every layer button on the toolbar. The reverse of syncDisplayMenus: the buttons
+        /// set the Display menu items, then the chart is redrawn once.
+        /// </summary>
+        private void showRADec_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                menuDisplayAltAzGrid.Checked = showAltAzGrid.Checked;
+                menuDisplayConstBorder.Checked = showConstBorder.Checked;
+                menuDisplayConstShape.Checked = showConstShape.Checked;
+                menuDisplayMessier.Checked = btnShowMessier.Checked;
+                menuDisplayCaldwell.Checked = btnShowCaldwell.Checked;
+                menuDisplayNGC.Checked = btnShowNGC.Checked;
+                menuDisplayNGCBest.Checked = btnShowNGCBest.Checked;
+                menuDisplayPlanets.Checked = showPlanets.Checked;
+                menuDisplayStars.Checked = showStars.Checked;
+                menuDisplayStarNames.Checked = showStarNames.Checked;
+                menuDisplayRADecGrid.Checked = showRADecGrid.Checked;
+                menuDisplaySun.Checked = btnShowSun.Checked;
+                menuDisplayEcliptic.Checked = btnShowEcliptic.Checked;
+                menuDisplayMyObjects.Checked = btnShowMyObjects.Checked;
+                menuDisplayMoon.Checked = btnShowMoon.Checked;
+                reDrawChart();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void menubutton_Paint(object sender, PaintEventArgs e)
+        {
+            // This is for the border around the catalogue buttons, which show text only
+            try
+            {
+                var thisButton = (ToolStripButton)sender;
+                ControlPaint.DrawBorder(e.Graphics, new Rectangle(0, 0, thisButton.Width, thisButton.Height), Color.Black, ButtonBorderStyle.Solid);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Facing south, left is east: the view turns 90 degrees anticlockwise. Selecting the new
+        /// direction in the combo box turns and redraws through nESWview_SelectedIndexChanged.
+        /// </summary>
+        private void lookLeft_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                nESWview.SelectedIndex = (gAzDegreesCentreLine / 90 + 3) % 4;
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void lookRight_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                nESWview.SelectedIndex = (gAzDegreesCentreLine / 90 + 1) % 4;
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void nESWview_KeyPress(object sender, KeyPressEventArgs e)
+        {
+            // As for the field of view, typing is swallowed: the direction comes from the list.
+            e.Handled = true;
+        }
+
+        /// <summary>
+        /// The items are North, East, South, West, so the index times 90 is the azimuth the chart
+        /// faces.
+        /// </summary>
+        private void nESWview_SelectedIndexChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                if (gLoading || nESWview.SelectedIndex < 0)
+                {
+                    return;
+                }
+
+                FieldValidation.UtlChangeCursor(0);
+                gAzDegreesCentreLine = nESWview.SelectedIndex * 90;
+                setFOVrange();
+                drawChart(false);
+                FieldValidation.UtlChangeCursor(1);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// A left-button drag pans the bitmap. Every move shows the altitude/azimuth and RA/Dec under
+        /// the pointer, and makes the first drawn object within StarChartMouseProximity pixels the
+        /// current object, which the right-click menu, details, slew and track work on.
+        /// </summary>
+        private void img_MouseMove(object sender, MouseEventArgs e)
+        {
+            try
+            {
+                if (gLeftMousePressed)
+                {
+                    // measured from the press point and the offset the bitmap had then
+                    gImgCurrOffset.X = gImgMouseClickPos.X + e.X - gLeftMouseDown.X;
+                    gImgCurrOffset.Y = gImgMouseClickPos.Y + e.Y - gLeftMouseDown.Y;
+                    picAltAzChart.Refresh();
+                }
+
+                // The pointer in bitmap pixels, then as a plane offset from the projection origin,
+                // which the bitmap holds where drawAltAzGrid put it with the resting offset.
+                int bmpX = e.X - gImgCurrOffset.X;
+                int bmpY = e.Y - gImgCurrOffset.Y;
+                double planeX = bmpX - (gBitmapVirtualSize.X / 2d + gBitmapVirtualSize.X + gEndOfDragOffset.X);
+                double planeY = g90DegreeAltYPos + gBitmapVirtualSize.Y + gEndOfDragOffset.Y - bmpY;
+                StereoXYToAltAz(planeX, planeY, gStereoSphereRadius, ref gCurrMouseAltitude, ref gCurrMouseAzimuth);
+                txtAltAz.Text = gCurrMouseAltitude.ToString("+00;-00", System.Globalization.CultureInfo.InvariantCulture) + " / " + gCurrMouseAzimuth.ToString("000", System.Globalization.CultureInfo.InvariantCulture);
+                displayRADecFromAltAz(gCurrMouseAltitude, gCurrMouseAzimuth);
+
+                currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.noObject;
+                txtItemDescription.Text = currentDSOobject.noObject;
+                picAltAzChart.Cursor = Cursors.Default;
+                foreach (ChartObjectsDataSets.AllChartObjects c in gChartObjects)
+                {
+                    if (Math.Abs(c.Xpos - bmpX) <= currentDSOobject.StarChartMouseProximity && Math.Abs(c.YPos - bmpY) <= currentDSOobject.StarChartMouseProximity)
+                    {
+                        currentDSOobject.chartCatalogueType = c.type;
+                        currentDSOobject.nbr = c.code;
+                        currentDSOobject.NGCorIC = c.NGCorIC;
+                        currentDSOobject.constCode = c.constCode;
+                        currentDSOobject.constFullName = c.ConstFullName;
+                        currentDSOobject.commonName = c.commonName;
+                        currentDSOobject.fullDescription = c.fullDescription;
+                        currentDSOobject.oneLineDescription = c.oneLineDescription;
+                        currentDSOobject.mag = c.mag;
+                        currentDSOobject.size = c.size;
+                        currentDSOobject.magAndSize = c.magAndSize;
+                        currentDSOobject.chartObjectType = c.chartObjectType;
+                        currentDSOobject.raStr = c.RAstr;
+                        currentDSOobject.decStr = c.Decstr;
+                        currentDSOobject.raDouble = c.RA;
+                        currentDSOobject.decDouble = c.Dec;
+                        txtItemDescription.Text = c.oneLineDescription;
+                        txtRADec.Text = c.RAstr + " / " + c.Decstr;
+                        picAltAzChart.Cursor = Cursors.Cross;
+                        showCurrentObjectImage();
+                        break;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Fills the DSO image window, when shown, for the current object: the catalogue picture for
+        /// Messier, Caldwell and NGC/IC objects, otherwise the no-image label.
+        /// </summary>
+        private void showCurrentObjectImage()
+        {
+            if (!gbObjectImage.Visible)
+            {
+                return;
+            }
+
+            Image img = null;
+            switch (currentDSOobject.chartCatalogueType)
+            {
+                case ChartObjectsDataSets.CatalogueType.Messier:
+                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.messier);
+                    break;
+                case ChartObjectsDataSets.CatalogueType.Caldwell:
+                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.caldwell);
+                    break;
+                case ChartObjectsDataSets.CatalogueType.NGC2021:
+                    img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
+                    break;
+                case ChartObjectsDataSets.CatalogueType.NGCFinest:
+                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
+                    break;
+            }
+
+            gbObjectImage.Text = GetCurrObjectName();
+            LblImgMagSize.Text = currentDSOobject.magAndSize;
+            picObjectImage.Image = img;
+            LblNoImageAvailable.Visible = img is null;
+        }
+
+        /// <summary>
+        /// With "Sync to system" on, the chart follows the clock; each picker's ValueChanged
+        /// redraws.
+        /// </summary>
+        private void tmrNow_Tick(object sender, EventArgs e)
+        {
+            try
+            {
+                dtpDateLocal.Value = DateTime.Now;
+                dtpTimeLocal.Value = DateTime.Now;
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Rebuilds the bitmap for the picture box's new size and redraws. The radius follows the
+        /// height, so zoom and drag are kept. Both the form and the picture box raise it; nothing is
+        /// done while loading or minimised, when the box can be 0 pixels.
+        /// </summary>
+        private void frmChartAltAzView_Resize(object sender, EventArgs e)
+        {
+            try
+            {
+                if (gLoading || WindowState == FormWindowState.Minimized || picAltAzChart.Width == 0 || picAltAzChart.Height == 0)
+                {
+                    return;
+                }
+
+                if (gBitmapVirtualSize.Y > 0)
+                {
+                    gStereoSphereRadius = gStereoSphereRadius * picAltAzChart.Height / gBitmapVirtualSize.Y;
+                }
+
+                gBitmapVirtualSize.X = picAltAzChart.Width;
+                gBitmapVirtualSize.Y = picAltAzChart.Height;
+                gBitmapPhysicalSize.X = picAltAzChart.Width * gBitmapToPictureboxRatio;
+                gBitmapPhysicalSize.Y = picAltAzChart.Height * gBitmapToPictureboxRatio;
+                gImgCurrOffset.X = -picAltAzChart.Width;
+                gImgCurrOffset.Y = -picAltAzChart.Height;
+                createBitmap(gBitmapPhysicalSize.X, gBitmapPhysicalSize.Y);
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void frmConstStereoGraphic_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            try
+            {
+                // Puts the MDI background logo back once this chart has closed.
+                My.MyProject.Forms.frmMDI.RestablishMDILogo();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Redraws the chart with the current layers, limits, date and view.
+        /// </summary>
+        private void reDrawChart()
+        {
+            try
+            {
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Puts in force the view that the direction and field-of-view combo boxes show, with the
+        /// azimuth range they give. Load runs it once the controls are set up.
+        /// </summary>
+        private void startup()
+        {
+            try
+            {
+                gAzDegreesCentreLine = Math.Max(nESWview.Items.IndexOf(nESWview.Text), 0) * 90;
+                gFOVdegrees = Convert.ToInt32(cbFOV.Text, System.Globalization.CultureInfo.InvariantCulture);
+                setFOVrange();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Back to the view the window opens with: facing south over 240 degrees (the combo boxes'
+        /// designer values), zoom 1, no drag. The chart is redrawn once.
+        /// </summary>
+        private void ResetViewToStartupView()
+        {
+            try
+            {
+                // gLoading keeps the combo boxes' handlers from redrawing on the way.
+                gLoading = true;
+                nESWview.Text = "South";
+                cbFOV.Text = "240";
+                gLoading = false;
+                gZoomAmount = 1d;
+                gStereoSphereRadius = gBitmapVirtualSize.Y * gRScaleFactor;
+                gImgCurrOffset.X = -gBitmapVirtualSize.X;
+                gImgCurrOffset.Y = -gBitmapVirtualSize.Y;
+                gEndOfDragOffset.X = 0;
+                gEndOfDragOffset.Y = 0;
+                gLeftMousePressed = false;
+                lblZoomFactor.Text = "Zoom: " + Math.Truncate(gZoomAmount) + " of " + g90DegreeYmargin;
+                startup();
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                gLoading = false;
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Turns the view to the compass direction nearest the constellation pConstCode at the
+        /// chart's date and time, and redraws. With pShowLocation its altitude and azimuth are
+        /// reported and, when above the horizon, its centre is flashed, as Find does for objects.
+        /// </summary>
+        private void showUserSelectedConstellation(string pConstCode, bool pShowLocation)
+        {
+            try
+            {
+                for (int i = 1; i <= ChartObjectsDataSets.totalConst; i++)
+                {
+                    if (string.Equals(ChartObjectsDataSets.constellations[i].code, pConstCode, StringComparison.OrdinalIgnoreCase))
+                    {
+                        int x = 0, y = 0;
+                        double alt = 0d, az = 0d;
+                        calcXYfromRADec(ChartObjectsDataSets.constellations[i].MidRA, ChartObjectsDataSets.constellations[i].MidDec, ref x, ref y, ref az, ref alt);
+                        gLoading = true;
+                        nESWview.SelectedIndex = (int)Math.Round(az / 90d) % 4;
+                        gLoading = false;
+                        gAzDegreesCentreLine = nESWview.SelectedIndex * 90;
+                        setFOVrange();
+                        drawChart(false);
+                        if (pShowLocation)
+                        {
+                            string msg = ChartObjectsDataSets.constellations[i].Name + "\r\n\r\nAltitude = " + Math.Round(alt).ToString(System.Globalization.CultureInfo.InvariantCulture) + ", Azimuth = " + Math.Round(az).ToString(System.Globalization.CultureInfo.InvariantCulture);
+                            if (alt < 0d)
+                            {
+                                msg += "\r\n\r\nBELOW HORIZON.";
+                            }
+
+                            AwbMsg.MsgOK(msg);
+                            if (alt >= 0d)
+                            {
+                                showFindLocation(ChartObjectsDataSets.constellations[i].MidRA, ChartObjectsDataSets.constellations[i].MidDec);
+                            }
+                        }
+
+                        return;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                gLoading = false;
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
     }
 }

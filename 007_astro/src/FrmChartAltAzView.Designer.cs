@@ -827,4 +827,218 @@ public partial class FrmChartAltAzView : Form
             }
         }
     }
+
+    internal virtual ToolStripButton btnBlackOnWhite
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _btnBlackOnWhite;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_btnBlackOnWhite is object)
+            {
+                _btnBlackOnWhite.Click -= btnBlackOnWhite_Click;
+            }
+
+            _btnBlackOnWhite = value;
+            if (_btnBlackOnWhite is object)
+            {
+                _btnBlackOnWhite.Click += btnBlackOnWhite_Click;
+            }
+        }
+    }
+
+    internal virtual ToolStripButton btnShowMoon
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _btnShowMoon;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_btnShowMoon is object)
+            {
+                _btnShowMoon.Click -= showRADec_Click;
+            }
+
+            _btnShowMoon = value;
+            if (_btnShowMoon is object)
+            {
+                _btnShowMoon.Click += showRADec_Click;
+            }
+        }
+    }
+
+    internal virtual ToolStripMenuItem chkDisplayBlackOnWhite
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _chkDisplayBlackOnWhite;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_chkDisplayBlackOnWhite is object)
+            {
+                _chkDisplayBlackOnWhite.CheckStateChanged -= chkDisplayBlackOnWhite_CheckStateChanged;
+            }
+
+            _chkDisplayBlackOnWhite = value;
+            if (_chkDisplayBlackOnWhite is object)
+            {
+                _chkDisplayBlackOnWhite.CheckStateChanged += chkDisplayBlackOnWhite_CheckStateChanged;
+            }
+        }
+    }
+
+    internal virtual ToolStripMenuItem chkDisplayASCOMScopeStatus
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _chkDisplayASCOMScopeStatus;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_chkDisplayASCOMScopeStatus is object)
+            {
+                _chkDisplayASCOMScopeStatus.CheckStateChanged -= chkDisplayASCOMScopeStatus_CheckStateChanged;
+                _chkDisplayASCOMScopeStatus.Click -= chkDisplayASCOMScopeStatus_Click;
+            }
+
+            _chkDisplayASCOMScopeStatus = value;
+            if (_chkDisplayASCOMScopeStatus is object)
+            {
+                _chkDisplayASCOMScopeStatus.CheckStateChanged += chkDisplayASCOMScopeStatus_CheckStateChanged;
+                _chkDisplayASCOMScopeStatus.Click += chkDisplayASCOMScopeStatus_Click;
+            }
+        }
+    }
+
+    internal virtual ToolStripMenuItem chkDisplayObjectImage
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _chkDisplayObjectImage;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_chkDisplayObjectImage is object)
+            {
+                _chkDisplayObjectImage.Click -= menuDisplayStars_Click;
+            }
+
+            _chkDisplayObjectImage = value;
+            if (_chkDisplayObjectImage is object)
+            {
+                _chkDisplayObjectImage.Click += menuDisplayStars_Click;
+            }
+        }
+    }
+
+    internal virtual UCASCOMscopeSummary UCASCOMSummary
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _UCASCOMSummary;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            _UCASCOMSummary = value;
+        }
+    }
+
+    internal virtual ToolStripMenuItem RightClickMenuTrackCurrObjectPos
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _RightClickMenuTrackCurrObjectPos;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_RightClickMenuTrackCurrObjectPos is object)
+            {
+                _RightClickMenuTrackCurrObjectPos.Click -= RightClickMenuTrackCurrObjectPos_Click;
+            }
+
+            _RightClickMenuTrackCurrObjectPos = value;
+            if (_RightClickMenuTrackCurrObjectPos is object)
+            {
+                _RightClickMenuTrackCurrObjectPos.Click += RightClickMenuTrackCurrObjectPos_Click;
+            }
+        }
+    }
+
+    internal virtual ToolStripMenuItem menuDisplayMoon
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _menuDisplayMoon;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_menuDisplayMoon is object)
+            {
+                _menuDisplayMoon.Click -= menuDisplayStars_Click;
+            }
+
+            _menuDisplayMoon = value;
+            if (_menuDisplayMoon is object)
+            {
+                _menuDisplayMoon.Click += menuDisplayStars_Click;
+            }
+        }
+    }
+
+    internal virtual ToolStripMenuItem menuDisplayCelestialEquator
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _menuDisplayCelestialEquator;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            if (_menuDisplayCelestialEquator is object)
+            {
+                _menuDisplayCelestialEquator.Click -= menuDisplayStars_Click;
+            }
+
+            _menuDisplayCelestialEquator = value;
+            if (_menuDisplayCelestialEquator is object)
+            {
+                _menuDisplayCelestialEquator.Click += menuDisplayStars_Click;
+            }
+        }
+    }
+
+    internal virtual UCclocks UCclocks
+    {
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        get
+        {
+            return _UCclocks;
+        }
+        [MethodImpl(MethodImplOptions.Synchronized)]
+        set
+        {
+            _UCclocks = value;
+        }
+    }
 }

@@ -148,6 +148,7 @@ namespace astro
         private int g90DegreeAltYPos;
         private const int g90DegreeYmargin = 30;
         private double gStereoSphereRadius;
+        private double gDrawnStereoSphereRadius;  // the radius the chart on screen was drawn with
         private const double gRScaleFactor = 0.47; // the radius angular scale value for sky_alt
         /// <summary>
         /// The scale moves in steps of 100 between the limits below, so 99 steps take it from 100
