@@ -1126,7 +1126,6 @@ namespace astro
             }
             catch (Exception ex)
             {
-                gLoading = false;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
@@ -1174,7 +1173,6 @@ namespace astro
             }
             catch (Exception ex)
             {
-                gLoading = false;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
