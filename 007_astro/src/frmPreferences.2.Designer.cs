@@ -419,6 +419,7 @@ namespace astro
             _tabPreferences.TabIndex = 1;
             _tabPreferences.SelectedIndexChanged += new System.EventHandler(TabPreferences_SelectedIndexChanged);
             _tabPreferences.Deselecting += new System.Windows.Forms.TabControlCancelEventHandler(TabPreferences_Deselecting);
+            // Behaviour Tab
             // 
             // _tabBehaviour
             // 
@@ -436,6 +437,7 @@ namespace astro
             _tabBehaviour.TabIndex = 0;
             _tabBehaviour.Text = "Startup";
             _tabBehaviour.UseVisualStyleBackColor = true;
+            // Behaviour controls
             // 
             // _chkAltAzMaximisedAtStartup
             // 
@@ -582,6 +584,7 @@ namespace astro
             _rgSolid.TabIndex = 70;
             _rgSolid.Text = "Solid Colour:";
             _rgSolid.UseVisualStyleBackColor = false;
+            // Star Charts Tab
             // 
             // _TabStarCharts
             // 

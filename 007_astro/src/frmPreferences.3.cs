@@ -13,6 +13,9 @@ namespace astro {
 		/// </summary>
 		[System.Diagnostics.DebuggerStepThrough()]
 		private void InitializeComponentPart2() {
+			// Note: The following procedure is required by the Windows Form Designer
+			// It can be modified using the Windows Form Designer.  
+			// Do not modify it using the code editor.
 			System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(frmPreferences));
 
 			// 

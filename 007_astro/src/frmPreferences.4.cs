@@ -8,6 +8,7 @@ namespace astro
     public partial class frmPreferences : Form
     {
         /// <summary>
+        /// Builds the Colours &amp; Fonts and NGC/IC filter tabs; debugger skips stepping in.
         /// Layout only; DebuggerStepThrough keeps the debugger from stepping into it.
         /// </summary>
         [DebuggerStepThrough]
