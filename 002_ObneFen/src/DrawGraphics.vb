@@ -2,7 +2,6 @@ Imports System
 Imports System.Drawing.Drawing2D
 Imports System.Drawing
 Imports System.Windows
-Imports EvroRio.VALRILINExceptionHandler
 
 ''' <summary>
 ''' Draws onto one bitmap through a Graphics object and keeps a current pen position for line-to
@@ -143,6 +142,19 @@ Public Class DrawGraphics
       mGraphics.DrawLine(lPen, VALRILINCurrentX, VALRILINCurrentY, x, y)
       VALRILINCurrentX = x
       VALRILINCurrentY = y
+    End Using
+
+  End Sub
+
+  ''' <summary>
+  ''' Draws a cardinal spline through lpoints from the first point over pSegments segments, so
+  ''' pSegments + 1 points are joined; the points after them only shape the last segment's bend.
+  ''' </summary>
+  Public Sub ValrilinDrawCurve(ByVal lpoints() As Point, ByVal colour As Color, ByVal pSegments As Integer, Optional ByVal pLineWidth As Integer = 1, Optional ByVal pTension As Single = 0.5)
+
+    If mGrphicsSet = False Then Throw graphicsObjectNotSet
+    Using lPen As New Pen(colour, pLineWidth)
+      mGraphics.DrawCurve(lPen, lpoints, 0, pSegments, pTension)
     End Using
 
   End Sub
