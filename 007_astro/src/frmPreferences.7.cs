@@ -300,6 +300,8 @@ namespace astro
             StartPosition = FormStartPosition.CenterScreen;
             Text = "Preferences";
             Load += new System.EventHandler(this.frmPreferences_Load);
+            FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmPreferences_FormClosing);
+            FormClosed += new System.Windows.Forms.FormClosedEventHandler(this.frmPreferences_FormClosed);
             _tabPreferences.ResumeLayout(false);
             _tabBehaviour.ResumeLayout(false);
             _tabBehaviour.PerformLayout();

@@ -106,11 +106,11 @@ namespace astro
                 globalSettings.UserLatitude = dLatitude;
                 globalSettings.UserLongitude = dLongitude;
 
-                // The format has a negative section first and a positive section second. This
+                // The format has a positive section first and a negative section second. This
                 // shows an explicit sign and pads the degrees, for example 51.5 becomes "+51.5"
                 // and -0.1278 becomes "-000.1278".
-                txtCalcLatitude.Text = globalSettings.UserLatitude.ToString("-00.0###;+00.0###", CultureInfo.InvariantCulture);
-                txtCalcLongitude.Text = globalSettings.UserLongitude.ToString("-000.0###;+000.0###", CultureInfo.InvariantCulture);
+                txtCalcLatitude.Text = globalSettings.UserLatitude.ToString("+00.0###;-00.0###", CultureInfo.InvariantCulture);
+                txtCalcLongitude.Text = globalSettings.UserLongitude.ToString("+000.0###;-000.0###", CultureInfo.InvariantCulture);
               
                 functionReturnValue = true;
             }

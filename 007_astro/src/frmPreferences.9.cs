@@ -48,7 +48,9 @@ namespace astro
 
                 foreach (TimeZoneInfo timeZone in lTimeZones)
                 {
-                    lTimeZonesDT.Rows.Add(timeZone.DisplayName, timeZone.Id);
+                    // Mono's display names are abbreviations such as "CET", shared by many zones,
+                    // so the id is shown beside them.
+                    lTimeZonesDT.Rows.Add(timeZone.DisplayName + " - " + timeZone.Id, timeZone.Id);
                 }
                 cbTimeZones.DataSource = lTimeZonesDT;
 

@@ -8,9 +8,9 @@ namespace astro
         // Required by the Windows Form Designer
         private System.ComponentModel.IContainer components;
 
-        // True while startup() fills the controls from the settings, so change handlers leave
-        // the values alone.
-        private bool gStartup;
+        // True until the form is loaded and while startup() fills the controls from the
+        // settings, so the change handlers neither redraw nor validate half-filled controls.
+        private bool gStartup = true;
 
         private readonly DataAccessLayer dal = new DataAccessLayer();
 

@@ -596,8 +596,8 @@ namespace astro
 
                 mySettings.StartupFirstUse = true;
                 // This must be a system time zone id, because InitGlobals passes it to
-                // FindSystemTimeZoneById.
-                mySettings.UserTZID = "GMT Standard Time";
+                // FindSystemTimeZoneById; Mono knows the IANA ids only.
+                mySettings.UserTZID = "Europe/London";
                 mySettings.UserLatitudeDegs = 52;
                 mySettings.UserLatitudeMins = 0;
                 mySettings.UserLatitudeSecs = 0;
