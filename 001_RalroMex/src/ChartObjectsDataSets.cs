@@ -37,6 +37,11 @@ public sealed class ChartObjectsDataSets
         noObject,
         comet,
         meteorShower,
+        asteroid,
+        diffuseNebula,
+        userDefinedDSO,
+        artificialSatellite,
+        constellation,
     }
 
     /// <summary>

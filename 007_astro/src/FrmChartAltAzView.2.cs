@@ -247,7 +247,7 @@ namespace astro
                             if (isAltAzInProectionView((int)Math.Round(currRA), (int)Math.Round(currAlt)) && currRA > 0)
                             {
                                 gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_QUASAR, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
-                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_QUASARS, I, currX, currY);
+                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Quasar, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
                                 gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;
@@ -864,7 +864,7 @@ namespace astro
                                 else
                                     gdco.DrawStar((int)Math.Round(RalroMex.ChartObjectsDataSets.starsMag9.pos[I].MagVisual), currX, currY, "");
 
-                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_STARS, I, currX, currY);
+                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Star, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 // print name of the star
                                 if (showStars.Checked && RalroMex.ChartObjectsDataSets.starsMag9.pos[I].MagVisual <= Convert.ToSingle(txtDisplayStarNamesToMag.Text) & showStarNames.Checked)
@@ -928,7 +928,7 @@ namespace astro
                                 // The magnitude is rounded to a whole number for the symbol size.
                                 // The label still shows the exact value.
                                 gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_G2V_STAR, "G2V", false, currX, currY, (float)(int)Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[I].Mag));
-                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_G2V_STAR, I, currX, currY);
+                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
                                 gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;

@@ -134,7 +134,7 @@ public partial class FrmChartAltAzView : Form
                     gGraphics.ValrilinPrintText("M " + ChartObjectsDataSets.messier[i].no.ToString(CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                     // Record each plotted object with its catalogue type, table index and screen
                     // position so that a click on the chart can find it.
-                    newObject = currentDSOobject.setValues(CatalogueType.MSR, i, outX, outY);
+                    newObject = currentDSOobject.setValues(CatalogueType.Messier, i, outX, outY);
                     gChartObjects.Add(newObject);
                 }
             }
@@ -182,7 +182,7 @@ public partial class FrmChartAltAzView : Form
                     gGraphics.ValrilinPrintText(ChartObjectsDataSets.planetData.pname[i], gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                     // Planets are recorded under the solar-system catalogue type, with the planet
                     // number as the index.
-                    newObject = currentDSOobject.setValues(CatalogueType.SYS, i, outX, outY);
+                    newObject = currentDSOobject.setValues(CatalogueType.Planet, i, outX, outY);
                     gChartObjects.Add(newObject);
                 }
             }
@@ -213,7 +213,7 @@ public partial class FrmChartAltAzView : Form
                     gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
                     gGraphics.VALRILINCurrentY = outY - TEXT_OFF;
                     gGraphics.ValrilinPrintText("C " + ChartObjectsDataSets.caldwell[i].no.ToString(CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
-                    newObject = currentDSOobject.setValues(CatalogueType.CLD, i, outX, outY);
+                    newObject = currentDSOobject.setValues(CatalogueType.Caldwell, i, outX, outY);
                     gChartObjects.Add(newObject);
                 }
             }
@@ -249,7 +249,7 @@ public partial class FrmChartAltAzView : Form
                             gGraphics.ValrilinPrintText("NGC " + ChartObjectsDataSets.NGCFinest.pos[i].id, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                         else
                             gGraphics.ValrilinPrintText("IC " + ChartObjectsDataSets.NGCFinest.pos[i].id, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
-                        newObject = currentDSOobject.setValues(CatalogueType.NGCFINEST, i, outX, outY);
+                        newObject = currentDSOobject.setValues(CatalogueType.NGCFinest, i, outX, outY);
                         // The index recorded is the position in the NGCFinest table, not the NGC
                         // or IC number.
                         gChartObjects.Add(newObject);
@@ -285,7 +285,7 @@ public partial class FrmChartAltAzView : Form
                     // other catalogue labels.
                     gGraphics.VALRILINCurrentY = y;
                     gGraphics.ValrilinPrintText("OBL: " + ChartObjectsDataSets.ObsListObjects[i].designation, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
-                    newObject = currentDSOobject.setValues(CatalogueType.MYOBJECTS, i, x, y);
+                    newObject = currentDSOobject.setValues(CatalogueType.observationListObject, i, x, y);
                     gChartObjects.Add(newObject);
                 }
             }
@@ -327,7 +327,7 @@ public partial class FrmChartAltAzView : Form
                         else
                             s = "IC " + ChartObjectsDataSets.NGC2021.pos[i].no.ToString(CultureInfo.InvariantCulture);
                         gGraphics.ValrilinPrintText(s, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
-                        newObject = currentDSOobject.setValues(CatalogueType.NGCIC, i, outX, outY);
+                        newObject = currentDSOobject.setValues(CatalogueType.NGC2021, i, outX, outY);
                         gChartObjects.Add(newObject);
                     }
                 }
@@ -503,7 +503,7 @@ public partial class FrmChartAltAzView : Form
             gCalc.DecimalToHMS(dec, ref Dech, ref Decm, ref Decs);
 
             // add to chartObjects list
-            newObject = currentDSOobject.setSunValues(CatalogueType.SUNOBJECT, outX, outY, "Sun", RAh.ToString("00", CultureInfo.InvariantCulture) + ":" + RAm.ToString("00", CultureInfo.InvariantCulture), Dech.ToString("00", CultureInfo.InvariantCulture) + ":" + Decm.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + sun.RiseStrHorizon + ", set: " + sun.SetStrHorizon, (-26.74d).ToString(), "31'27 - 32'32", "", ra, dec);
+            newObject = currentDSOobject.setSunValues(CatalogueType.Star, outX, outY, "Sun", RAh.ToString("00", CultureInfo.InvariantCulture) + ":" + RAm.ToString("00", CultureInfo.InvariantCulture), Dech.ToString("00", CultureInfo.InvariantCulture) + ":" + Decm.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + sun.RiseStrHorizon + ", set: " + sun.SetStrHorizon, (-26.74d).ToString(), "31'27 - 32'32", "", ra, dec);
             gChartObjects.Add(newObject);
         }
         catch (Exception ex)
@@ -549,7 +549,7 @@ public partial class FrmChartAltAzView : Form
             gCalc.DecimalToHMS(moonDec, ref Dech, ref Decm, ref Decs);
             // The RA and Dec text shows hours or degrees and minutes only; the seconds are
             // dropped.
-            newChartObject = currentDSOobject.setMoonValues(CatalogueType.MOONOBJECT, outX, outY, "Moon", RAh.ToString("00", CultureInfo.InvariantCulture) + ":" + RAm.ToString("00", CultureInfo.InvariantCulture), Dech.ToString("00", CultureInfo.InvariantCulture) + ":" + Decm.ToString("00", CultureInfo.InvariantCulture), moonDat.riseSetEvents.pMoonRiseSetMsg + "  Phase: " + Convert.ToInt32(moonDat.phasePcnt).ToString(CultureInfo.InvariantCulture) + "%", "", "", "", moonRA, moonDec);
+            newChartObject = currentDSOobject.setMoonValues(CatalogueType.Moon, outX, outY, "Moon", RAh.ToString("00", CultureInfo.InvariantCulture) + ":" + RAm.ToString("00", CultureInfo.InvariantCulture), Dech.ToString("00", CultureInfo.InvariantCulture) + ":" + Decm.ToString("00", CultureInfo.InvariantCulture), moonDat.riseSetEvents.pMoonRiseSetMsg + "  Phase: " + Convert.ToInt32(moonDat.phasePcnt).ToString(CultureInfo.InvariantCulture) + "%", "", "", "", moonRA, moonDec);
 
             // add to chartObjects list
             gChartObjects.Add(newChartObject);

@@ -661,7 +661,7 @@ namespace astro
 					RightClickMenuCurrObjectDetails.Text = "Show details for current object";
 					RightClickAddCurrObjectTargetList.Text = "Add current object to observation list";
 
-					if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.chartcatNoObject)
+					if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
 					{
 						// load up the name of the current object
 						string tmpCurrObjectTitle = GetCurrObjectName();
@@ -672,7 +672,7 @@ namespace astro
 					}
 
 
-					if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.chartcatNoObject)
+					if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
 					{
 						RightClickMenuCurrObjectDetails.Enabled = true;
 						RightClickAddCurrObjectTargetList.Enabled = true;
@@ -695,7 +695,7 @@ namespace astro
 
 
 					// Objects already on the observation list cannot be added again.
-					if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.chartcatObservable)
+					if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.observationListObject)
 					{
 						RightClickAddCurrObjectTargetList.Enabled = false;
 					}
@@ -704,7 +704,7 @@ namespace astro
 					RightClickMenuSyncToCurrObject.Text = "Sync to selected object's position";
 
 
-					if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.chartcatNoObject)
+					if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
 					{
 						string tmpCurrObjectTitle = GetCurrObjectName();
 						RightClickMenuSlewToCurrObject.Text = "Slew scope to " + tmpCurrObjectTitle;
@@ -716,7 +716,7 @@ namespace astro
 						RightClickMenuSlewToCurrObject.Enabled = true;
 						RightClickMenuSyncToCurrObject.Enabled = true;
 
-						if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.chartcatNoObject)
+						if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.noObject)
 						{
 							RightClickMenuSlewToCurrObject.Enabled = false;
 							RightClickMenuSyncToCurrObject.Enabled = false;
@@ -799,29 +799,29 @@ namespace astro
 		private string GetCurrObjectName()
 		{
 			string returnValue = "No current object";
-			if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.chartcatNoObject)
+			if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
 			{
 				switch (currentDSOobject.chartCatalogueType)
 				{
-					case ChartObjectsDataSets.CatalogueType.chartcatCaldwellDeepSky:
+					case ChartObjectsDataSets.CatalogueType.Caldwell:
 						{
 							returnValue = "Caldwell " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatMessier:
+					case ChartObjectsDataSets.CatalogueType.Messier:
 						{
 							returnValue = "Messier " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatHerschelOpenClusters:
+					case ChartObjectsDataSets.CatalogueType.herschel:
 						{
 							returnValue = "Herschel " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatICDeepSky:
+					case ChartObjectsDataSets.CatalogueType.NGC2021:
 						{
 							// IC-type entries with an "N" flag are titled as NGC.
 							if (currentDSOobject.NGCorIC == "N")
@@ -836,55 +836,55 @@ namespace astro
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatNGCDeepSky:
+					case ChartObjectsDataSets.CatalogueType.NGCFinest:
 						{
 							returnValue = "NGC " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatPlanet:
+					case ChartObjectsDataSets.CatalogueType.Planet:
 						{
 							returnValue = "Planet " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatCustom:
+					case ChartObjectsDataSets.CatalogueType.Star:
 						{
 							returnValue = currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatQuasar:
+					case ChartObjectsDataSets.CatalogueType.Quasar:
 						{
 							returnValue = "Quasar " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatMoon:
+					case ChartObjectsDataSets.CatalogueType.Moon:
 						{
 							returnValue = "Moon";
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatStar:
+					case ChartObjectsDataSets.CatalogueType.G2Vstar:
 						{
 							returnValue = "G2V star HIP " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatObservable:
+					case ChartObjectsDataSets.CatalogueType.observationListObject:
                             {
 							returnValue = "Observation list object " + currentDSOobject.nbr;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatArtSat:
+					case ChartObjectsDataSets.CatalogueType.artificialSatellite:
                             {
 							returnValue = currentDSOobject.fullDescription;
 							break;
 						}
 
-					case ChartObjectsDataSets.CatalogueType.chartcatMeteorShower:
+					case ChartObjectsDataSets.CatalogueType.meteorShower:
 						{
 							returnValue = "Meteor Shower";
 							break;

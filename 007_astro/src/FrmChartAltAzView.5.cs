@@ -6,6 +6,7 @@ using astro.My;
 using ASCOM;
 using ASCOM.Common.DeviceInterfaces;
 using RalroMex;
+using static RalroMex.ChartObjectsDataSets;
 using ObneFen;
 using EvroRio;
 using RenroNex;
@@ -149,7 +150,7 @@ namespace astro
             {
                 // A selection needs both a left click and an object under the pointer. The
                 // non-short-circuit & evaluates both sides.
-                if ((e.Button == MouseButtons.Left) & (currentDSOobject.chartCatalogueType != CatalogueType.None))
+                if ((e.Button == MouseButtons.Left) & (currentDSOobject.chartCatalogueType != CatalogueType.noObject))
                 {
                     string lcurrObject = GetCurrObjectName();
                     // The same name is stored in the selection and shown in the label, so the two
@@ -170,7 +171,7 @@ namespace astro
         /// </summary>
         private void RightClickMenuCurrObjectDetails_Click(object sender, EventArgs e)
         {
-            if (currentDSOobject.chartCatalogueType != CatalogueType.None)
+            if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
             {
                 FieldValidation.UtlChangeCursor(ECursor.Wait);
                 Image ltempImage = null;
@@ -194,7 +195,7 @@ namespace astro
 
                 // IC objects still fetch an image, but the false flag means the placeholder below
                 // replaces it.
-                case CatalogueType.NGC:
+                case CatalogueType.NGC2021:
                     ltempImage = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                     if (currentDSOobject.NGCorIC == "N") {
                         titleStr = "NGC " + currentDSOobject.nbr;
@@ -205,7 +206,7 @@ namespace astro
                     }
                     break;
 
-                case CatalogueType.NGCBest:
+                case CatalogueType.NGCFinest:
                     ltempImage = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                     titleStr = "NGC " + currentDSOobject.nbr;
                     lObtainImagefromFolder = true;
@@ -222,12 +223,12 @@ namespace astro
                     lObtainImagefromFolder = false;
                     break;
 
-                case CatalogueType.HYG:
+                case CatalogueType.G2Vstar:
                     titleStr = "G2V star HIP " + currentDSOobject.nbr;
                     lObtainImagefromFolder = false;
                     break;
 
-                case CatalogueType.targetList:
+                case CatalogueType.observationListObject:
                     titleStr = "Observation List Object";
                     lObtainImagefromFolder = false;
                     break;
@@ -237,7 +238,7 @@ namespace astro
                     lObtainImagefromFolder = false;
                     break;
 
-                case CatalogueType.quasar:
+                case CatalogueType.Quasar:
                     titleStr = "Quasar " + currentDSOobject.nbr;
                     lObtainImagefromFolder = false;
                     break;
@@ -269,7 +270,7 @@ namespace astro
             {
                 // Right-clicking empty sky also clears the selection used for slewing.
                 lblLastObjectSelected.Text = "Last Object Selected: None";
-                scopeTargetObject.LastObjectSelected.objType = CatalogueType.None;
+                scopeTargetObject.LastObjectSelected.objType = CatalogueType.noObject;
             }
         }
 
@@ -281,7 +282,7 @@ namespace astro
                 // gCurrDec. Otherwise it centres on the object's coordinates.
                 float lRA = (float)gCurrRA;
                 float lDec = (float)gCurrDec;
-                if (currentDSOobject.chartCatalogueType != CatalogueType.None) {
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject) {
                     lRA = (float)currentDSOobject.raDouble;
                     lDec = (float)currentDSOobject.decDouble;
                 }
@@ -295,7 +296,7 @@ namespace astro
 
         private void RightClickMenuSlewToCurrObject_Click(object sender, EventArgs e)
         {
-            if (currentDSOobject.chartCatalogueType != CatalogueType.None)
+            if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
             {
                 // Selection is recorded before the slew, because SlewScopeToSelectedObject reads
                 // LastObjectSelected rather than the current object.
@@ -325,11 +326,11 @@ namespace astro
                     return;
                 }
 
-                if (scopeTargetObject.LastObjectSelected.objType != CatalogueType.None)
+                if (scopeTargetObject.LastObjectSelected.objType != CatalogueType.noObject)
                 {
 
                     // The name is used only for display and for the scope call. Meteor shower,
-                    // target, targetList and None leave it empty, and a slew is still attempted
+                    // userDefinedDSO, observationListObject and noObject leave it empty, and a slew is still attempted
                     // with an empty name.
                     switch (scopeTargetObject.LastObjectSelected.objType) {
 
@@ -341,11 +342,11 @@ namespace astro
                         lslewedObject = "Messier " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
-                    case CatalogueType.NGC:
+                    case CatalogueType.NGC2021:
                         lslewedObject = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
-                    case CatalogueType.NGCBest:
+                    case CatalogueType.NGCFinest:
                         lslewedObject = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
@@ -357,7 +358,7 @@ namespace astro
                         lslewedObject = "Star " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
-                    case CatalogueType.quasar:
+                    case CatalogueType.Quasar:
                         lslewedObject = "Quasar " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
@@ -368,13 +369,13 @@ namespace astro
                     case CatalogueType.meteorShower:
                         break;
 
-                    case CatalogueType.target:
+                    case CatalogueType.userDefinedDSO:
                         break;
 
-                    case CatalogueType.targetList:
+                    case CatalogueType.observationListObject:
                         break;
 
-                    case CatalogueType.None:
+                    case CatalogueType.noObject:
                         break;
                     }
 
@@ -392,7 +393,7 @@ namespace astro
                     }
                     else
                     {
-                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
+                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                         lblLastObjectSlewedTo.Text = "Last object slewed to: None";
                     }
                     // The chart is redrawn after success or failure so the slew state shown stays
@@ -406,7 +407,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
+                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
@@ -440,7 +441,7 @@ namespace astro
         {
             try
             {
-                if (currentDSOobject.chartCatalogueType != CatalogueType.None) {
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject) {
                     // Adding to the list needs an object under the pointer.
                     xmlh.AddCurrentObjectToObsListXMLFile();
                 }
@@ -542,7 +543,7 @@ namespace astro
         {
             try
             {
-                if (currentDSOobject.chartCatalogueType != CatalogueType.None)
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
                 {
                     // Each call opens a new non-modal tracking window holding a copy of the
                     // current name and coordinates, so several can be open at once.
@@ -766,7 +767,7 @@ namespace astro
             catch (Exception ex)
             {
                 // A failure clears the slewed-to record so the chart does not show a stale target.
-                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
+                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }

@@ -635,9 +635,9 @@ namespace astro
 
                 // Store the catalogue
                 if (rbAllNGC.Checked)
-                    currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.allNGC;
+                    currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.NGC2021;
                 else
-                    currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.bestNGC;
+                    currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.NGCFinest;
 
                 // Every field is set before the write call below, which is given no arguments.
                 currentDSOobject.nbr = Convert.ToString(NGCRow.Cells["nbr"].Value);

@@ -264,9 +264,9 @@ namespace astro
         {
             try
             {
-                // EMPTY means no chart object is selected. In that case nothing is added and no
+                // noObject means no chart object is selected. In that case nothing is added and no
                 // message is shown.
-                if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.EMPTY)
+                if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.noObject)
                 {
                     int raHr = 0;
                     int raMin = 0;
@@ -282,43 +282,43 @@ namespace astro
 
                     switch (currentDSOobject.chartCatalogueType)
                     {
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.CALDWELL_CAUTION:// Caldwell catalogue
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.Caldwell:// Caldwell catalogue
                             name = "C ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.MESSIER:// Messier catalogue
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.Messier:// Messier catalogue
                             name = "M ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGC:// NGC catalogue
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGC2021:// NGC catalogue
                             name = "NGC ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFINEST:// NGC catalogue
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest:// NGC catalogue
                             name = "NGC ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.PLANET:// Planets
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.Planet:// Planets
                             name = "Planet ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.STARS:// Stars
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.Star:// Stars
                             name = "Star ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.DOUBLE_STAR:// Double Stars
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.DoubleStar:// Double Stars
                             name = "Dbl Star ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.EPSILON_STAR:// Epsilon Stars
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.GCVSVarStar:// Epsilon Stars
                             name = "Var Star ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.Mira_STAR:// Mira Stars
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.VarStarBest:// Mira Stars
                             name = "Var Star ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.SUNLIKE:// G2V stars
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar:// G2V stars
                             name = "G2V star ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.COMET:// Comets
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.comet:// Comets
                             name = "Comet ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.QUASAR:// Quasars
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.Quasar:// Quasars
                             name = "Quasar ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.METEOR:// Meteor shower
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.meteorShower:// Meteor shower
                             name = "Meteor shower ";
                             break;
                         default:

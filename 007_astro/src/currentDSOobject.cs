@@ -71,7 +71,7 @@ public sealed class currentDSOobject
         {
             // This is a local copy of the index, used by every catalogue case below.
             int objectIndex = pObjectIndex;                                           
-            // These are filled only by the PLANETS case, for rise and set times.
+            // These are filled only by the Planet case, for rise and set times.
             int RiseHour = 0, RiseMinute = 0;
             double RiseSec = 0;
             int SetHour = 0, SetMinute = 0;
@@ -107,8 +107,8 @@ public sealed class currentDSOobject
             // strings. The record is assembled after the switch.
             switch (pStarChartCatalogueObjectType)
             {
-                case RalroMex.ChartObjectsDataSets.CatalogueType.MESSIER:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.MESSIER;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.Messier:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Messier;
                     nbr = RalroMex.ChartObjectsDataSets.messier[objectIndex].no.ToString();
                     commonName = RalroMex.ChartObjectsDataSets.messier[objectIndex].name;
                     chartObjectType = RalroMex.ChartObjectsDataSets.messier[objectIndex].chartObjectType;
@@ -129,8 +129,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.CALDWELL:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.CALDWELL;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.Caldwell:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Caldwell;
                     nbr = RalroMex.ChartObjectsDataSets.caldwell[objectIndex].no.ToString();
                     commonName = RalroMex.ChartObjectsDataSets.caldwell[objectIndex].name;
                     chartObjectType = RalroMex.ChartObjectsDataSets.caldwell[objectIndex].chartObjectType;
@@ -195,8 +195,8 @@ public sealed class currentDSOobject
                     }
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.PGC:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.PGC;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.HyperLedaPGC:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.HyperLedaPGC;
                     nbr = RalroMex.ChartObjectsDataSets.hyperLedaPGC[objectIndex].pgc.ToString();
                     chartObjectType = RalroMex.ChartObjectsDataSets.hyperLedaPGC[objectIndex].chartObjectType;
                     size = "NA";
@@ -235,8 +235,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFINEST:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.NGCFINEST;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest;
                     nbr = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].id;
                     commonName = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].name;
                     chartObjectType = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].chartObjectType;
@@ -286,8 +286,8 @@ public sealed class currentDSOobject
                                                                                    optionalExtra);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.QUASAR:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.QUASAR;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.Quasar:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Quasar;
                     nbr = RalroMex.ChartObjectsDataSets.brightQuasars[objectIndex].ObjectName;
                     chartObjectType = "QSR";
                     size = "";
@@ -306,8 +306,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.METEOR_SHOWERS:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.METEOR_SHOWERS;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.meteorShower:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.meteorShower;
                     nbr = RalroMex.ChartObjectsDataSets.meteorShoweres[objectIndex].name;
                     chartObjectType = "MTS";
                     size = "";
@@ -340,8 +340,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.OBSERVING_LIST:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.OBSERVING_LIST;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.observationListObject:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.observationListObject;
                     nbr = RalroMex.ChartObjectsDataSets.ObsListObjects[objectIndex].designation;
                     chartObjectType = RalroMex.ChartObjectsDataSets.ObsListObjects[objectIndex].chartObjectType;
                     size = RalroMex.ChartObjectsDataSets.ObsListObjects[objectIndex].size;
@@ -366,8 +366,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.PLANETS:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.PLANETS;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.Planet:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Planet;
                     nbr = RalroMex.ChartObjectsDataSets.planetData.pname[objectIndex];
                     chartObjectType = "PLT";
                     // With the "###.0" format, values below 1 print without a leading zero, so 0.5
@@ -395,8 +395,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.STARS_MAG9:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.STARS_MAG9;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.Star:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Star;
                     nbr = RalroMex.ChartObjectsDataSets.starsMag9.pos[objectIndex].Name;
                     chartObjectType = "STAR";
                     size = "";
@@ -453,8 +453,8 @@ public sealed class currentDSOobject
 
                 // UCAC4 stars set no nbr or constCode. The summary is therefore just "Star: "
                 // followed by the magnitude.
-                case RalroMex.ChartObjectsDataSets.CatalogueType.STARS_UCAC4:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.STARS_UCAC4;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4Star:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4Star;
                     chartObjectType = "STAR";
                     size = "";
                     mag = Math.Round(RalroMex.ChartObjectsDataSets.starsUCAC4.pos[objectIndex].MagVisual, 1).ToString(CultureInfo.InvariantCulture);
@@ -472,8 +472,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.GCVS_STARS:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.GCVS_STARS;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.GCVSVarStar:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.GCVSVarStar;
                     nbr = RalroMex.ChartObjectsDataSets.GCVSStars.pos[objectIndex].ID;
                     chartObjectType = "VS";
                     size = "";
@@ -518,8 +518,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.BEST_VAR_STARS:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.BEST_VAR_STARS;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.VarStarBest:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.VarStarBest;
                     nbr = RalroMex.ChartObjectsDataSets.bestVarStars.pos[objectIndex].ID;
                     chartObjectType = "VS";
                     size = "";
@@ -563,8 +563,8 @@ public sealed class currentDSOobject
 
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.DBLSTARS:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.DBLSTARS;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.DoubleStar:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.DoubleStar;
                     nbr = RalroMex.ChartObjectsDataSets.doubleStars[objectIndex].ObjectName;
                     chartObjectType = "DS";
                     constCode = RalroMex.ChartObjectsDataSets.doubleStars[objectIndex].ConstCode;
@@ -588,8 +588,8 @@ public sealed class currentDSOobject
                                                                                    constCode);
                     break;
 
-                case RalroMex.ChartObjectsDataSets.CatalogueType.G2V_STARS:
-                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.G2V_STARS;
+                case RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar:
+                    chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar;
                     nbr = RalroMex.ChartObjectsDataSets.G2VStars[objectIndex].hip;
                     chartObjectType = "G2V";
                     size = "";
@@ -665,7 +665,7 @@ public sealed class currentDSOobject
 
     /// <summary>
     /// This builds a record for the Sun from values the caller has already worked out. It uses the
-    /// STARS_MAG9 type and "STAR", so the summary starts "Star: ", with "Sun" as the common name.
+    /// Star type and "STAR", so the summary starts "Star: ", with "Sun" as the common name.
     /// </summary>
     public static RalroMex.ChartObjectsDataSets.AllChartObjects setSunValues(RalroMex.ChartObjectsDataSets.CatalogueType pStarChartCatalogueObjectType,
                                                                               int pXpos,
@@ -685,8 +685,8 @@ public sealed class currentDSOobject
 
             // Create a new value
             RalroMex.ChartObjectsDataSets.AllChartObjects avd = new();
-            // The shared fields say STARS_MAG9, while avd.type below takes the caller's type.
-            chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.STARS_MAG9;
+            // The shared fields say Star, while avd.type below takes the caller's type.
+            chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Star;
             nbr = pCode;
             chartObjectType = "STAR";
             size = pSize;
@@ -757,7 +757,7 @@ public sealed class currentDSOobject
 
             // Create a new value
             RalroMex.ChartObjectsDataSets.AllChartObjects avd = new();
-            chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.CHART_MOON;
+            chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Moon;
             nbr = pCode;
             chartObjectType = "MOON";
             size = pSize;
@@ -823,7 +823,7 @@ public sealed class currentDSOobject
         // Create a new value
         RalroMex.ChartObjectsDataSets.AllChartObjects avd = new();
 
-        chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.COMETS;
+        chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.comet;
         nbr = pCode;
         chartObjectType = "CMT";
         size = pSize;

@@ -550,7 +550,7 @@ namespace astro
                 int num = dgvCometData.SelectedCells[0].RowIndex;
                 var currentRow = dgvCometData.Rows[num];
                 // ===================== Stub Current Object with some info for Current Object structure
-                currentDSOobject.chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.CometsOC;
+                currentDSOobject.chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.comet;
                 currentDSOobject.chartObjectType = "CMT";
                 currentDSOobject.nbr = Convert.ToString(currentRow.Cells["DesignationAndName"].Value);
                 currentDSOobject.commonName = "";

@@ -253,7 +253,7 @@ namespace astro
                         gGraphics.VALRILINCurrentX = starX + 12;
                         gGraphics.VALRILINCurrentY = starY;
                         gGraphics.ValrilinPrintText("OBL: " + ObsListObjects[i].designation, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
-                        currentObj = currentDSOobject.setValues(CatalogueType.ObsList, i, starX, starY);
+                        currentObj = currentDSOobject.setValues(CatalogueType.observationListObject, i, starX, starY);
                         gChartObjects.Add(currentObj);
                         MyObjectCt += 1;
                     }
@@ -772,7 +772,7 @@ namespace astro
                     {
                         // drawing routine here
                         drawConstellationObject(DrawConstObject.DSOCatalogue.varStar, "VS", raDeg, decDeg, ref starX, ref starY, Convert.ToInt32(mag));
-                        currentObj = currentDSOobject.setValues(CatalogueType.vsBestCatalogue, i, starX, starY);
+                        currentObj = currentDSOobject.setValues(CatalogueType.VarStarBest, i, starX, starY);
                         gChartObjects.Add(currentObj);
                         // Variable star labels sit 12 pixels right and 12 pixels up from the
                         // symbol, unlike the deep-sky labels, which sit level with their symbol.

@@ -39,7 +39,7 @@ namespace astro
                         drawConstellationObject(DSOCatalogue.QSR, "QSR", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
                         // The catalogue type and the 1-based index lp are kept together so the
                         // object under the pointer can be traced back to brightQuasars[lp].
-                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.Quasars, lp, lx, ly);
+                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.Quasar, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                         // Labels sit 12 px right of and 12 px above the plotted point. The other
                         // draw methods use the same offset.
@@ -73,7 +73,7 @@ namespace astro
                     if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax) & mag <= pMagMax)
                     {
                         drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "G2V", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
-                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.G2V, lp, lx, ly);
+                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.G2Vstar, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                         gGraphics.VALRILINCurrentX = lx + 12;
                         gGraphics.VALRILINCurrentY = ly - 12;
@@ -119,7 +119,7 @@ namespace astro
                     if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax) & mag <= pMagMax && showStars.Checked | !showStars.Checked & showSkyScanAlignmentStars.Checked & starsMag9.pos[lp].skyscanAlignYN == "Y")
                     {
                         drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "BS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, starsMag9.pos[lp].SpectralType);
-                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.ProperNamedStar, lp, lx, ly);
+                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.Star, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                         // Names are printed only for stars at or below pMagNamesMax, which is a
                         // separate limit from pMagMax. Stars with a blank trimmed name get no
@@ -196,7 +196,7 @@ namespace astro
                         BestDoubleStarsCt += 1;
                         mag = doubleStars[lp].Mag1;
                         drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "DS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
-                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.BestDoubleStars, lp, lx, ly);
+                        myAllChartObjects = currentDSOobject.setValues(CatalogueType.DoubleStar, lp, lx, ly);
                         gChartObjects.Add(myAllChartObjects);
                     }
                 }
@@ -230,7 +230,7 @@ namespace astro
                         {
                             GCVSCt += 1;
                             drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.G2V, "VS", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
-                            myAllChartObjects = currentDSOobject.setValues(CatalogueType.GCVSCatalogue, lp, lx, ly);
+                            myAllChartObjects = currentDSOobject.setValues(CatalogueType.GCVSVarStar, lp, lx, ly);
                             gChartObjects.Add(myAllChartObjects);
                             if ((showStarNames.Checked))
                             {
@@ -335,7 +335,7 @@ namespace astro
                 // The current object is cleared on every move. The pointer therefore shows nothing
                 // unless checkForMouseObject finds an object under it again.
                 currentDSOobject.constCode = "";
-                currentDSOobject.chartCatalogueType = CatalogueType.NotSet;
+                currentDSOobject.chartCatalogueType = CatalogueType.noObject;
                 currentDSOobject.nbr = "";
                 currentDSOobject.fullDescription = "";
                 MouseEventArgs mLocal = e;
@@ -443,7 +443,7 @@ namespace astro
                             found = true;
                             break;
                         }
-                    case CatalogueType.NGCCatalogue:
+                    case CatalogueType.NGC2021:
                         {
                             if (currentDSOobject.NGCorIC == "N")
                             {
@@ -461,7 +461,7 @@ namespace astro
                             }
                             break;
                         }
-                    case CatalogueType.ICCatalogue:
+                    case CatalogueType.NGCFinest:
                         {
                             currOjectImg = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                             fullDesc = "NGC " + currentDSOobject.nbr;
@@ -477,25 +477,25 @@ namespace astro
                             found = false;
                             break;
                         }
-                    case CatalogueType.ProperNamedStar:
+                    case CatalogueType.Star:
                         {
                             fullDesc = "Star " + currentDSOobject.nbr;
                             found = false;
                             break;
                         }
-                    case CatalogueType.Quasars:
+                    case CatalogueType.Quasar:
                         {
                             fullDesc = "Quasar " + currentDSOobject.nbr;
                             found = false;
                             break;
                         }
-                    case CatalogueType.ObservationLists:
+                    case CatalogueType.observationListObject:
                         {
                             fullDesc = "Observation list";
                             found = false;
                             break;
                         }
-                    case CatalogueType.CometMP:
+                    case CatalogueType.comet:
                         {
                             fullDesc = "Comet " + currentDSOobject.fullDescription;
                             found = false;
@@ -563,7 +563,7 @@ namespace astro
             // means you may point to an object and get its description
             // so display in the textbox, otherwise, leave te info about the currently executing object
             currentDSOobject.constCode = "";
-            currentDSOobject.chartCatalogueType = CatalogueType.NotSet;
+            currentDSOobject.chartCatalogueType = CatalogueType.noObject;
             currentDSOobject.nbr = "";
             currentDSOobject.fullDescription = "";
             currentDSOobject.magAndSize = "";
@@ -601,7 +601,7 @@ namespace astro
                         // quasars and so on) the loop keeps going, so a later overlapping object
                         // replaces the current one. Deep-sky objects take priority only when they
                         // come first in the list.
-                        if (obj.type == CatalogueType.Caldwell | obj.type == CatalogueType.Messier | obj.type == CatalogueType.ObservationLists | obj.type == CatalogueType.NGCCatalogue | obj.type == CatalogueType.ICCatalogue | obj.type == CatalogueType.AsteroidMP | obj.type == CatalogueType.ObservationLists)
+                        if (obj.type == CatalogueType.Caldwell | obj.type == CatalogueType.Messier | obj.type == CatalogueType.observationListObject | obj.type == CatalogueType.NGC2021 | obj.type == CatalogueType.NGCFinest | obj.type == CatalogueType.asteroid | obj.type == CatalogueType.observationListObject)
                         {
                             break;
                         }

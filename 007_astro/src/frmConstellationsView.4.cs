@@ -564,9 +564,9 @@ namespace astro
 
                     RightClickMenuCurrObjectDetails.Text = "Show details for current object";
                     RightClickAddCurrObjectTargetList.Text = "Add current object to observation list";
-                    // GenericStarAnyMag means no selectable object is under the cursor; every
+                    // noObject means no selectable object is under the cursor; every
                     // object-specific item keys off this.
-                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.GenericStarAnyMag)
+                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
                     {
                         string sCurrentObjectName = GetCurrObjectName();
                         // A right-click on an object also records it as the last object selected,
@@ -574,7 +574,7 @@ namespace astro
                         scopeTargetObject.LastObjectSelected.copyFromCurrentObject(sCurrentObjectName);
                         lblLastObjectSelected.Text = "Last Object Selected: " + sCurrentObjectName;
                     }
-                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.GenericStarAnyMag)
+                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
                     {
                         RightClickMenuCurrObjectDetails.Enabled = true;
                         RightClickAddCurrObjectTargetList.Enabled = true;
@@ -594,11 +594,11 @@ namespace astro
                         RightClickMenuTrackCurrObjectPos.Text = "Track current object position (no current object)";
                     }
                     // An object that is already on the observation list cannot be added again.
-                    if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.ObservationList)
+                    if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.observationListObject)
                         RightClickAddCurrObjectTargetList.Enabled = false;
                     RightClickMenuSlewToCurrObject.Text = "Slew scope to current object";
                     RightClickMenuSyncToCurrObject.Text = "Sync to selected object's position";
-                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.GenericStarAnyMag)
+                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
                     {
                         string sCurrObjectName = GetCurrObjectName();
                         RightClickMenuSlewToCurrObject.Text = "Slew scope to " + sCurrObjectName;
@@ -608,7 +608,7 @@ namespace astro
                     {
                         RightClickMenuSlewToCurrObject.Enabled = true;
                         RightClickMenuSyncToCurrObject.Enabled = true;
-                        if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.GenericStarAnyMag)
+                        if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.noObject)
                         {
                             RightClickMenuSlewToCurrObject.Enabled = false;
                             RightClickMenuSyncToCurrObject.Enabled = false;
@@ -681,14 +681,14 @@ namespace astro
 
         /// <summary>
         /// Builds the display name of the object under the cursor from its catalogue type and
-        /// number. Returns "No current object" for GenericStarAnyMag and for any catalogue type not
+        /// number. Returns "No current object" for noObject and for any catalogue type not
         /// listed here.
         /// </summary>
         private string GetCurrObjectName()
         {
             // Support right-click menu
             string sCurrObjectName = "No current object";
-            if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.GenericStarAnyMag)
+            if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
             {
                 switch (currentDSOobject.chartCatalogueType)
                 {
@@ -704,13 +704,13 @@ namespace astro
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.Herschel:
+                    case ChartObjectsDataSets.CatalogueType.herschel:
                         {
                             sCurrObjectName = "Herschel " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.NGCICBest:
+                    case ChartObjectsDataSets.CatalogueType.NGC2021:
                         {
                             // The NGCorIC value "N" marks NGC; any other value is shown as IC.
                             if (currentDSOobject.NGCorIC == "N")
@@ -720,19 +720,19 @@ namespace astro
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.NGC:
+                    case ChartObjectsDataSets.CatalogueType.NGCFinest:
                         {
                             sCurrObjectName = "NGC " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.SolarSystem:
+                    case ChartObjectsDataSets.CatalogueType.Planet:
                         {
                             sCurrObjectName = "Planet " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.GenericStar:
+                    case ChartObjectsDataSets.CatalogueType.Star:
                         {
                             sCurrObjectName = currentDSOobject.nbr;
                             break;
@@ -745,37 +745,37 @@ namespace astro
                         }
 
                     case ChartObjectsDataSets.CatalogueType.GCVSVarStar:
-                    case ChartObjectsDataSets.CatalogueType.GCVSFindVarStar:
+                    case ChartObjectsDataSets.CatalogueType.VarStarBest:
                         {
                             sCurrObjectName = "Var star " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.DblStarBestN2:
+                    case ChartObjectsDataSets.CatalogueType.DoubleStar:
                         {
                             sCurrObjectName = "Dbl star " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.MKStdStar:
+                    case ChartObjectsDataSets.CatalogueType.G2Vstar:
                         {
                             sCurrObjectName = "G2V star HIP " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.ObservationList:
+                    case ChartObjectsDataSets.CatalogueType.observationListObject:
                         {
                             sCurrObjectName = "Observation list object " + currentDSOobject.nbr;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.GenericDSOShowUDSymbol:
+                    case ChartObjectsDataSets.CatalogueType.userDefinedDSO:
                         {
                             sCurrObjectName = currentDSOobject.fullDescription;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.WMH:
+                    case ChartObjectsDataSets.CatalogueType.meteorShower:
                         {
                             sCurrObjectName = "Meteor Shower";
                             break;

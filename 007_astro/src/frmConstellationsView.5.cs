@@ -532,13 +532,13 @@ namespace astro
         }
 
         /// <summary>
-        /// ChartPoint means the pointer is over empty sky and not over an object. In that case no
+        /// noObject means the pointer is over empty sky and not over an object. In that case no
         /// details are shown, and the last selected object is cleared instead.
         /// </summary>
         private void RightClickMenuCurrObjectDetails_Click(object sender, EventArgs e)
         {
             // catch multiple shortcuts (Point in empty area between object)
-            if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.ChartPoint)
+            if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
             {
                 FieldValidation.UtlChangeCursor(0);
                 Image temp_image = null;
@@ -562,7 +562,7 @@ namespace astro
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.NGC:
+                    case ChartObjectsDataSets.CatalogueType.NGC2021:
                         {
                             temp_image = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                             // An NGC entry is shown with an image only for NGC numbers. IC objects
@@ -581,7 +581,7 @@ namespace astro
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.NGCBest:
+                    case ChartObjectsDataSets.CatalogueType.NGCFinest:
                         {
                             temp_image = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                             temp_title = "NGC " + currentDSOobject.nbr;
@@ -589,7 +589,7 @@ namespace astro
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.Planets:
+                    case ChartObjectsDataSets.CatalogueType.Planet:
                         {
                             // Planet images are looked up by the upper-cased name.
                             temp_image = objectImages.getImage(currentDSOobject.nbr.ToUpper(CultureInfo.InvariantCulture), objectImages.imageType.planet);
@@ -598,42 +598,42 @@ namespace astro
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.DiffuseNebula:
+                    case ChartObjectsDataSets.CatalogueType.diffuseNebula:
                         {
                             temp_title = currentDSOobject.nbr;
                             show_image = false;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.Quasars:
+                    case ChartObjectsDataSets.CatalogueType.Quasar:
                         {
                             temp_title = "Quasar " + currentDSOobject.nbr;
                             show_image = false;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.G2Vstars:
+                    case ChartObjectsDataSets.CatalogueType.G2Vstar:
                         {
                             temp_title = "G2V star HIP " + currentDSOobject.nbr;
                             show_image = false;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.weatherForecast:
+                    case ChartObjectsDataSets.CatalogueType.observationListObject:
                         {
                             temp_title = "Observation list";
                             show_image = false;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.solarSystemObject:
+                    case ChartObjectsDataSets.CatalogueType.comet:
                         {
                             temp_title = currentDSOobject.fullDescription;
                             show_image = false;
                             break;
                         }
 
-                    case ChartObjectsDataSets.CatalogueType.meteors:
+                    case ChartObjectsDataSets.CatalogueType.meteorShower:
                         {
                             temp_title = "Meteor Shower";
                             show_image = false;
@@ -644,9 +644,9 @@ namespace astro
                         {
                             // For variable, double and alignment stars, the catalogue number is
                             // used as the title. Any other type not listed keeps an empty title.
-                            if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.GCVSVariableStars
-                                || currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.DoubleStars
-                                || currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.SkyscanAlignStars)
+                            if (currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.GCVSVarStar
+                                || currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.DoubleStar
+                                || currentDSOobject.chartCatalogueType == ChartObjectsDataSets.CatalogueType.Star)
                             {
                                 temp_title = currentDSOobject.nbr;
                                 show_image = false;
@@ -673,9 +673,9 @@ namespace astro
             {
                 // last object selected to be set to None
                 lblLastObjectSelected.Text = "Last Object Selected: None";
-                // The telescope target's type is reset to ChartPoint, which marks that there is no
+                // The telescope target's type is reset to noObject, which marks that there is no
                 // object to slew to.
-                scopeTargetObject.LastObjectSelected.objType = ChartObjectsDataSets.CatalogueType.ChartPoint;
+                scopeTargetObject.LastObjectSelected.objType = ChartObjectsDataSets.CatalogueType.noObject;
             }
         }
 
@@ -687,7 +687,7 @@ namespace astro
                 // object is under the pointer, its catalogue position is used instead.
                 float temp_ra = (float)gCurrRA;
                 float temp_dec = (float)gCurrDec;
-                if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.ChartPoint)
+                if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
                 {
                     temp_ra = (float)currentDSOobject.raDouble;
                     temp_dec = (float)currentDSOobject.decDouble;
@@ -747,7 +747,7 @@ namespace astro
                 // A left click on an object records it as the last selected object. A click on
                 // empty sky leaves the previous selection unchanged.
                 if (e.Button == MouseButtons.Left)
-                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.ChartPoint)
+                    if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
                     {
                         string temp_object_name = GetCurrObjectName();
                         scopeTargetObject.LastObjectSelected.copyFromCurrentObject(temp_object_name);
@@ -764,7 +764,7 @@ namespace astro
         {
             // The object is recorded as the last selected object before slewing, so the slew
             // targets the object that was right-clicked. On empty sky, nothing happens.
-            if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.ChartPoint)
+            if (currentDSOobject.chartCatalogueType != ChartObjectsDataSets.CatalogueType.noObject)
             {
                 string temp_object_name = GetCurrObjectName();
                 scopeTargetObject.LastObjectSelected.copyFromCurrentObject(temp_object_name);

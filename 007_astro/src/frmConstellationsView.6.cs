@@ -48,7 +48,7 @@ namespace astro
                 // Observing-list, named-chart-star, user-defined and none types leave tgt empty,
                 // so the slew still goes ahead with the coordinates but with an empty name, and
                 // the label then ends in nothing.
-                if (scopeTargetObject.LastObjectSelected.objType != CatalogueType.none)
+                if (scopeTargetObject.LastObjectSelected.objType != CatalogueType.noObject)
                 {
                     switch (scopeTargetObject.LastObjectSelected.objType)
                     {
@@ -64,15 +64,15 @@ namespace astro
                                 break;
                             }
 
-                        case CatalogueType.NGC:
+                        case CatalogueType.NGCFinest:
                             {
                                 tgt = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
                                 break;
                             }
 
-                        case CatalogueType.NGCandIC:
+                        case CatalogueType.NGC2021:
                             {
-                                // NGCandIC objects are sent with the plain "NGC" prefix.
+                                // NGC2021 objects are sent with the plain "NGC" prefix.
                                 tgt = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
                                 break;
                             }
@@ -95,29 +95,29 @@ namespace astro
                                 break;
                             }
 
-                        case CatalogueType.Comet:
+                        case CatalogueType.comet:
                             {
                                 // Comets are named by description rather than by number.
                                 tgt = "Comet " + scopeTargetObject.LastObjectSelected.description;
                                 break;
                             }
                         // Currently can only sync targets in the main DB
-                        case CatalogueType.observingList:
+                        case CatalogueType.observationListObject:
                             {
                                 break;
                             }
 
-                        case CatalogueType.StarNamedChart:
+                        case CatalogueType.brightStar:
                             {
                                 break;
                             }
 
-                        case CatalogueType.DSOUserDefined:
+                        case CatalogueType.userDefinedDSO:
                             {
                                 break;
                             }
 
-                        case CatalogueType.none:
+                        case CatalogueType.noObject:
                             {
                                 break;
                             }
@@ -138,7 +138,7 @@ namespace astro
                     {
                         // On a failed slew the slewed-to object is cleared, so no earlier target
                         // is left looking current.
-                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.none;
+                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                         lblLastObjectSlewedTo.Text = "Last object slewed to: None";
                         AwbMsg.MsgOK("Slew aborted");
                     }
@@ -156,7 +156,7 @@ namespace astro
             {
                 // Any exception also clears the slewed-to object, for the same reason as a failed
                 // slew.
-                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.none;
+                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                 AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }
@@ -178,7 +178,7 @@ namespace astro
             try
             {
                 // The add is skipped without any message when no chart object is current.
-                if (currentDSOobject.chartCatalogueType != CatalogueType.none)
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
                 {
                     xmlh.AddCurrentObjectToObsListXMLFile();
                 }
@@ -251,7 +251,7 @@ namespace astro
             try
             {
                 // Nothing opens without a message when no chart object is current.
-                if (currentDSOobject.chartCatalogueType != CatalogueType.none)
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
                 {
                     // The tracking form is modeless, so it is not wrapped in using; WinForms
                     // disposes a form opened with Show when it closes.
@@ -316,7 +316,7 @@ namespace astro
             catch (Exception e_)
             {
                 // An exception from the selection or the slew clears the slewed-to object.
-                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.none;
+                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                 AwbMsg.MsgFatal(e_.Message, MethodBase.GetCurrentMethod().Name);
             }
         }

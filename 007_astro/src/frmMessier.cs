@@ -1360,7 +1360,7 @@ namespace astro
 				DataGridViewRow currRow = GrdMessier2.Rows[RowIndex];
 				// currentDSOobject is filled field by field and then written out by
 				// AddCurrentObjectToObsListXMLFile. Every field must be set before that call.
-				currentDSOobject.chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.messier;
+				currentDSOobject.chartCatalogueType = RalroMex.ChartObjectsDataSets.CatalogueType.Messier;
 				currentDSOobject.nbr = Convert.ToString(currRow.Cells["nbr"].Value);
 				currentDSOobject.commonName = Convert.ToString(currRow.Cells["name"].Value);
 				currentDSOobject.chartObjectType = Convert.ToString(currRow.Cells["type"].Value);

@@ -124,7 +124,7 @@ public partial class frmPlanisphere : Form
 
             // This reset is repeated inside checkForMouseObject, which also clears magAndSize.
             currentDSOobject.constCode = "";
-            currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.NoCatalogue;
+            currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.noObject;
             currentDSOobject.nbr = "";
             currentDSOobject.fullDescription = "";
 
@@ -189,7 +189,7 @@ public partial class frmPlanisphere : Form
                     objExists = true;
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.NGCIC:
+                case ChartObjectsDataSets.CatalogueType.NGC2021:
                     if (currentDSOobject.NGCorIC == "N")
                     {
                         Img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
@@ -207,7 +207,7 @@ public partial class frmPlanisphere : Form
 
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.NGC:
+                case ChartObjectsDataSets.CatalogueType.NGCFinest:
                     Img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                     objName = "NGC " + currentDSOobject.nbr + ": " + currentDSOobject.commonName;
                     objMagAndSize = currentDSOobject.magAndSize;
@@ -217,44 +217,44 @@ public partial class frmPlanisphere : Form
                 // Planets fetch an image by the upper-cased code, but objExists stays false, so
                 // the panel below always clears picObjectImage and shows the no-image label for
                 // planets.
-                case ChartObjectsDataSets.CatalogueType.Planets:
+                case ChartObjectsDataSets.CatalogueType.Planet:
                     Img = objectImages.getImage(currentDSOobject.nbr.ToUpper(CultureInfo.InvariantCulture), objectImages.imageType.planet);
                     objName = "Planet " + currentDSOobject.nbr;
                     objExists = false;
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.Stars:
+                case ChartObjectsDataSets.CatalogueType.Star:
                     objName = "Star " + currentDSOobject.nbr;
                     objExists = false;
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.Quasars:
+                case ChartObjectsDataSets.CatalogueType.Quasar:
                     objName = "Quasar " + currentDSOobject.nbr;
                     objExists = false;
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.ObservationList:
+                case ChartObjectsDataSets.CatalogueType.observationListObject:
                     objName = "Observation list";
                     objExists = false;
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.CometTail:
+                case ChartObjectsDataSets.CatalogueType.comet:
                     objName = "Comet " + currentDSOobject.fullDescription;
                     objExists = false;
                     break;
 
-                case ChartObjectsDataSets.CatalogueType.Constellations:
+                case ChartObjectsDataSets.CatalogueType.constellation:
 
                     break;
 
                 //No catalogue
-                case ChartObjectsDataSets.CatalogueType.NoCatalogue:
+                case ChartObjectsDataSets.CatalogueType.noObject:
 
                     break;
             }
 
             // For types with no picture the title goes to _gbDSOImage, while the picture branch
-            // titles gbObjectImage. Constellations and NoCatalogue reach here with empty name and
+            // titles gbObjectImage. constellation and noObject reach here with empty name and
             // magnitude text.
             if (!objExists)
             {
@@ -287,10 +287,10 @@ public partial class frmPlanisphere : Form
     private bool checkForMouseObject(int lxLow, int lxHigh, int lyLow, int lyHigh)
     {
         var found = false;
-        // Resets the current object first, so a miss leaves NoCatalogue and empty strings.
+        // Resets the current object first, so a miss leaves noObject and empty strings.
         // showCurrentObjectImage then treats that as nothing to show.
         currentDSOobject.constCode = "";
-        currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.NoCatalogue;
+        currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.noObject;
         currentDSOobject.nbr = "";
         currentDSOobject.fullDescription = "";
         currentDSOobject.magAndSize = "";

@@ -65,7 +65,7 @@ namespace astro
 				// RA and declaration are shown only as whole hours:minutes and degrees:minutes,
 				// and the seconds are dropped. The magnitude and apparent-diameter range are fixed
 				// text values.
-				DSOobject = currentDSOobject.setSunValues(ChartObjectsDataSets.CatalogueType.SUN, Xpos, YPos, "Sun", Hours.ToString("00", CultureInfo.InvariantCulture) + ":" + Mins.ToString("00", CultureInfo.InvariantCulture), DecDeg.ToString("00", CultureInfo.InvariantCulture) + ":" + DecMin.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + Sun.RiseStrHorizon + ", set: " + Sun.SetStrHorizon, (-26.74d).ToString(CultureInfo.InvariantCulture), "31'27 - 32'32", "", SunRA, SunDec);
+				DSOobject = currentDSOobject.setSunValues(ChartObjectsDataSets.CatalogueType.Star, Xpos, YPos, "Sun", Hours.ToString("00", CultureInfo.InvariantCulture) + ":" + Mins.ToString("00", CultureInfo.InvariantCulture), DecDeg.ToString("00", CultureInfo.InvariantCulture) + ":" + DecMin.ToString("00", CultureInfo.InvariantCulture), "Sun Rise: " + Sun.RiseStrHorizon + ", set: " + Sun.SetStrHorizon, (-26.74d).ToString(CultureInfo.InvariantCulture), "31'27 - 32'32", "", SunRA, SunDec);
 
 				gChartObjects.Add(DSOobject);
 			}
@@ -150,7 +150,7 @@ namespace astro
 						{
 							var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
 							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Messier, ChartObjectsDataSets.messier[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.messier[i].Mag, ChartObjectsDataSets.messier[i].maxSizeArcMins, "");
-							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.MESSIER, i, Xpos, YPos);
+							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.Messier, i, Xpos, YPos);
 							gChartObjects.Add(DSOobject);
 							gGraphics.VALRILINCurrentX = Xpos + 10;
 							gGraphics.VALRILINCurrentY = YPos - 10;
@@ -173,7 +173,7 @@ namespace astro
 						{
 							var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
 							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Caldwell, ChartObjectsDataSets.caldwell[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.caldwell[i].Mag, ChartObjectsDataSets.caldwell[i].maxSizeArcMins, "");
-							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.CALDWELL, i, Xpos, YPos);
+							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.Caldwell, i, Xpos, YPos);
 							// The record is added before Xpos/YPos are set on the local copy, so
 							// those two assignments only matter if the added value is not a copy.
 							gChartObjects.Add(DSOobject);
@@ -201,7 +201,7 @@ namespace astro
 						{
 							var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
 							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.OBS_LIST, ChartObjectsDataSets.ObsListObjects[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.ObsListObjects[i].Mag, ChartObjectsDataSets.ObsListObjects[i].maxSizeArcMins, "");
-							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.OBSLIST, i, Xpos, YPos);
+							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.observationListObject, i, Xpos, YPos);
 							gChartObjects.Add(DSOobject);
 							DSOobject.Xpos = Xpos;
 							DSOobject.YPos = YPos;
@@ -228,7 +228,7 @@ namespace astro
 						if (radecResult.Alt >= 0 | (radecResult.Alt < 0 & globalSettings.SolarSystemShowPlanetsAndSunBelowHorizon))
 						{
 							gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.PLANET, "PLT", chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.planetData.Mag[i], (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");
-							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.PLANETS, i, Xpos, YPos);
+							DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.Planet, i, Xpos, YPos);
 							gChartObjects.Add(DSOobject);
 							gGraphics.VALRILINCurrentX = Xpos + 10;
 							gGraphics.VALRILINCurrentY = YPos - 10;
@@ -341,7 +341,7 @@ namespace astro
 								// are odd, but they hold degrees, minutes and seconds of
 								// declination, not RA.
 								calc.DecimalToHMS(Dcurrentobj, ref iRA, ref iDecl, ref secDec);
-								DSOobject = currentDSOobject.setCometValues(ChartObjectsDataSets.CatalogueType.COMETS, Xpos, YPos, rowView.DesignationAndName, rHours.ToString("00", CultureInfo.InvariantCulture) + ":" + rMinutes.ToString("00", CultureInfo.InvariantCulture), iRA.ToString("00", CultureInfo.InvariantCulture) + ":" + iDecl.ToString("00", CultureInfo.InvariantCulture), rowView.DesignationAndName, "", "", "", RAcurrentObj, Dcurrentobj);
+								DSOobject = currentDSOobject.setCometValues(ChartObjectsDataSets.CatalogueType.comet, Xpos, YPos, rowView.DesignationAndName, rHours.ToString("00", CultureInfo.InvariantCulture) + ":" + rMinutes.ToString("00", CultureInfo.InvariantCulture), iRA.ToString("00", CultureInfo.InvariantCulture) + ":" + iDecl.ToString("00", CultureInfo.InvariantCulture), rowView.DesignationAndName, "", "", "", RAcurrentObj, Dcurrentobj);
 								gChartObjects.Add(DSOobject);
 								gGraphics.VALRILINCurrentX = Xpos + 10;
 								gGraphics.VALRILINCurrentY = YPos - 10;
@@ -370,7 +370,7 @@ namespace astro
 							{
 								var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
 								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.NGCFINEST, ChartObjectsDataSets.NGCFinest.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.NGCFinest.pos[i].Magnitude, ChartObjectsDataSets.NGCFinest.pos[i].maxSizeArcMins, "");
-								DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGCFINEST, i, Xpos, YPos);
+								DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGCFinest, i, Xpos, YPos);
 								gChartObjects.Add(DSOobject);
 								gGraphics.VALRILINCurrentX = Xpos + 10;
 								gGraphics.VALRILINCurrentY = YPos - 10;
@@ -411,7 +411,7 @@ namespace astro
 							{
 								var (Xpos, YPos) = calcPlanesphereXYfromAltAZ(radecResult.Alt, radecResult.Az);
 								gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.NGC2020Billion, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, chkDisplaySizeMagDSO.Checked, Xpos, YPos, (float)ChartObjectsDataSets.NGC2021.pos[i].VMAG, (int)Math.Round(ChartObjectsDataSets.NGC2021.pos[i].maxSizeArcMins), "");
-								DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGC, i, Xpos, YPos);
+								DSOobject = currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGC2021, i, Xpos, YPos);
 								gChartObjects.Add(DSOobject);
 								gGraphics.VALRILINCurrentX = Xpos + 10;
 								gGraphics.VALRILINCurrentY = YPos - 10;
@@ -491,7 +491,7 @@ namespace astro
 				double DecSec = 0d;
 				calc.DecimalToHMS(MoonRA, ref Hours, ref Mins, ref Secs);
 				calc.DecimalToHMS(MoonDec, ref DecDeg, ref DecMin, ref DecSec);
-				DSOobject = currentDSOobject.setMoonValues(ChartObjectsDataSets.CatalogueType.MOON, Xpos, YPos, "Moon", Hours.ToString("00", CultureInfo.InvariantCulture) + ":" + Mins.ToString("00", CultureInfo.InvariantCulture), DecDeg.ToString("00", CultureInfo.InvariantCulture) + ":" + DecMin.ToString("00", CultureInfo.InvariantCulture), currentMoonData.riseSetEvents.pMoonRiseSetMsg + "  Phase: " + Convert.ToInt32(currentMoonData.phasePcnt).ToString(CultureInfo.InvariantCulture) + "%", "", "", "", MoonRA, MoonDec);
+				DSOobject = currentDSOobject.setMoonValues(ChartObjectsDataSets.CatalogueType.Moon, Xpos, YPos, "Moon", Hours.ToString("00", CultureInfo.InvariantCulture) + ":" + Mins.ToString("00", CultureInfo.InvariantCulture), DecDeg.ToString("00", CultureInfo.InvariantCulture) + ":" + DecMin.ToString("00", CultureInfo.InvariantCulture), currentMoonData.riseSetEvents.pMoonRiseSetMsg + "  Phase: " + Convert.ToInt32(currentMoonData.phasePcnt).ToString(CultureInfo.InvariantCulture) + "%", "", "", "", MoonRA, MoonDec);
 
 				gChartObjects.Add(DSOobject);
 			}

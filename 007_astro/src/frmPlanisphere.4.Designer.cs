@@ -40,7 +40,7 @@ namespace astro
             try
             {
                   // just in case this event is triggered from the right-click menu in a catalogue not the default DSO catalogue (e.g. UCAC4)
-                  if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4)
+                  if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4Star)
                 {
                     xmlh.AddCurrentObjectToObsListXMLFile();
                 }
@@ -145,7 +145,7 @@ namespace astro
         {
             try
             {
-                if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4)
+                if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4Star)
                 {
                     var frmPTrack = new frmTrackCurrObjPosition() { objectName = scopeCtl.GetCurrObjectName(), ObjectRA = currentDSOobject.raDouble, ObjectDec = currentDSOobject.decDouble };
                     frmPTrack.Show();
@@ -178,7 +178,7 @@ namespace astro
             try
             {
                 string s = "";
-                if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4)
+                if (currentDSOobject.chartCatalogueType != RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4Star)
                 {
                     s = scopeCtl.GetCurrObjectName();
                 }
@@ -385,7 +385,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                scopeTargetObject.LastObjectSlewedTo.objType = RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4;
+                scopeTargetObject.LastObjectSlewedTo.objType = RalroMex.ChartObjectsDataSets.CatalogueType.UCAC4Star;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
         }

@@ -154,7 +154,7 @@ namespace astro
 					if ((posQ.Alt > 0))
 					{
 						this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.MeteorShowerRadiant, "MTS", false, Xpos, YPos, Convert.ToSingle(-99), -99, "");
-						pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.MeteorShowerRadiant, ctr, Xpos, YPos);
+						pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.meteorShower, ctr, Xpos, YPos);
 						this.gChartObjects.Add(pChartObject);
 						this.gGraphics.VALRILINCurrentX = (pChartObject.Xpos + 10);
 						this.gGraphics.VALRILINCurrentY = (pChartObject.YPos - 10);

@@ -34,7 +34,7 @@ namespace astro
         {
             try
             {
-                objType = ChartObjectsDataSets.CatalogueType.notSet;
+                objType = ChartObjectsDataSets.CatalogueType.noObject;
             }
             catch (Exception ex)
             {

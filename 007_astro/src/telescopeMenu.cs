@@ -337,15 +337,15 @@ namespace astro
                                 {
                                     // Clearing the type makes Sync refuse until a later slew
                                     // succeeds.
-                                    scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.catNone;
+                                    scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                                     AwbMsg.MsgOK("Slew failed", "");
                                 }
                         }
 
                         break;
                     case "mnuScopeSync":
-                        // catNone marks "no valid slew target", set whenever a slew fails.
-                        if (scopeTargetObject.LastObjectSlewedTo.objType == CatalogueType.catNone)
+                        // noObject marks "no valid slew target", set whenever a slew fails.
+                        if (scopeTargetObject.LastObjectSlewedTo.objType == CatalogueType.noObject)
                         {
                             AwbMsg.MsgOK("You have not slewed to an object; slew to an object before syncing to its position.", "");
                         }
@@ -361,7 +361,7 @@ namespace astro
                         sName = "Planet " + sTargetDesc;
                         // Sets the current object first; copyFromCurrentObject below reads from
                         // it, so this order matters.
-                        currentDSOobject.setValues(CatalogueType.catSolarSystem, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Planet, iIndex);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Planet " + sTargetDesc);
                         break;
@@ -369,7 +369,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Star " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.catStar, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Star, iIndex);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Align Star " + sTargetDesc);
                         break;
@@ -377,7 +377,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Messier " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.catMessier, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Messier, iIndex);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Messier " + sTargetDesc);
                         break;
@@ -385,7 +385,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Caldwell " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.catCaldwell, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Caldwell, iIndex);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Caldwell " + sTargetDesc);
                         break;
@@ -420,7 +420,7 @@ namespace astro
                     }
                     else
                     {
-                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.catNone;
+                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                         AwbMsg.MsgOK("Slew aborted", "");
                     }
                 }
