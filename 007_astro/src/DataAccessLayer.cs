@@ -1082,7 +1082,7 @@ namespace astro
 					// incremented afterwards, so the first data row goes to index 1.
 					if (seq > 0)
 					{
-						var fields = line.Split("|");
+						var fields = line.Split('|');
 
 						// Every data line must split into exactly 19 fields, because the fields
 						// below are taken by position. One malformed line aborts the whole load

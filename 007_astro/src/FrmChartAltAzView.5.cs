@@ -173,7 +173,7 @@ namespace astro
         {
             if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
             {
-                FieldValidation.UtlChangeCursor(ECursor.Wait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Working);
                 Image ltempImage = null;
                 bool lObtainImagefromFolder = false;
                 string titleStr = "";
@@ -264,7 +264,7 @@ namespace astro
                 My.MyProject.Forms.frmItemInfoPopup.Show();
                 My.MyProject.Forms.frmItemInfoPopup.BringToFront();
 
-                FieldValidation.UtlChangeCursor(ECursor.NoWait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Normal);
             }
             else
             {
@@ -655,7 +655,7 @@ namespace astro
                 tmrShowScopePosition.Interval = (int)System.Math.Round(globalSettings.ASCOMDisplayMountRefreshSecs * 1000d);
                 // This refresh setting is whole seconds, so 30 becomes 30000 ms.
                 tmrNow.Interval = globalSettings.StarChartAutoRefreshSecs * 1000;
-                FieldValidation.UtlChangeCursor(ECursor.Wait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Working);
                 dtpTimeLocal.Format = DateTimePickerFormat.Custom;
                 dtpTimeLocal.CustomFormat = "HH:mm:ss";
                 dtpTimeLocal.ShowUpDown = true;
@@ -698,7 +698,7 @@ namespace astro
                 gObserversLatitude = globalSettings.UserLatitude;
                 gObserversLongitude = globalSettings.UserLongitude;
 
-                FieldValidation.UtlChangeCursor(ECursor.Wait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Working);
 
                 txtItemDescription.Text = "No object currently under mouse pointer";
                 // The star and star-name magnitude limits start at 6 and 3. The step buttons keep
@@ -716,16 +716,16 @@ namespace astro
 
                 if (globalSettings.StarChartsShowClocks)
                 {
-                    UCclocks.Visible = true;
-                    UCclocks.init();
-                    UCclocks.tmrClocks.Enabled = true;
+                    _UCclocks.Visible = true;
+                    _UCclocks.init();
+                    _UCclocks.tmrClocks.Enabled = true;
                     // The clock refresh setting is whole seconds, converted to milliseconds.
-                    UCclocks.tmrClocks.Interval = globalSettings.StarchartsShowClocksRefreshSecs * 1000;
+                    _UCclocks.tmrClocks.Interval = globalSettings.StarchartsShowClocksRefreshSecs * 1000;
                 }
                 else
                 {
-                    UCclocks.Visible = false;
-                    UCclocks.tmrClocks.Enabled = false;
+                    _UCclocks.Visible = false;
+                    _UCclocks.tmrClocks.Enabled = false;
                 }
 
                 if (chkDisplayASCOMScopeStatus.Checked)
@@ -742,7 +742,7 @@ namespace astro
                 // as its scale, for example "Zoom: 12 of 50".
                 lblZoomFactor.Text = "Zoom: " + Math.Truncate(gZoomAmount) + " of " + g90DegreeYmargin;
 
-                FieldValidation.UtlChangeCursor(ECursor.NoWait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Normal);
             }
 
             catch (Exception ex)

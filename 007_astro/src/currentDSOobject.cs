@@ -998,7 +998,7 @@ public sealed class currentDSOobject
                     }
                     else
                     {
-                        if (pSize.Contains('x'))
+                        if (pSize.Contains("x"))
                         {
                             // This splits an "AxB" size into two arcminute values. For example
                             // "5.2x3.1" becomes "Size 5.2' x 3.1'. ". The NGC2021 case builds

@@ -67,9 +67,9 @@ namespace astro
                 StarsG2VCt = 0;
                 for (int lp = 1, loopTo = G2VStarsTotal; lp <= loopTo; lp++)
                 {
-                    mag = G2VStars[lp].Mag;
-                    RA = G2VStars[lp].RA;
-                    Dec = G2VStars[lp].Dec;
+                    mag = ChartObjectsDataSets.G2VStars[lp].Mag;
+                    RA = ChartObjectsDataSets.G2VStars[lp].RA;
+                    Dec = ChartObjectsDataSets.G2VStars[lp].Dec;
                     if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax) & mag <= pMagMax)
                     {
                         drawConstellationObject(ObneFen.DrawConstObject.DSOCatalogue.Stars, "G2V", RA, Dec, ref lx, ref ly, Convert.ToInt32(mag), -99, "");
@@ -77,7 +77,7 @@ namespace astro
                         gChartObjects.Add(myAllChartObjects);
                         gGraphics.VALRILINCurrentX = lx + 12;
                         gGraphics.VALRILINCurrentY = ly - 12;
-                        gGraphics.ValrilinPrintText("G2V Mag " + G2VStars[lp].Mag.ToString(CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
+                        gGraphics.ValrilinPrintText("G2V Mag " + ChartObjectsDataSets.G2VStars[lp].Mag.ToString(CultureInfo.InvariantCulture), gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
                         StarsG2VCt += 1;
                     }
                 }

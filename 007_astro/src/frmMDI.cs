@@ -41,6 +41,9 @@ namespace astro
         #endregion
         #region Constants and Definitions
 
+        // The telescope marker drawn on the charts; the saved ASCOMmountDisplayType holds 1, 2 or 3.
+        public enum ScopeTypes { mountTypeScope = 1, mountTypeScopeBullseye, mountTypeScopefilledBullseye }
+
         private System.ComponentModel.IContainer components;
         private System.Windows.Forms.ImageList _imlToolbarIcons;
         private System.Windows.Forms.Panel _LogoPanel;

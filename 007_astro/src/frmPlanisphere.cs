@@ -303,7 +303,7 @@ namespace astro
 				this.gChartObjects.Clear();
 
 
-				FieldValidation.UtlChangeCursor(UtilsCursor.WaitCursor);
+				FieldValidation.UtlChangeCursor(FieldValidation.Working);
 				if (this.chkDisplayObjectImage.Checked)
 				{
 					this.gbObjectImage.Visible = true;
@@ -421,7 +421,7 @@ namespace astro
                 // Refreshing the picture box shows the finished bitmap once, after all layers are
                 // drawn.
                 picPlanisphere.Refresh();
-                EvroRio.FieldValidation.UtlChangeCursor(UtilsCursor.DefaultCursor);
+                EvroRio.FieldValidation.UtlChangeCursor(FieldValidation.Normal);
 				return;
 			}
 			catch (Exception eX)
@@ -432,7 +432,7 @@ namespace astro
             {
 				// The cursor is reset in finally too, because the early returns and the catch path
 				// skip the reset inside the try.
-				EvroRio.FieldValidation.UtlChangeCursor(UtilsCursor.DefaultCursor);
+				EvroRio.FieldValidation.UtlChangeCursor(FieldValidation.Normal);
             }
         }
 		private void getScopeXYposition(ref int pX, ref int pY)

@@ -516,7 +516,7 @@ namespace astro
                     // fails, nothing is saved and the estimate uses the previous saved filters.
                     if (ngc.ChkNGC2021Filter(ChartObjectsDataSets.NGC2021.pos[iCount].VMAG, 
                         ChartObjectsDataSets.NGC2021.pos[iCount].Xsize, 
-                        ChartObjectsDataSets.NGC2021.pos[iCount].Ysize, 
+                        ChartObjectsDataSets.NGC2021.pos[iCount].Ysize, ChartObjectsDataSets.NGC2021.pos[iCount].Status, 
                         ChartObjectsDataSets.NGC2021.pos[iCount].chartObjectType, 
                         globalSettings.NGCFilterActive,
                         globalSettings.NGCShowIfSmallerThan,

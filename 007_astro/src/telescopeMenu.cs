@@ -361,7 +361,7 @@ namespace astro
                         sName = "Planet " + sTargetDesc;
                         // Sets the current object first; copyFromCurrentObject below reads from
                         // it, so this order matters.
-                        currentDSOobject.setValues(CatalogueType.Planet, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Planet, iIndex, 0, 0);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Planet " + sTargetDesc);
                         break;
@@ -369,7 +369,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Star " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.Star, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Star, iIndex, 0, 0);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Align Star " + sTargetDesc);
                         break;
@@ -377,7 +377,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Messier " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.Messier, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Messier, iIndex, 0, 0);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Messier " + sTargetDesc);
                         break;
@@ -385,7 +385,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Caldwell " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.Caldwell, iIndex);
+                        currentDSOobject.setValues(CatalogueType.Caldwell, iIndex, 0, 0);
                         bSlewOk = true;
                         MessageBox.Show("Slew to Caldwell " + sTargetDesc);
                         break;
@@ -394,7 +394,7 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "NGC " + sTargetDesc;
-                        currentDSOobject.setValues(CatalogueType.NGCFinest, iIndex);
+                        currentDSOobject.setValues(CatalogueType.NGCFinest, iIndex, 0, 0);
                         bSlewOk = true;
                         MessageBox.Show("Slew to NGC " + sTargetDesc);
                         break;
