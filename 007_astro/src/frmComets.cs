@@ -506,6 +506,32 @@ namespace astro
             }
         }
 
+        /// <summary>
+        /// Writes the grid's "Display on charts" ticks to the comet file, each row matched by its
+        /// RecID, then reloads the grid from the file.
+        /// </summary>
+        private void btnSaveChanges_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                var rows = new string[dgvCometData.Rows.Count, 2];
+                for (int r = 0; r < dgvCometData.Rows.Count; r++)
+                {
+                    // The file's record number is the 9-digit, zero-padded prefix of each line.
+                    rows[r, 0] = Convert.ToInt32(dgvCometData.Rows[r].Cells["RecID"].Value).ToString("000000000", System.Globalization.CultureInfo.InvariantCulture);
+                    rows[r, 1] = Convert.ToBoolean(dgvCometData.Rows[r].Cells["DisplayOnCharts"].Value) ? "Y" : "N";
+                }
+                cometFileOps.updateDisplayOnChartValues(rows, dal.cometFilename);
+                DisplayCometDataInGrid(dal.cometFilename, txtCometSearch.Text);
+                btnSaveChanges.Enabled = false;
+                EvroRio.AwbMsg.MsgOK("Changes saved", "");
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+            }
+        }
+
         private void btnDisplayAll_Click(object sender, EventArgs e)
         {
             try
