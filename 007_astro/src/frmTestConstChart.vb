@@ -51,7 +51,7 @@ Public Class frmTestConstChart
 
         Try
             'initialise the data view grid
-            initReadOnlyDataViewGrid(Me.dgvConstellations, True)
+            dataGridUtils.initReadOnlyDataViewGrid(Me.dgvConstellations, True)
             ' Relative path, resolved against the process working directory; a missing file lands
             ' in the Catch and leaves the grid unbound.
             Dim pfilename = "DAL/constellations.xml"
@@ -81,14 +81,14 @@ Public Class frmTestConstChart
             Me.dgvConstellations.Columns("drawChartStartRA").Visible = False
             Me.dgvConstellations.Columns("drawChartEndRA").Visible = False
             Me.dgvConstellations.Columns("drawChartShape").Visible = False
-            Me.dgvConstellations.Sort(Me.dgvConstellations.Columns("name"), ComponentModel.ListSortDirection.Ascending)
+            Me.dgvConstellations.Sort(Me.dgvConstellations.Columns("name"), System.ComponentModel.ListSortDirection.Ascending)
             Me.dgvConstellations.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells)
             Me.dgvConstellations.Columns("name").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
 
             Me.dgvConstellations.Focus()
 
         Catch ex As Exception
-            UtlErr(ex.Message, MethodBase.GetCurrentMethod.Name)
+            AwbMsg.UtlErr(ex.Message, MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
 
@@ -98,7 +98,7 @@ Public Class frmTestConstChart
     Private Sub drawChart()
         ' The bitmap must exist before calcConstGridParameters, which sizes the axes from it.
         gbmpChart = New Bitmap(pbChart.Width, pbChart.Height, Imaging.PixelFormat.Format32bppPArgb)
-        gdco.SetGraphicsObject(gbmpChart, getDSOdrawingSizes)
+        gdco.SetGraphicsObject(gbmpChart, globalSettings.getDSOdrawingSizes)
         gGraphics.SetGraphicsObject(gbmpChart)
 
 
@@ -178,10 +178,10 @@ Public Class frmTestConstChart
                 gGraphics.ValrilinDrawLine(px, py - 5, px, py + 5, Color.White, 1, DashStyle.Solid, Nothing)
 
                 'draw values
-                gGraphics.ValrilinPrintText("RA " & ra.ToString(CultureInfo.InvariantCulture), px - 15, py - 25, Colour_ChartGridAxisLinesColour,
+                gGraphics.ValrilinPrintText("RA " & ra.ToString(CultureInfo.InvariantCulture), px - 15, py - 25, globalSettings.ColourChartGridAxisLines,
                                        Nothing)
                 gGraphics.ValrilinPrintText("Dec " & idec.ToString(CultureInfo.InvariantCulture), px - 15, py + 20,
-                                       Colour_ChartGridAxisLinesColour,
+                                       globalSettings.ColourChartGridAxisLines,
                                        Nothing)
 
                 'draw gridline
@@ -194,7 +194,7 @@ Public Class frmTestConstChart
                 End If
             Next
 
-            Using gPen As New Pen(Colour_ChartGridAxisLinesColour, 1)
+            Using gPen As New Pen(globalSettings.ColourChartGridAxisLines, 1)
                 gGraphics.GraphicsObject.DrawCurve(gPen, pixts)
             End Using
         Next
@@ -301,7 +301,7 @@ Public Class frmTestConstChart
             gCurrConstPolarPixelsPerMin = Math.Min(xpixelsperRAMinute, ypixelsperDecDegree)
 
         Catch ex As Exception
-            UtlErr(ex.Message, MethodBase.GetCurrentMethod.Name)
+            AwbMsg.UtlErr(ex.Message, MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
 
