@@ -253,7 +253,7 @@ namespace astro
                         gGraphics.VALRILINCurrentX = starX + 12;
                         gGraphics.VALRILINCurrentY = starY;
                         gGraphics.ValrilinPrintText("OBL: " + ObsListObjects[i].designation, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
-                        currentObj = currentDSOobject.setValues(CatalogueType.ObsList, i, starX, starY);
+                        currentObj = currentDSOobject.setValues(CatalogueType.observationListObject, i, starX, starY);
                         gChartObjects.Add(currentObj);
                         MyObjectCt += 1;
                     }
@@ -385,7 +385,7 @@ namespace astro
                         ngcAndICno = ChartObjectsDataSets.NGC2021.pos[i].no;
 
                         // filter to select NGC details based on qualifier type
-                        if ((objNGC2021.ChkNGC2021Filter(ChartObjectsDataSets.NGC2021.pos[i].VMAG, ChartObjectsDataSets.NGC2021.pos[i].Xsize, ChartObjectsDataSets.NGC2021.pos[i].Ysize, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, globalSettings.NGCFilterActive, globalSettings.NGCShowIfSmallerThan, globalSettings.NGCShowIfDimmerThan, globalSettings.NGCExcludeUnknownBrightness, globalSettings.NGCBrightThreshold, globalSettings.NGCExcludeUnknownSize, globalSettings.NGCSizeThreshold, globalSettings.NGCShowStars, globalSettings.NGCShowGC, globalSettings.NGCShowGAL, globalSettings.NGCShowNEB, globalSettings.NGCShowOC, globalSettings.NGCShowPN, globalSettings.NGCShowOther)))
+                        if ((objNGC2021.ChkNGC2021Filter(ChartObjectsDataSets.NGC2021.pos[i].VMAG, ChartObjectsDataSets.NGC2021.pos[i].Xsize, ChartObjectsDataSets.NGC2021.pos[i].Ysize, ChartObjectsDataSets.NGC2021.pos[i].Status, ChartObjectsDataSets.NGC2021.pos[i].chartObjectType, globalSettings.NGCFilterActive, globalSettings.NGCShowIfSmallerThan, globalSettings.NGCShowIfDimmerThan, globalSettings.NGCExcludeUnknownBrightness, globalSettings.NGCBrightThreshold, globalSettings.NGCExcludeUnknownSize, globalSettings.NGCSizeThreshold, globalSettings.NGCShowStars, globalSettings.NGCShowGC, globalSettings.NGCShowGAL, globalSettings.NGCShowNEB, globalSettings.NGCShowOC, globalSettings.NGCShowPN, globalSettings.NGCShowOther)))
                         {
                             // The size is rounded to whole arc minutes because
                             // drawConstellationObject takes an int. For example, 4.5 rounds to 4
@@ -772,7 +772,7 @@ namespace astro
                     {
                         // drawing routine here
                         drawConstellationObject(DrawConstObject.DSOCatalogue.Stars, "VS", raDeg, decDeg, ref starX, ref starY, Convert.ToInt32(mag));
-                        currentObj = currentDSOobject.setValues(CatalogueType.vsBestCatalogue, i, starX, starY);
+                        currentObj = currentDSOobject.setValues(CatalogueType.VarStarBest, i, starX, starY);
                         gChartObjects.Add(currentObj);
                         // Variable star labels sit 12 pixels right and 12 pixels up from the
                         // symbol, unlike the deep-sky labels, which sit level with their symbol.
