@@ -14,9 +14,9 @@ namespace AstroTests
 {
     /// <summary>
     /// Setup > Preferences as a user drives it. The settings file and the globals are shared by
-    /// the whole program, so these tests run one at a time in their collection.
+    /// the whole program, so these tests run in the collection of the other tests of its statics.
     /// </summary>
-    [Collection("globalSettings")]
+    [Collection("astro statics")]
     public class PreferencesTests : IDisposable
     {
         static PreferencesTests()
@@ -25,11 +25,10 @@ namespace AstroTests
             // from XDG_CONFIG_HOME: pointed at a temp folder before first use, the tests leave the
             // user's own settings alone.
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "astro-prefs-tests"));
-            CreateSettingsFolder();
         }
 
-        // Kept out of the static constructor: Mono runs globalConsts' initializer when it compiles
-        // a method that reads it, which would be before the variable above is set.
+        // Kept out of the constructors: Mono runs globalConsts' initializer when it compiles a
+        // method that reads it, which would be before the variable above is set.
         [MethodImpl(MethodImplOptions.NoInlining)]
         private static void CreateSettingsFolder()
         {
@@ -40,6 +39,7 @@ namespace AstroTests
 
         public PreferencesTests()
         {
+            CreateSettingsFolder();
             globalSettings.ResetAllToDefaultValues();
             form = new frmPreferences();
             form.Show();
