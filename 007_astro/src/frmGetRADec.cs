@@ -41,8 +41,8 @@ namespace astro
             txtDecDegs = numberBox("txtDecDegs", 110, 49, 2, false);
             txtDecMins = numberBox("txtDecMins", 145, 49, 2, false);
             txtDecSecs = numberBox("txtDecSecs", 180, 49, 4, true);
-            rbDecNorth = new RadioButton { Name = "rbDecNorth", Text = "+ (N)", AutoSize = true, Checked = true, Location = new Point(235, 50) };
-            rbDecSouth = new RadioButton { Name = "rbDecSouth", Text = "- (S)", AutoSize = true, Location = new Point(300, 50) };
+            rbDecNorth = new RadioButton { Name = "rbDecNorth", Text = "+ (N)", Checked = true, Location = new Point(235, 49), Size = new Size(60, 24) };
+            rbDecSouth = new RadioButton { Name = "rbDecSouth", Text = "- (S)", Location = new Point(298, 49), Size = new Size(60, 24) };
             btnOK = new Button { Name = "btnOK", Text = "OK", Location = new Point(190, 90), Size = new Size(75, 28) };
             btnCancel = new Button { Name = "btnCancel", Text = "Cancel", Location = new Point(275, 90), Size = new Size(75, 28) };
             btnOK.Click += btnOK_Click;

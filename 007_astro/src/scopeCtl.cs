@@ -84,9 +84,9 @@ namespace astro
                     AwbMsg.MsgOK("Scope is not connected", "");
                     return false;
                 }
-                if (gTelescope.AtPark)
+                if (gTelescope.AtPark || !gTelescope.Tracking)
                 {
-                    AwbMsg.MsgOK("The scope is parked; unpark it (Telescope > Connection) before slewing.", "");
+                    AwbMsg.MsgOK("The scope is parked or not tracking: unpark it and enable tracking (Telescope > Connection) before slewing.", "");
                     return false;
                 }
 
@@ -114,12 +114,6 @@ namespace astro
                     && AwbMsg.MsgYesNo(pName + " is at an altitude of " + alt.ToString("0", CultureInfo.InvariantCulture) + globalConsts.gDeg + ", below " + globalSettings.ASCOMmountSlewAltitudeWarningDegrees + globalConsts.gDeg + ".\r\n\r\nContinue with the slew?", "") != DialogResult.Yes)
                 {
                     return false;
-                }
-
-                // A driver slews only while tracking.
-                if (!gTelescope.Tracking)
-                {
-                    TrackingON();
                 }
 
                 mSlewAborted = false;
@@ -328,7 +322,7 @@ namespace astro
 
         /// <summary>
         /// Asks for an RA and Dec (frmGetRADec) and slews there. The point is no catalogue object,
-        /// so afterwards there is no last object slewed to for a sync.
+        /// so afterwards there is no last object slewed to for a sync to use.
         /// </summary>
         public static void GetAndSlewToUserEnteredRADec()
         {
@@ -346,12 +340,12 @@ namespace astro
                     if (!frm.mOK)
                         return;
                     DateTime now = DateTime.Now;
-                    bool slewed = slewToRaDec("Entered RA and Dec", frm.mReturnRA, frm.mReturnDec, now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), now.ToString("HH:mm:ss", CultureInfo.InvariantCulture));
-                    scopeTargetObject.LastObjectSlewedTo.objType = ChartObjectsDataSets.CatalogueType.noObject;
-                    if (!slewed)
+                    // slewToRaDec tells the user why a slew did not happen.
+                    if (slewToRaDec("Entered RA and Dec", frm.mReturnRA, frm.mReturnDec, now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), now.ToString("HH:mm:ss", CultureInfo.InvariantCulture)))
                     {
-                        AwbMsg.MsgOK("Slew failed", "");
+                        scopeTargetObject.LastObjectSlewedTo.objectTitle = "Entered RA and Dec";
                     }
+                    scopeTargetObject.LastObjectSlewedTo.objType = ChartObjectsDataSets.CatalogueType.noObject;
                 }
             }
             catch (Exception ex)
