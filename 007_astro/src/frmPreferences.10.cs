@@ -666,8 +666,7 @@ namespace astro
         }
 
         /// <summary>
-        /// The telescope marker as the charts show it, centred in its box: a cross, a ring with a
-        /// cross through it (reticle 1), or a filled centre in a ring (reticle 2), of the size,
+        /// The telescope marker as the charts show it, centred in its box, in the style, size,
         /// line width and colour chosen.
         /// </summary>
         private void drawMountRecticle()
@@ -675,32 +674,25 @@ namespace astro
             try
             {
                 Bitmap bmp = new Bitmap(pbScopePosDisplay.Width, pbScopePosDisplay.Height);
-                int size = (int)nudScopePosSize.Value;
-                int half = size / 2;
-                int cx = bmp.Width / 2;
-                int cy = bmp.Height / 2;
                 using (Graphics g = Graphics.FromImage(bmp))
-                using (Pen pen = new Pen(btnScopePosColour.BackColor, (float)nudScopeLineThickness.Value))
-                using (Brush brush = new SolidBrush(btnScopePosColour.BackColor))
                 {
                     g.Clear(Color.Black);
-                    if (rbScopeCross.Checked)
-                    {
-                        g.DrawLine(pen, cx - half, cy, cx + half, cy);
-                        g.DrawLine(pen, cx, cy - half, cx, cy + half);
-                    }
-                    else if (rbScopeBullsEye1.Checked)
-                    {
-                        g.DrawEllipse(pen, cx - half, cy - half, size, size);
-                        g.DrawLine(pen, cx - half - 4, cy, cx + half + 4, cy);
-                        g.DrawLine(pen, cx, cy - half - 4, cx, cy + half + 4);
-                    }
-                    else
-                    {
-                        g.DrawEllipse(pen, cx - half, cy - half, size, size);
-                        g.FillEllipse(brush, cx - size / 4, cy - size / 4, half, half);
-                    }
                 }
+                DrawGraphics draw = new DrawGraphics();
+                draw.SetGraphicsObject(bmp);
+
+                frmMDI.ScopeTypes type = frmMDI.ScopeTypes.mountTypeScopefilledBullseye;
+                if (rbScopeCross.Checked)
+                {
+                    type = frmMDI.ScopeTypes.mountTypeScope;
+                }
+                else if (rbScopeBullsEye1.Checked)
+                {
+                    type = frmMDI.ScopeTypes.mountTypeScopeBullseye;
+                }
+                scopeCtl.drawScopePosition(draw, bmp.Width / 2, bmp.Height / 2, (int)type, (int)nudScopePosSize.Value,
+                    (int)nudScopeLineThickness.Value, btnScopePosColour.BackColor);
+                draw.GraphicsObject.Dispose();
                 replaceImage(pbScopePosDisplay, bmp);
             }
             catch (Exception ex)
