@@ -14,8 +14,10 @@ namespace AstroTests
     /// <summary>
     /// Charts > Altitude &amp; Azimuth View, driven through the form's own handlers. The chart is
     /// drawn black on white, which needs no settings file, for an observer at 52N 1.5W in UTC on
-    /// 2024-01-15 at 22:00, with a few bright stars loaded. The Moon layer stays off.
+    /// 2024-01-15 at 22:00, with a few bright stars loaded. The Moon layer stays off. The globals
+    /// are the program's, so these run in the collection of the other tests of its statics.
     /// </summary>
+    [Collection("astro statics")]
     public class AltAzViewTests : IDisposable
     {
         private const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance;
@@ -69,6 +71,7 @@ namespace AstroTests
             ChartObjectsDataSets.starsMag9.TotalStars = stars.Length;
             ChartObjectsDataSets.constellations[1] = new ChartObjectsDataSets.ConstellationType { code = "LYR", Name = "Lyra", MidRA = 18.8, MidDec = 36 };
             ChartObjectsDataSets.totalConst = 1;
+            ChartObjectsDataSets.constLoaded = true;
 
             frm = new FrmChartAltAzView();
             Get<ToolStripMenuItem>("menuDisplayMessier").Checked = false;
@@ -83,7 +86,7 @@ namespace AstroTests
         {
             frm.Dispose();
             boxCloser.Dispose();
-            Assert.Empty(messages);
+            Assert.True(messages.Count == 0, string.Join(Environment.NewLine, messages));
         }
 
         private T Get<T>(string name)
