@@ -13,6 +13,7 @@ namespace AstroTests
     /// A few UCAC4 zone records in the catalogue's own format (78-byte little-endian records, zone
     /// files z001..z900 of 0.2 degrees, index u4index.asc), read through the native stand-in.
     /// </summary>
+    [Collection("astro statics")]
     public class UCAC4Tests : IDisposable
     {
         private readonly string dir = Path.Combine(Path.GetTempPath(), "ucac4test_" + Guid.NewGuid().ToString("N"));
