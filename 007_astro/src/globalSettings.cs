@@ -596,7 +596,7 @@ namespace astro
 
                 mySettings.StartupFirstUse = true;
                 // This must be a system time zone id, because InitGlobals passes it to
-                // FindSystemTimeZoneById.
+                // FindSystemTimeZoneById; Mono knows the IANA ids only.
                 mySettings.UserTZID = "Europe/London";
                 mySettings.UserLatitudeDegs = 52;
                 mySettings.UserLatitudeMins = 0;
