@@ -251,22 +251,11 @@ namespace astro
             // Get form image for printing
             try
             {
-                var g = CreateGraphics();
-                var formImage = new Bitmap(ClientRectangle.Width, ClientRectangle.Height, g);
-                var gg = Graphics.FromImage(formImage);
-                // Take the screen device context before the bitmap's so the blit has both a source
-                // and a destination; release order below mirrors this.
-                IntPtr dc1 = g.GetHdc();
-                IntPtr dc2 = gg.GetHdc();
-                // BitBlt copies the form's on-screen client area device context into the bitmap's
-                // device context, so the print image is whatever is currently visible, including
-                // any overlapping window. The raster operation constant is passed through as it
-                // stands.
-                BitBlt(dc2, 0, 0, ClientRectangle.Width, ClientRectangle.Height, dc1, 0, 0, 13369376);
-                // Both device contexts must be released before the bitmap or either Graphics is
-                // used again; GDI+ calls on a Graphics fail while its HDC is held.
-                g.ReleaseHdc(dc1);
-                gg.ReleaseHdc(dc2);
+                // Control.DrawToBitmap is the framework's own capture. Mono's draws no child
+                // controls of a container, so the chart's picture box (whose Paint handler draws
+                // the chart bitmap) is captured rather than the whole form.
+                var formImage = new Bitmap(picConstVis.Width, picConstVis.Height);
+                picConstVis.DrawToBitmap(formImage, new Rectangle(0, 0, picConstVis.Width, picConstVis.Height));
                 return formImage;
             }
             catch (Exception ex)
@@ -546,7 +535,7 @@ namespace astro
                     createBitmap((int)Math.Round(picConstVis.Width * gZoomAmount), (int)Math.Round(picConstVis.Height * gZoomAmount));
                     gEndOfDragOffset.X += gImgCurrOffset.X;
                     gEndOfDragOffset.Y += gImgCurrOffset.Y;
-                    drawChart(gCurrConst.code, gCurrConst.name, gCurrConst.spanRA0HrYN, gCurrConst.startDec, gCurrConst.endDec, gCurrConst.startRA, gCurrConst.endRA, gCurrConst.drawShape, gCurrConst.gridCentreRA, gCurrConst.gridCentreDec, gBitmapVirtualSize.X, gBitmapVirtualSize.Y, useScopePos: true);
+                    drawChart(gCurrConst.code, gCurrConst.name, gCurrConst.spanRA0HrYN, gCurrConst.startDec, gCurrConst.endDec, gCurrConst.startRA, gCurrConst.endRA, gCurrConst.drawShape, gCurrConst.gridCentreRA, gCurrConst.gridCentreDec, gBitmapVirtualSize.X, gBitmapVirtualSize.Y, pEndOfDragOp: true);
                 }
 
                 // Build right-click menu

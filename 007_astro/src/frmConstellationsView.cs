@@ -9,7 +9,6 @@ using System.Drawing.Imaging;
 using System.Drawing.Printing;
 using System.Globalization;
 using System.Reflection;
-using System.Runtime.InteropServices;
 using System.Windows.Forms;
 
 namespace astro
@@ -88,13 +87,6 @@ namespace astro
         public PageSetupDialog prtPageSetup;
         private double gCurrRA;
         private double gCurrDec;
-
-        /// <summary>
-        /// This is the GDI BitBlt function, which copies a block of pixels from one device context
-        /// to another using the raster operation dwRop.
-        /// </summary>
-        [DllImport("gdi32.DLL", EntryPoint = "BitBlt", ExactSpelling = true, CharSet = CharSet.Unicode, SetLastError = true, CallingConvention = CallingConvention.StdCall)]
-        private static extern bool BitBlt(IntPtr hdcDest, int nXDest, int nYDest, int nWidth, int nHeight, IntPtr hdcSrc, int nXSrc, int nYSrc, int dwRop);
 
         #endregion
 
@@ -238,6 +230,8 @@ namespace astro
             // The print document is created before InitializeComponent.
             pd = new PrintDocument(); ;
             InitializeComponent();
+            // Page Setup, preview and print all share pd; pdPrintPage draws its one page.
+            pd.PrintPage += pdPrintPage;
             // This copies whatever _DataSetConstellations holds once InitializeComponent has
             // finished.
             DataSetConstellations = _DataSetConstellations;
@@ -313,6 +307,7 @@ namespace astro
                 lblConstName.BackColor = globalSettings.ColourChartBackground;
                 lblConstArea.BackColor = globalSettings.ColourChartBackground;
                 dal.GetAllChartDataExceptGCVSandWDS();   // do this after the gdco is initialized or crashes update colours - just as if it had not been initialized
+                dal.getAllherschel400AsChartData();      // the Herschel 400 list (read once; herschel400Loaded)
 
                 // Only load the GCVS and WDS if we settings is to load them immediately
                 if ((!globalSettings.StarsDelayGCVSloading) || (!globalSettings.StarsDelayWDSloading))
