@@ -20,6 +20,7 @@ namespace AstroTests
     /// its startRA edge. The other catalogues are marked loaded and every static touched is put
     /// back afterwards.
     /// </summary>
+    [Collection("astro statics")]
     public class ConstellationViewTests : IDisposable
     {
         const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Static;
@@ -129,7 +130,6 @@ namespace AstroTests
             Field<ToolStripMenuItem>(frm, "chkDisplayBlackOnWhite").Checked = true;
             SetField(frm, "gCurrConst", default(constDataItems.currConst));
             frm.Show();
-            Application.DoEvents();
             return frm;
         }
 
@@ -208,7 +208,6 @@ namespace AstroTests
             var frm = OpenView();
             var pic = Field<PictureBox>(frm, "picConstVis");
             frm.Size = new Size(frm.Width - 200, frm.Height - 100);
-            Application.DoEvents();
 
             Assert.Equal(new Point(pic.Width, pic.Height), Field<Point>(frm, "gBitmapVirtualSize"));
             int w = pic.Width - 2 * constDataItems.GRID_MARGIN;
@@ -263,7 +262,6 @@ namespace AstroTests
             var list = new frmConstViewObjectList { constCode = "AND", constname = "Andromeda" };
             forms.Add(list);
             list.Show();
-            Application.DoEvents();
 
             var rows = Field<DataGridView>(list, "dgrdConstObjects").Rows.Cast<DataGridViewRow>()
                 .Select(r => r.Cells["source"].Value + " " + r.Cells["nbr"].Value).ToList();
