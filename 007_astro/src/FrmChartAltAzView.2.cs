@@ -39,6 +39,7 @@ namespace astro
                 // Cleared before anything is drawn, so stale screen positions from the previous
                 // frame cannot be hit-tested.
                 gChartObjects.Clear();
+                gDrawnStereoSphereRadius = gStereoSphereRadius;
                 gGraphics.ValrilinClear(globalSettings.ColourChartBackground);
                 if (chkDisplayObjectImage.Checked)
                 {
@@ -246,8 +247,8 @@ namespace astro
                             // currRA > 0 additionally drops objects lying exactly on the horizon.
                             if (isAltAzInProectionView((int)Math.Round(currRA), (int)Math.Round(currAlt)) && currRA > 0)
                             {
-                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_QUASAR, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
-                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_QUASARS, I, currX, currY);
+                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Quasar, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
+                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Quasar, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
                                 gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;
@@ -682,6 +683,78 @@ namespace astro
         }
 
         /// <summary>
+        /// Places an RA (hours) / Dec (degrees) on the chart bitmap for the chart's date, time and
+        /// observer. pAz returns the true azimuth and pAlt the altitude, which callers pass to
+        /// isAltAzInProectionView. pX and pY are bitmap pixels, placed by the same origin, offsets
+        /// and radius that drawAltAzGrid uses, so an object sits on its own alt/az grid point.
+        /// </summary>
+        private void calcXYfromRADec(double pRA, double pDec, ref int pX, ref int pY, ref double pAz, ref double pAlt)
+        {
+            try
+            {
+                int X = 0;
+                int Y = 0;
+                int daylightSaving = 0;
+                if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+                    daylightSaving = 1;
+                double decimalTime = gCalc.HmsToDecimal(dtpTimeLocal.Value.Hour, dtpTimeLocal.Value.Minute, dtpTimeLocal.Value.Second);
+                EvroRio.RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(pRA, pDec, gObserversLongitude, gCalc.DegreesToRads(gObserversLatitude), dtpDateLocal.Value.Day, dtpDateLocal.Value.Month, dtpDateLocal.Value.Year, decimalTime, daylightSaving, globalSettings.UserTZ.Hours);
+                pAlt = result.Alt;
+                pAz = result.Az;
+                // The projection takes the azimuth from the chart's centre line, in -180..180, so
+                // that an object behind the observer lands far off the chart rather than in view.
+                double relativeAz = pAz - gAzDegreesCentreLine;
+                if (relativeAz > 180d)
+                    relativeAz -= 360d;
+                if (relativeAz < -180d)
+                    relativeAz += 360d;
+                AltAzToStereoXY(pAlt, relativeAz, gStereoSphereRadius, ref X, ref Y);
+                pX = (int)Math.Round(gBitmapVirtualSize.X / 2d + X - gImgCurrOffset.X + gEndOfDragOffset.X);
+                pY = g90DegreeAltYPos - Y - gImgCurrOffset.Y + gEndOfDragOffset.Y;
+            }
+            catch (Exception ex)
+            {
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Sets the azimuth range that isAltAzInProectionView lets through: gFOVdegrees split
+        /// evenly about the centre line, kept in 0..359. Facing south with 240 degrees gives 60 to
+        /// 300; facing north gives 240 to 120, which wraps through 0.
+        /// </summary>
+        private void setFOVrange()
+        {
+            gAzDegreesFrom = (gAzDegreesCentreLine - gFOVdegrees / 2 + 360) % 360;
+            gAzDegreesTo = (gAzDegreesCentreLine + gFOVdegrees / 2) % 360;
+        }
+
+        /// <summary>
+        /// Redraws after the mouse wheel has changed gStereoSphereRadius. Every plane offset from
+        /// the projection origin grows with the radius, so the origin is moved by the drag offset
+        /// to keep the sky point under the pointer (pMousePosX/Y, picture box pixels) where it was.
+        /// </summary>
+        private void zoom(zoomDirection pDirection, int pMousePosX, int pMousePosY, double pOrigZoomAmount)
+        {
+            try
+            {
+                double scale = 1d;
+                if (gDrawnStereoSphereRadius > 0d)
+                    scale = gStereoSphereRadius / gDrawnStereoSphereRadius;
+                // The origin on screen: drawAltAzGrid's bitmap position plus the resting offset.
+                double originX = gBitmapVirtualSize.X / 2d + gEndOfDragOffset.X;
+                double originY = g90DegreeAltYPos + gEndOfDragOffset.Y;
+                gEndOfDragOffset.X += (int)Math.Round((pMousePosX - originX) * (1d - scale));
+                gEndOfDragOffset.Y += (int)Math.Round((pMousePosY - originY) * (1d - scale));
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                EvroRio.AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
         /// Inverse of AltAzToStereoXY. It turns a plane offset from the projection centre into
         /// altitude and a true azimuth that honours gAzDegreesCentreLine. pX and pY must be in the
         /// same pixel units and sign convention that AltAzToStereoXY produces.
@@ -864,7 +937,7 @@ namespace astro
                                 else
                                     gdco.DrawStar((int)Math.Round(RalroMex.ChartObjectsDataSets.starsMag9.pos[I].MagVisual), currX, currY, "");
 
-                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_STARS, I, currX, currY);
+                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Star, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 // print name of the star
                                 if (showStars.Checked && RalroMex.ChartObjectsDataSets.starsMag9.pos[I].MagVisual <= Convert.ToSingle(txtDisplayStarNamesToMag.Text) & showStarNames.Checked)
@@ -927,8 +1000,8 @@ namespace astro
                             {
                                 // The magnitude is rounded to a whole number for the symbol size.
                                 // The label still shows the exact value.
-                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.DSO_G2V_STAR, "G2V", false, currX, currY, (float)(int)Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[I].Mag));
-                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.DSO_G2V_STAR, I, currX, currY);
+                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Stars, "G2V", false, currX, currY, (float)(int)Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[I].Mag));
+                                newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;
                                 gGraphics.VALRILINCurrentY = newObject.YPos - TEXT_OFF;

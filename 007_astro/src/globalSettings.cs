@@ -494,8 +494,8 @@ namespace astro
                 dsoSize.comet = DSOCometSize;
                 dsoSize.ngcObject = DSONGCSize;
                 dsoSize.meteorShower = DSOMeteorRadiantSize;
-                dsoSize.varStarBrighterMag5 = StarsVarStarBrighterMag5Size;
-                dsoSize.varStarDimmerMag5 = StarsVarStarDimmerMag5Size;
+                dsoSize.varStarBrighterMag3 = StarsVarStarBrighterMag5Size;
+                dsoSize.varStarDimmerMag3 = StarsVarStarDimmerMag5Size;
                 dsoSize.varStarDimmerMag8 = StarsVarStarDimmerMag8Size;
                 dsoSize.dblStarBrighterMag3 = StarsDblStarBrightestMag3Size;
                 dsoSize.dblStarDimmerMag3 = StarsDblStarDimmerMag3Size;
@@ -596,8 +596,8 @@ namespace astro
 
                 mySettings.StartupFirstUse = true;
                 // This must be a system time zone id, because InitGlobals passes it to
-                // FindSystemTimeZoneById.
-                mySettings.UserTZID = "GMT Standard Time";
+                // FindSystemTimeZoneById; Mono knows the IANA ids only.
+                mySettings.UserTZID = "Europe/London";
                 mySettings.UserLatitudeDegs = 52;
                 mySettings.UserLatitudeMins = 0;
                 mySettings.UserLatitudeSecs = 0;
