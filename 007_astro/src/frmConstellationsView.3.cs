@@ -7,6 +7,7 @@ using static astro.constDataItems;
 using static RalroMex.ChartObjectsDataSets;
 using static ObneFen.DrawConstObject;
 using EvroRio;
+using RalroMex;
 using DalnoLor;
 using static EvroRio.RADecToAltAzType;
 
