@@ -12,5 +12,5 @@ for f in "$exe_dir"/defaults/*; do
 done
 cd "$exe_dir"
 export MONO_IOMAP=all
-export MONO_ENV_OPTIONS=-O=-intrins  # Mono 6.8's JIT aborts on the moon series otherwise (README)
+export MONO_ENV_OPTIONS=-O=-inline  # Mono 6.8's JIT aborts on the moon series otherwise (README)
 if [ -n "$DISPLAY" ]; then exec mono astro.exe; else exec xvfb-run -a mono astro.exe; fi
