@@ -5,6 +5,7 @@ namespace astro
 
         #region Windows Form Designer generated code 
 
+        private System.Windows.Forms.ToolStripMenuItem _chkDisplaySun;
         internal virtual System.Windows.Forms.ToolStripMenuItem chkDisplaySun
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -31,6 +32,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.StatusStrip _statusStrip;
         internal virtual System.Windows.Forms.StatusStrip statusStrip
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -46,6 +48,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripStatusLabel _lblScopePosition;
         internal virtual System.Windows.Forms.ToolStripStatusLabel lblScopePosition
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -61,6 +64,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _btnSlewScope;
         internal virtual System.Windows.Forms.ToolStripButton btnSlewScope
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -85,6 +89,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _btnSyncSlope;
         internal virtual System.Windows.Forms.ToolStripButton btnSyncSlope
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -109,6 +114,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripStatusLabel _lblLastObjectSelected;
         internal virtual System.Windows.Forms.ToolStripStatusLabel lblLastObjectSelected
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -124,6 +130,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripStatusLabel _lblLastObjectSlewedTo;
         internal virtual System.Windows.Forms.ToolStripStatusLabel lblLastObjectSlewedTo
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -139,6 +146,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripSeparator _toolStripSeparatorScope3;
         internal virtual System.Windows.Forms.ToolStripSeparator toolStripSeparatorScope3
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -154,6 +162,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _btnShowMyObjects;
         internal virtual System.Windows.Forms.ToolStripButton btnShowMyObjects
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -180,6 +189,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _chkDisplayMyObjects;
         internal virtual System.Windows.Forms.ToolStripMenuItem chkDisplayMyObjects
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -204,6 +214,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripStatusLabel _ToolStripStatusLabel1;
         internal virtual System.Windows.Forms.ToolStripStatusLabel ToolStripStatusLabel1
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -219,6 +230,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.PictureBox _picPlanisphere;
         internal virtual System.Windows.Forms.PictureBox picPlanisphere
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -255,6 +267,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.GroupBox _gbMoonPresence;
         internal virtual System.Windows.Forms.GroupBox gbMoonPresence
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -270,6 +283,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.PictureBox _picMoonPresence;
         internal virtual System.Windows.Forms.PictureBox picMoonPresence
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -285,6 +299,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripSeparator _ToolStripSeparator1;
         internal virtual System.Windows.Forms.ToolStripSeparator ToolStripSeparator1
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -300,6 +315,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _btnShowEcliptic;
         internal virtual System.Windows.Forms.ToolStripButton btnShowEcliptic
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -324,6 +340,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _chkDisplayEcliptic;
         internal virtual System.Windows.Forms.ToolStripMenuItem chkDisplayEcliptic
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -348,6 +365,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.TextBox _txtAltAz;
         internal virtual System.Windows.Forms.TextBox txtAltAz
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -363,6 +381,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.GroupBox _gbDSOImage;
         internal virtual System.Windows.Forms.GroupBox gbObjectImage
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -378,6 +397,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.PictureBox _picObjectImage;
         internal virtual System.Windows.Forms.PictureBox picObjectImage
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -393,6 +413,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _btnShowComets;
         internal virtual System.Windows.Forms.ToolStripButton btnShowComets
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -417,6 +438,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _chkDisplayComets;
         internal virtual System.Windows.Forms.ToolStripMenuItem chkDisplayComets
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -441,6 +463,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripDropDownButton _btnDisplayObjectsFilters;
         internal virtual System.Windows.Forms.ToolStripDropDownButton btnDisplayObjectsFilters
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -456,6 +479,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _NGCToolStripMenuItem;
         internal virtual System.Windows.Forms.ToolStripMenuItem NGCToolStripMenuItem
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -480,6 +504,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _UCAC4ToolStripMenuItem;
         internal virtual System.Windows.Forms.ToolStripMenuItem UCAC4ToolStripMenuItem
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -504,6 +529,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _CometsToolStripMenuItem;
         internal virtual System.Windows.Forms.ToolStripMenuItem CometsToolStripMenuItem
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -528,6 +554,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _chkDisplayG2Vstars;
         internal virtual System.Windows.Forms.ToolStripMenuItem chkDisplayG2Vstars
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -552,6 +579,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _G2VStarsToolStripMenuItem;
         internal virtual System.Windows.Forms.ToolStripMenuItem G2VStarsToolStripMenuItem
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -576,6 +604,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _chkDisplayBrightQuasars;
         internal virtual System.Windows.Forms.ToolStripMenuItem chkDisplayBrightQuasars
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -600,6 +629,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripDropDownButton _btnZoomReset;
         internal virtual System.Windows.Forms.ToolStripDropDownButton btnZoomReset
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -615,6 +645,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _mnuResetZoomAndRotaion;
         internal virtual System.Windows.Forms.ToolStripMenuItem mnuResetZoomAndRotaion
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -639,6 +670,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _mnuResetToStartupView;
         internal virtual System.Windows.Forms.ToolStripMenuItem mnuResetToStartupView
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -663,6 +695,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripMenuItem _mnuResetClearAll;
         internal virtual System.Windows.Forms.ToolStripMenuItem mnuResetClearAll
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -687,6 +720,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _cmdStarsMagIncrement;
         internal virtual System.Windows.Forms.ToolStripButton cmdStarsMagIncrement
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -711,6 +745,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripTextBox _txtDisplayStarsToMag;
         internal virtual System.Windows.Forms.ToolStripTextBox txtDisplayStarsToMag
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -722,10 +757,20 @@ namespace astro
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
+                if (_txtDisplayStarsToMag != null)
+                {
+                    _txtDisplayStarsToMag.Click -= starMagLimit_Click;
+                }
+
                 _txtDisplayStarsToMag = value;
+                if (_txtDisplayStarsToMag != null)
+                {
+                    _txtDisplayStarsToMag.Click += starMagLimit_Click;
+                }
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _cmdStarsMagDecrement;
         internal virtual System.Windows.Forms.ToolStripButton cmdStarsMagDecrement
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -750,6 +795,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripSeparator _ToolStripSeparator2;
         internal virtual System.Windows.Forms.ToolStripSeparator ToolStripSeparator2
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -765,6 +811,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _cmdStarNamesMagDecrement;
         internal virtual System.Windows.Forms.ToolStripButton cmdStarNamesMagDecrement
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -789,6 +836,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripTextBox _txtDisplayStarNamesToMag;
         internal virtual System.Windows.Forms.ToolStripTextBox txtDisplayStarNamesToMag
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -800,10 +848,20 @@ namespace astro
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
             set
             {
+                if (_txtDisplayStarNamesToMag != null)
+                {
+                    _txtDisplayStarNamesToMag.Click -= starNameLimit_Click;
+                }
+
                 _txtDisplayStarNamesToMag = value;
+                if (_txtDisplayStarNamesToMag != null)
+                {
+                    _txtDisplayStarNamesToMag.Click += starNameLimit_Click;
+                }
             }
         }
 
+        private System.Windows.Forms.ToolStripButton _cmdStarNamesMagIncrement;
         internal virtual System.Windows.Forms.ToolStripButton cmdStarNamesMagIncrement
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -828,6 +886,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripSeparator _ToolStripSeparator3;
         internal virtual System.Windows.Forms.ToolStripSeparator ToolStripSeparator3
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -843,6 +902,7 @@ namespace astro
             }
         }
 
+        private System.Windows.Forms.ToolStripSeparator _ToolStripSeparator9;
         internal virtual System.Windows.Forms.ToolStripSeparator ToolStripSeparator9
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]

@@ -299,9 +299,8 @@ public partial class frmPlanisphere : Form
         {
             foreach (var c in gChartObjects)
             {
-                // The non-short-circuit & evaluates every term. Only the first cast uses ?., so a
-                // null entry yields false there but the later terms would still dereference it.
-                if (((AllChartObjects)c)?.Xpos >= lxLow & ((AllChartObjects)c).Xpos <= lxHigh & ((AllChartObjects)c).YPos >= lyLow & ((AllChartObjects)c).YPos <= lyHigh)
+                // The non-short-circuit & evaluates every term.
+                if (((AllChartObjects)c).Xpos >= lxLow & ((AllChartObjects)c).Xpos <= lxHigh & ((AllChartObjects)c).YPos >= lyLow & ((AllChartObjects)c).YPos <= lyHigh)
                 {
                     txtItemDescription.Text = ((AllChartObjects)c).oneLineDescription;
                     // RA is trimmed to 5 characters and Dec to 6, which keeps only hours:minutes

@@ -5,6 +5,7 @@ namespace astro
 {
     public partial class frmPlanisphere : Form
     {
+        private ContextMenuStrip _RightClickMenu;
         internal virtual ContextMenuStrip RightClickMenu
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -29,6 +30,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuShowUCAC4Stars;
         internal virtual ToolStripMenuItem RightClickMenuShowUCAC4Stars
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -53,6 +55,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuCurrObjectDetails;
         internal virtual ToolStripMenuItem RightClickMenuCurrObjectDetails
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -77,6 +80,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuSlewToCurrObject;
         internal virtual ToolStripMenuItem RightClickMenuSlewToCurrObject
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -101,6 +105,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuSyncToCurrObject;
         internal virtual ToolStripMenuItem RightClickMenuSyncToCurrObject
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -125,6 +130,7 @@ namespace astro
             }
         }
 
+        private ToolStripSeparator _ToolStripSeparator14;
         internal virtual ToolStripSeparator ToolStripSeparator14
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -140,6 +146,7 @@ namespace astro
             }
         }
 
+        private ToolStripSeparator _ToolStripSeparatorSlew;
         internal virtual ToolStripSeparator ToolStripSeparatorSlew
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -155,6 +162,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuResetView;
         internal virtual ToolStripMenuItem RightClickMenuResetView
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -170,6 +178,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuZoomAndRotationClear;
         internal virtual ToolStripMenuItem RightClickMenuZoomAndRotationClear
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -194,6 +203,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuToStartupViewReset;
         internal virtual ToolStripMenuItem RightClickMenuToStartupViewReset
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -218,6 +228,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuClearEverything;
         internal virtual ToolStripMenuItem RightClickMenuClearEverything
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -242,6 +253,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplayMeteorShowers;
         internal virtual ToolStripMenuItem chkDisplayMeteorShowers
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -266,6 +278,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickAddCurrObjectTargetList;
         internal virtual ToolStripMenuItem RightClickAddCurrObjectTargetList
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -290,6 +303,7 @@ namespace astro
             }
         }
 
+        private ToolStripSeparator _ToolStripSeparator16;
         internal virtual ToolStripSeparator ToolStripSeparator16
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -305,6 +319,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuDisplayObjects;
         internal virtual ToolStripMenuItem RightClickMenuDisplayObjects
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -320,6 +335,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _NGCBestToolStripMenuItem;
         internal virtual ToolStripMenuItem NGCBestToolStripMenuItem
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -344,6 +360,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplayMilkyWay;
         internal virtual ToolStripMenuItem chkDisplayMilkyWay
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -368,6 +385,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplayObjectImage;
         internal virtual ToolStripMenuItem chkDisplayObjectImage
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -394,6 +412,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplayMoonPresence;
         internal virtual ToolStripMenuItem chkDisplayMoonPresence
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -420,6 +439,7 @@ namespace astro
             }
         }
 
+        private ToolStripSeparator _ToolStripSeparator15;
         internal virtual ToolStripSeparator ToolStripSeparator15
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -435,6 +455,7 @@ namespace astro
             }
         }
 
+        private Button _btnMinusMinutes;
         internal virtual Button btnMinusMinutes
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -459,6 +480,7 @@ namespace astro
             }
         }
 
+        private Button _btnAddMinutes;
         internal virtual Button btnAddMinutes
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -483,6 +505,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplaySizeMagDSO;
         internal virtual ToolStripMenuItem chkDisplaySizeMagDSO
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -509,6 +532,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _RightClickMenuTrackCurrObjectPos;
         internal virtual ToolStripMenuItem RightClickMenuTrackCurrObjectPos
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -533,6 +557,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplayCelestialEquator;
         internal virtual ToolStripMenuItem chkDisplayCelestialEquator
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -557,6 +582,7 @@ namespace astro
             }
         }
 
+        private UCclocks _UCclocks;
         internal virtual UCclocks UCclocks
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -572,6 +598,7 @@ namespace astro
             }
         }
 
+        private ToolStripDropDownButton _btnTelescopeMenu;
         internal virtual ToolStripDropDownButton btnTelescopeMenu
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -596,6 +623,7 @@ namespace astro
             }
         }
 
+        private UCASCOMscopeSummary _UCASCOMSummary;
         internal virtual UCASCOMscopeSummary UCASCOMSummary
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -611,6 +639,7 @@ namespace astro
             }
         }
 
+        private ToolStripMenuItem _chkDisplayASCOMScopeStatus;
         internal virtual ToolStripMenuItem chkDisplayASCOMScopeStatus
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
@@ -637,6 +666,7 @@ namespace astro
             }
         }
 
+        private ToolTip _toolTip1;
         internal virtual ToolTip toolTip1
         {
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]

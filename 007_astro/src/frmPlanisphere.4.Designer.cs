@@ -476,7 +476,7 @@ namespace astro
                 gDisplayCCDFOV = RightClickMenuShowCCDFOV.Checked;
                 gCCDFOVRA = gCurrRA;
                 gCCDFOVDec = gCurrDec;
-                drawCCDFOV();
+                drawChart();
             }
             catch (Exception ex)
             {

@@ -2,6 +2,7 @@ using RalroMex;
 using static RalroMex.ChartObjectsDataSets;
 using ObneFen;
 using EvroRio;
+using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Globalization;
 using System.Runtime.Versioning;
@@ -30,7 +31,7 @@ namespace astro
 				{
 					// The magnitude is stored as text and compared after an invariant-culture
 					// conversion to float.
-					if ((System.Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[ctr].mag, CultureInfo.InvariantCulture) <= this.globalSettings.DSOQuasarsToMag))
+					if ((System.Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[ctr].mag, CultureInfo.InvariantCulture) <= globalSettings.DSOQuasarsToMag))
 					{
                         
                         raD = RalroMex.ChartObjectsDataSets.brightQuasars[ctr].RA;
@@ -44,12 +45,12 @@ namespace astro
 							// Each plotted object is recorded with its screen position so later
 							// mouse actions on the chart can find it. Objects below the horizon
 							// are never recorded.
-							pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Quasar, ctr, Xpos, YPos);
+							pChartObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Quasar, ctr, Xpos, YPos);
 							this.gChartObjects.Add(pChartObject);
 							// Labels sit 10 px right of and 10 px above the symbol.
 							this.gGraphics.VALRILINCurrentX = (pChartObject.Xpos + 10);
 							this.gGraphics.VALRILINCurrentY = (pChartObject.YPos - 10);
-							this.gGraphics.ValrilinPrintText(("Qsr " + RalroMex.ChartObjectsDataSets.brightQuasars[ctr].ObjectName + " m" + RalroMex.ChartObjectsDataSets.brightQuasars[ctr].mag), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, this.globalSettings.ColourChartObjectText, this.globalSettings.FontChartConstellationObject);
+							this.gGraphics.ValrilinPrintText(("Qsr " + RalroMex.ChartObjectsDataSets.brightQuasars[ctr].ObjectName + " m" + RalroMex.ChartObjectsDataSets.brightQuasars[ctr].mag), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
 						}
 					}
 					ctr = (ctr + 1);
@@ -80,7 +81,7 @@ namespace astro
             int outerBottomPtsCtr = 0;
             try
 			{
-				if (this.globalSettings.MilkyWayShowOuterRegion)
+				if (globalSettings.MilkyWayShowOuterRegion)
 				{
                     milkyWay.getMilkyWayRegionLinePoints(ref outerTopPts, ref outerTopPtsCtr, milyWayDrawingUtils.pointsType.OuterTopLine, dtpDateLocal.Value, dtpTimeLocal.Value, gRotationDegrees, gPlanesphereRadius, gPlanesphereCp.X, gPlanesphereCp.Y);
                     milkyWay.getMilkyWayRegionLinePoints(ref outerBottomPts, ref outerBottomPtsCtr, milyWayDrawingUtils.pointsType.OuterBottomLine, dtpDateLocal.Value, dtpTimeLocal.Value, gRotationDegrees, gPlanesphereRadius, gPlanesphereCp.X, gPlanesphereCp.Y);
@@ -154,13 +155,13 @@ namespace astro
 					if ((posQ.Alt > 0))
 					{
 						this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.MeteorShowerRadiant, "MTS", false, Xpos, YPos, Convert.ToSingle(-99), -99, "");
-						pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.MeteorShowerRadiant, ctr, Xpos, YPos);
+						pChartObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.MeteorShowerRadiant, ctr, Xpos, YPos);
 						this.gChartObjects.Add(pChartObject);
 						this.gGraphics.VALRILINCurrentX = (pChartObject.Xpos + 10);
 						this.gGraphics.VALRILINCurrentY = (pChartObject.YPos - 10);
                         
                         
-						this.gGraphics.ValrilinPrintText((RalroMex.ChartObjectsDataSets.meteorShoweres[ctr].name + " " + RalroMex.ChartObjectsDataSets.meteorShoweres[ctr].dateOfMax), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, this.globalSettings.ColourChartObjectText, this.globalSettings.FontChartConstellationObject);
+						this.gGraphics.ValrilinPrintText((RalroMex.ChartObjectsDataSets.meteorShoweres[ctr].name + " " + RalroMex.ChartObjectsDataSets.meteorShoweres[ctr].dateOfMax), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
 					}
 					ctr = (ctr + 1);
 				}
@@ -192,11 +193,11 @@ namespace astro
 						if ((posQ.Alt > 0))
 						{
 							this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.G2Vstar, "G2V", false, Xpos, YPos, System.Convert.ToInt32(Math.Round(RalroMex.ChartObjectsDataSets.G2VStars[ctr].Mag)), -99, "");
-							pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar, ctr, Xpos, YPos);
+							pChartObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.G2Vstar, ctr, Xpos, YPos);
 							this.gChartObjects.Add(pChartObject);
 							this.gGraphics.VALRILINCurrentX = (pChartObject.Xpos + 10);
 							this.gGraphics.VALRILINCurrentY = (pChartObject.YPos - 10);
-							this.gGraphics.ValrilinPrintText(("G2V Mag " + RalroMex.ChartObjectsDataSets.G2VStars[ctr].Mag.ToString(CultureInfo.InvariantCulture)), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, this.globalSettings.ColourChartObjectText, this.globalSettings.FontChartConstellationObject);
+							this.gGraphics.ValrilinPrintText(("G2V Mag " + RalroMex.ChartObjectsDataSets.G2VStars[ctr].Mag.ToString(CultureInfo.InvariantCulture)), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
 						}
 					}
 				}
@@ -236,7 +237,7 @@ namespace astro
 						if ((posQ.Alt > 0) && (this.chkDisplayStars.Checked || (!this.chkDisplayStars.Checked & this.chkDisplaySkyscanAlign.Checked & (RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].skyscanAlignYN == "Y"))))
 
                         {
-                            if (this.globalSettings.StarsDrawUsingSpectralColour)
+                            if (globalSettings.StarsDrawUsingSpectralColour)
                             {
                                 this.gdco.DrawStar(System.Convert.ToInt32(Math.Round(RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].MagVisual, 0)), Xpos, YPos,
                                     RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].SpectralType);
@@ -246,7 +247,7 @@ namespace astro
                                 this.gdco.DrawStar(System.Convert.ToInt32(Math.Round(RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].MagVisual, 0)), Xpos, YPos);
                             }
 
-							pChartObject = this.currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Star, ctr, Xpos, YPos);
+							pChartObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Star, ctr, Xpos, YPos);
 							this.gChartObjects.Add(pChartObject);
                             // Names that are purely numeric are not printed, so catalogue numbers
                             // do not clutter the chart. Only stars at or brighter than the name
@@ -256,7 +257,7 @@ namespace astro
 							{
 								this.gGraphics.VALRILINCurrentX = (pChartObject.Xpos + 10);
 								this.gGraphics.VALRILINCurrentY = (pChartObject.YPos - 10);
-								this.gGraphics.ValrilinPrintText(RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].Name, this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, this.globalSettings.ColourChartObjectText, this.globalSettings.FontChartConstellationObject);
+								this.gGraphics.ValrilinPrintText(RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].Name, this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
 							}
 
 							if ((this.chkDisplaySkyscanAlign.Checked && (RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].skyscanAlignYN == "Y")))
@@ -266,7 +267,7 @@ namespace astro
 								this.gGraphics.VALRILINCurrentY = (pChartObject.YPos - 10);
 								// An alignment label is printed at the same offset as the name
 								// label, so both overlap when both apply.
-								this.gGraphics.ValrilinPrintText((RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].Name + " ALIGN"), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, this.globalSettings.ColourChartObjectText, this.globalSettings.FontChartConstellationObject);
+								this.gGraphics.ValrilinPrintText((RalroMex.ChartObjectsDataSets.starsMag9.pos[ctr].Name + " ALIGN"), this.gGraphics.VALRILINCurrentX, this.gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
 							}
 						}
 					}
@@ -403,9 +404,9 @@ namespace astro
 				{
 					this.drawCCDFOV();
 				}
-				if (this.globalSettings.ASCOMShowMountPosition)
+				if (globalSettings.ASCOMShowMountPosition)
 				{
-					if (this.scopeCtl.isConnected())
+					if (scopeCtl.isConnected())
 					{
 						// The last known scope position is passed in by ref and kept if
 						// getScopeXYposition returns early on a lost connection. The marker is
@@ -415,7 +416,7 @@ namespace astro
 						this.getScopeXYposition(ref X, ref Y);
 						this.gLastScopePos.X = X;
 						this.gLastScopePos.Y = Y;
-						this.scopeCtl.drawScopePosition(this.gGraphics, this.gLastScopePos.X, this.gLastScopePos.Y, this.globalSettings.ASCOMmountDisplayType, this.globalSettings.ASCOMmountDisplaySize, this.globalSettings.ASCOMmountDisplayLineSize, this.globalSettings.ASCOMmountDisplayColour);
+						scopeCtl.drawScopePosition(this.gGraphics, this.gLastScopePos.X, this.gLastScopePos.Y, globalSettings.ASCOMmountDisplayType, globalSettings.ASCOMmountDisplaySize, globalSettings.ASCOMmountDisplayLineSize, globalSettings.ASCOMmountDisplayColour);
 					}
 				}
                 // Refreshing the picture box shows the finished bitmap once, after all layers are
@@ -443,7 +444,7 @@ namespace astro
 				{
 					// The connection check has its own catch, so a missing scope object is
 					// reported as no connection and not as a fatal error.
-					if (!this.scopeCtl.isConnected()) { this.lblScopePosition.Text = "Scope: No connection"; return; }
+					if (!scopeCtl.isConnected()) { this.lblScopePosition.Text = "Scope: No connection"; return; }
 				}
 				catch (System.Exception)
 				{
@@ -452,7 +453,7 @@ namespace astro
 				}
                 GetDateTimeLocation.CurrDateTimeLatLong localcoords = GetDateTimeLocation.GetCurrentDateTimeLatLong(this.dtpDateLocal.Value, this.dtpTimeLocal.Value);
                 string connStatus = "";
-				scopeCtl.ScopePosition sPos = this.scopeCtl.getPositionFromASCOM();
+				scopeCtl.ScopePosition sPos = scopeCtl.getPositionFromASCOM();
 				connStatus = "RA " + sPos.RAStr + " Dec " + sPos.DecStr;
 				connStatus += "  Alt " + sPos.AltStr + " Az " + sPos.AzStr;
 				this.lblScopePosition.Text = "Scope " + connStatus;
@@ -491,7 +492,7 @@ namespace astro
 					if ((posPt.Alt > 0))
 					{
 						(int X, int Y) = this.calcPlanesphereXYfromAltAZ(posPt.Alt, posPt.Az);
-						this.gGraphics.ValrilinDrawPoint(X, Y, this.globalSettings.ColourChartCelestialEquatorLine, this.globalSettings.chartCelestialEquatorDotSize);
+						this.gGraphics.ValrilinDrawPoint(X, Y, globalSettings.ColourChartCelestialEquatorLine, globalSettings.chartCelestialEquatorDotSize);
 					}
 				}
 			}
@@ -536,7 +537,7 @@ namespace astro
                     this.gSunEclipticPts[ecPtsArrayCtr] = new System.Drawing.Point((System.Drawing.Size)this.gSunEclipticPts[0]);
                 }
                 
-                using Pen ecPen = new Pen(this.globalSettings.ColourChartEclipticLine, 1);
+                using Pen ecPen = new Pen(globalSettings.ColourChartEclipticLine, 1);
 
                 this.gGraphics.GraphicsObject.SmoothingMode = SmoothingMode.HighQuality;
                 ecPen.DashStyle = DashStyle.Dash;
@@ -626,7 +627,7 @@ namespace astro
 							}
 							else
 							{
-								this.gGraphics.ValrilinDrawLineTo(X, Y, this.globalSettings.ColourChartConstShapes);
+								this.gGraphics.ValrilinDrawLineTo(X, Y, globalSettings.ColourChartConstShapes);
 							}
 						}
 					}
