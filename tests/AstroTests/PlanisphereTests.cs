@@ -19,7 +19,7 @@ namespace AstroTests
     /// The planisphere (Charts > Planisphere) through its own handlers, with one star set into the
     /// chart data: Capella, which never sets at latitude 51.5 N.
     /// </summary>
-    [Collection("astro forms and chart data")]
+    [Collection("astro statics")]
     public class PlanisphereTests
     {
         private const double StarRA = 5.278;
