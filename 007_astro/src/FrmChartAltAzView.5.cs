@@ -6,6 +6,7 @@ using astro.My;
 using ASCOM;
 using ASCOM.Common.DeviceInterfaces;
 using RalroMex;
+using static RalroMex.ChartObjectsDataSets;
 using ObneFen;
 using EvroRio;
 using RenroNex;
@@ -149,7 +150,7 @@ namespace astro
             {
                 // A selection needs both a left click and an object under the pointer. The
                 // non-short-circuit & evaluates both sides.
-                if ((e.Button == MouseButtons.Left) & (currentDSOobject.chartCatalogueType != CatalogueType.None))
+                if ((e.Button == MouseButtons.Left) & (currentDSOobject.chartCatalogueType != CatalogueType.noObject))
                 {
                     string lcurrObject = GetCurrObjectName();
                     // The same name is stored in the selection and shown in the label, so the two
@@ -170,9 +171,9 @@ namespace astro
         /// </summary>
         private void RightClickMenuCurrObjectDetails_Click(object sender, EventArgs e)
         {
-            if (currentDSOobject.chartCatalogueType != CatalogueType.None)
+            if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
             {
-                FieldValidation.UtlChangeCursor(ECursor.Wait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Working);
                 Image ltempImage = null;
                 bool lObtainImagefromFolder = false;
                 string titleStr = "";
@@ -194,7 +195,7 @@ namespace astro
 
                 // IC objects still fetch an image, but the false flag means the placeholder below
                 // replaces it.
-                case CatalogueType.NGC:
+                case CatalogueType.NGC2021:
                     ltempImage = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                     if (currentDSOobject.NGCorIC == "N") {
                         titleStr = "NGC " + currentDSOobject.nbr;
@@ -205,7 +206,7 @@ namespace astro
                     }
                     break;
 
-                case CatalogueType.NGCBest:
+                case CatalogueType.NGCFinest:
                     ltempImage = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
                     titleStr = "NGC " + currentDSOobject.nbr;
                     lObtainImagefromFolder = true;
@@ -222,12 +223,12 @@ namespace astro
                     lObtainImagefromFolder = false;
                     break;
 
-                case CatalogueType.HYG:
+                case CatalogueType.G2Vstar:
                     titleStr = "G2V star HIP " + currentDSOobject.nbr;
                     lObtainImagefromFolder = false;
                     break;
 
-                case CatalogueType.targetList:
+                case CatalogueType.observationListObject:
                     titleStr = "Observation List Object";
                     lObtainImagefromFolder = false;
                     break;
@@ -237,7 +238,7 @@ namespace astro
                     lObtainImagefromFolder = false;
                     break;
 
-                case CatalogueType.quasar:
+                case CatalogueType.Quasar:
                     titleStr = "Quasar " + currentDSOobject.nbr;
                     lObtainImagefromFolder = false;
                     break;
@@ -263,13 +264,13 @@ namespace astro
                 My.MyProject.Forms.frmItemInfoPopup.Show();
                 My.MyProject.Forms.frmItemInfoPopup.BringToFront();
 
-                FieldValidation.UtlChangeCursor(ECursor.NoWait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Normal);
             }
             else
             {
                 // Right-clicking empty sky also clears the selection used for slewing.
                 lblLastObjectSelected.Text = "Last Object Selected: None";
-                scopeTargetObject.LastObjectSelected.objType = CatalogueType.None;
+                scopeTargetObject.LastObjectSelected.objType = CatalogueType.noObject;
             }
         }
 
@@ -281,7 +282,7 @@ namespace astro
                 // gCurrDec. Otherwise it centres on the object's coordinates.
                 float lRA = (float)gCurrRA;
                 float lDec = (float)gCurrDec;
-                if (currentDSOobject.chartCatalogueType != CatalogueType.None) {
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject) {
                     lRA = (float)currentDSOobject.raDouble;
                     lDec = (float)currentDSOobject.decDouble;
                 }
@@ -295,7 +296,7 @@ namespace astro
 
         private void RightClickMenuSlewToCurrObject_Click(object sender, EventArgs e)
         {
-            if (currentDSOobject.chartCatalogueType != CatalogueType.None)
+            if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
             {
                 // Selection is recorded before the slew, because SlewScopeToSelectedObject reads
                 // LastObjectSelected rather than the current object.
@@ -325,11 +326,11 @@ namespace astro
                     return;
                 }
 
-                if (scopeTargetObject.LastObjectSelected.objType != CatalogueType.None)
+                if (scopeTargetObject.LastObjectSelected.objType != CatalogueType.noObject)
                 {
 
                     // The name is used only for display and for the scope call. Meteor shower,
-                    // target, targetList and None leave it empty, and a slew is still attempted
+                    // userDefinedDSO, observationListObject and noObject leave it empty, and a slew is still attempted
                     // with an empty name.
                     switch (scopeTargetObject.LastObjectSelected.objType) {
 
@@ -341,11 +342,11 @@ namespace astro
                         lslewedObject = "Messier " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
-                    case CatalogueType.NGC:
+                    case CatalogueType.NGC2021:
                         lslewedObject = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
-                    case CatalogueType.NGCBest:
+                    case CatalogueType.NGCFinest:
                         lslewedObject = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
@@ -357,7 +358,7 @@ namespace astro
                         lslewedObject = "Star " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
-                    case CatalogueType.quasar:
+                    case CatalogueType.Quasar:
                         lslewedObject = "Quasar " + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
@@ -368,13 +369,13 @@ namespace astro
                     case CatalogueType.meteorShower:
                         break;
 
-                    case CatalogueType.target:
+                    case CatalogueType.userDefinedDSO:
                         break;
 
-                    case CatalogueType.targetList:
+                    case CatalogueType.observationListObject:
                         break;
 
-                    case CatalogueType.None:
+                    case CatalogueType.noObject:
                         break;
                     }
 
@@ -392,7 +393,7 @@ namespace astro
                     }
                     else
                     {
-                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
+                        scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                         lblLastObjectSlewedTo.Text = "Last object slewed to: None";
                     }
                     // The chart is redrawn after success or failure so the slew state shown stays
@@ -406,7 +407,7 @@ namespace astro
             }
             catch (Exception ex)
             {
-                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
+                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
@@ -440,7 +441,7 @@ namespace astro
         {
             try
             {
-                if (currentDSOobject.chartCatalogueType != CatalogueType.None) {
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject) {
                     // Adding to the list needs an object under the pointer.
                     xmlh.AddCurrentObjectToObsListXMLFile();
                 }
@@ -542,7 +543,7 @@ namespace astro
         {
             try
             {
-                if (currentDSOobject.chartCatalogueType != CatalogueType.None)
+                if (currentDSOobject.chartCatalogueType != CatalogueType.noObject)
                 {
                     // Each call opens a new non-modal tracking window holding a copy of the
                     // current name and coordinates, so several can be open at once.
@@ -654,7 +655,7 @@ namespace astro
                 tmrShowScopePosition.Interval = (int)System.Math.Round(globalSettings.ASCOMDisplayMountRefreshSecs * 1000d);
                 // This refresh setting is whole seconds, so 30 becomes 30000 ms.
                 tmrNow.Interval = globalSettings.StarChartAutoRefreshSecs * 1000;
-                FieldValidation.UtlChangeCursor(ECursor.Wait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Working);
                 dtpTimeLocal.Format = DateTimePickerFormat.Custom;
                 dtpTimeLocal.CustomFormat = "HH:mm:ss";
                 dtpTimeLocal.ShowUpDown = true;
@@ -697,7 +698,7 @@ namespace astro
                 gObserversLatitude = globalSettings.UserLatitude;
                 gObserversLongitude = globalSettings.UserLongitude;
 
-                FieldValidation.UtlChangeCursor(ECursor.Wait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Working);
 
                 txtItemDescription.Text = "No object currently under mouse pointer";
                 // The star and star-name magnitude limits start at 6 and 3. The step buttons keep
@@ -715,16 +716,16 @@ namespace astro
 
                 if (globalSettings.StarChartsShowClocks)
                 {
-                    UCclocks.Visible = true;
-                    UCclocks.init();
-                    UCclocks.tmrClocks.Enabled = true;
+                    _UCclocks.Visible = true;
+                    _UCclocks.init();
+                    _UCclocks.tmrClocks.Enabled = true;
                     // The clock refresh setting is whole seconds, converted to milliseconds.
-                    UCclocks.tmrClocks.Interval = globalSettings.StarchartsShowClocksRefreshSecs * 1000;
+                    _UCclocks.tmrClocks.Interval = globalSettings.StarchartsShowClocksRefreshSecs * 1000;
                 }
                 else
                 {
-                    UCclocks.Visible = false;
-                    UCclocks.tmrClocks.Enabled = false;
+                    _UCclocks.Visible = false;
+                    _UCclocks.tmrClocks.Enabled = false;
                 }
 
                 if (chkDisplayASCOMScopeStatus.Checked)
@@ -741,7 +742,7 @@ namespace astro
                 // as its scale, for example "Zoom: 12 of 50".
                 lblZoomFactor.Text = "Zoom: " + Math.Truncate(gZoomAmount) + " of " + g90DegreeYmargin;
 
-                FieldValidation.UtlChangeCursor(ECursor.NoWait);
+                FieldValidation.UtlChangeCursor(FieldValidation.Normal);
             }
 
             catch (Exception ex)
@@ -766,7 +767,7 @@ namespace astro
             catch (Exception ex)
             {
                 // A failure clears the slewed-to record so the chart does not show a stale target.
-                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.None;
+                scopeTargetObject.LastObjectSlewedTo.objType = CatalogueType.noObject;
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
             }
         }
@@ -794,6 +795,382 @@ namespace astro
             try
             {
                 syncDisplayMenus();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Click of every layer button on the toolbar. The reverse of syncDisplayMenus: the buttons
+        /// set the Display menu items, then the chart is redrawn once.
+        /// </summary>
+        private void showRADec_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                menuDisplayAltAzGrid.Checked = showAltAzGrid.Checked;
+                menuDisplayConstBorder.Checked = showConstBorder.Checked;
+                menuDisplayConstShape.Checked = showConstShape.Checked;
+                menuDisplayMessier.Checked = btnShowMessier.Checked;
+                menuDisplayCaldwell.Checked = btnShowCaldwell.Checked;
+                menuDisplayNGC.Checked = btnShowNGC.Checked;
+                menuDisplayNGCBest.Checked = btnShowNGCBest.Checked;
+                menuDisplayPlanets.Checked = showPlanets.Checked;
+                menuDisplayStars.Checked = showStars.Checked;
+                menuDisplayStarNames.Checked = showStarNames.Checked;
+                menuDisplayRADecGrid.Checked = showRADecGrid.Checked;
+                menuDisplaySun.Checked = btnShowSun.Checked;
+                menuDisplayEcliptic.Checked = btnShowEcliptic.Checked;
+                menuDisplayMyObjects.Checked = btnShowMyObjects.Checked;
+                menuDisplayMoon.Checked = btnShowMoon.Checked;
+                reDrawChart();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void menubutton_Paint(object sender, PaintEventArgs e)
+        {
+            // This is for the border around the catalogue buttons, which show text only
+            try
+            {
+                var thisButton = (ToolStripButton)sender;
+                ControlPaint.DrawBorder(e.Graphics, new Rectangle(0, 0, thisButton.Width, thisButton.Height), Color.Black, ButtonBorderStyle.Solid);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Facing south, left is east: the view turns 90 degrees anticlockwise. Selecting the new
+        /// direction in the combo box turns and redraws through nESWview_SelectedIndexChanged.
+        /// </summary>
+        private void lookLeft_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                nESWview.SelectedIndex = (gAzDegreesCentreLine / 90 + 3) % 4;
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void lookRight_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                nESWview.SelectedIndex = (gAzDegreesCentreLine / 90 + 1) % 4;
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void nESWview_KeyPress(object sender, KeyPressEventArgs e)
+        {
+            // As for the field of view, typing is swallowed: the direction comes from the list.
+            e.Handled = true;
+        }
+
+        /// <summary>
+        /// The items are North, East, South, West, so the index times 90 is the azimuth the chart
+        /// faces.
+        /// </summary>
+        private void nESWview_SelectedIndexChanged(object sender, EventArgs e)
+        {
+            try
+            {
+                if (gLoading || nESWview.SelectedIndex < 0)
+                {
+                    return;
+                }
+
+                FieldValidation.UtlChangeCursor(0);
+                gAzDegreesCentreLine = nESWview.SelectedIndex * 90;
+                setFOVrange();
+                drawChart(false);
+                FieldValidation.UtlChangeCursor(1);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// A left-button drag pans the bitmap. Every move shows the altitude/azimuth and RA/Dec under
+        /// the pointer, and makes the first drawn object within StarChartMouseProximity pixels the
+        /// current object, which the right-click menu, details, slew and track work on.
+        /// </summary>
+        private void img_MouseMove(object sender, MouseEventArgs e)
+        {
+            try
+            {
+                if (gLeftMousePressed)
+                {
+                    // measured from the press point and the offset the bitmap had then
+                    gImgCurrOffset.X = gImgMouseClickPos.X + e.X - gLeftMouseDown.X;
+                    gImgCurrOffset.Y = gImgMouseClickPos.Y + e.Y - gLeftMouseDown.Y;
+                    picAltAzChart.Refresh();
+                }
+
+                // The pointer in bitmap pixels, then as a plane offset from the projection origin,
+                // which the bitmap holds where drawAltAzGrid put it with the resting offset.
+                int bmpX = e.X - gImgCurrOffset.X;
+                int bmpY = e.Y - gImgCurrOffset.Y;
+                double planeX = bmpX - (gBitmapVirtualSize.X / 2d + gBitmapVirtualSize.X + gEndOfDragOffset.X);
+                double planeY = g90DegreeAltYPos + gBitmapVirtualSize.Y + gEndOfDragOffset.Y - bmpY;
+                StereoXYToAltAz(planeX, planeY, gStereoSphereRadius, ref gCurrMouseAltitude, ref gCurrMouseAzimuth);
+                txtAltAz.Text = gCurrMouseAltitude.ToString("+00;-00", System.Globalization.CultureInfo.InvariantCulture) + " / " + gCurrMouseAzimuth.ToString("000", System.Globalization.CultureInfo.InvariantCulture);
+                displayRADecFromAltAz(gCurrMouseAltitude, gCurrMouseAzimuth);
+
+                currentDSOobject.chartCatalogueType = ChartObjectsDataSets.CatalogueType.noObject;
+                txtItemDescription.Text = currentDSOobject.noObject;
+                picAltAzChart.Cursor = Cursors.Default;
+                foreach (ChartObjectsDataSets.AllChartObjects c in gChartObjects)
+                {
+                    if (Math.Abs(c.Xpos - bmpX) <= currentDSOobject.StarChartMouseProximity && Math.Abs(c.YPos - bmpY) <= currentDSOobject.StarChartMouseProximity)
+                    {
+                        currentDSOobject.chartCatalogueType = c.type;
+                        currentDSOobject.nbr = c.code;
+                        currentDSOobject.NGCorIC = c.NGCorIC;
+                        currentDSOobject.constCode = c.constCode;
+                        currentDSOobject.constFullName = c.ConstFullName;
+                        currentDSOobject.commonName = c.commonName;
+                        currentDSOobject.fullDescription = c.fullDescription;
+                        currentDSOobject.oneLineDescription = c.oneLineDescription;
+                        currentDSOobject.mag = c.mag;
+                        currentDSOobject.size = c.size;
+                        currentDSOobject.magAndSize = c.magAndSize;
+                        currentDSOobject.chartObjectType = c.chartObjectType;
+                        currentDSOobject.raStr = c.RAstr;
+                        currentDSOobject.decStr = c.Decstr;
+                        currentDSOobject.raDouble = c.RA;
+                        currentDSOobject.decDouble = c.Dec;
+                        txtItemDescription.Text = c.oneLineDescription;
+                        txtRADec.Text = c.RAstr + " / " + c.Decstr;
+                        picAltAzChart.Cursor = Cursors.Cross;
+                        showCurrentObjectImage();
+                        break;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Fills the DSO image window, when shown, for the current object: the catalogue picture for
+        /// Messier, Caldwell and NGC/IC objects, otherwise the no-image label.
+        /// </summary>
+        private void showCurrentObjectImage()
+        {
+            if (!gbObjectImage.Visible)
+            {
+                return;
+            }
+
+            Image img = null;
+            switch (currentDSOobject.chartCatalogueType)
+            {
+                case ChartObjectsDataSets.CatalogueType.Messier:
+                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.messier);
+                    break;
+                case ChartObjectsDataSets.CatalogueType.Caldwell:
+                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.caldwell);
+                    break;
+                case ChartObjectsDataSets.CatalogueType.NGC2021:
+                    img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
+                    break;
+                case ChartObjectsDataSets.CatalogueType.NGCFinest:
+                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
+                    break;
+            }
+
+            gbObjectImage.Text = GetCurrObjectName();
+            LblImgMagSize.Text = currentDSOobject.magAndSize;
+            picObjectImage.Image = img;
+            LblNoImageAvailable.Visible = img is null;
+        }
+
+        /// <summary>
+        /// With "Sync to system" on, the chart follows the clock; each picker's ValueChanged
+        /// redraws.
+        /// </summary>
+        private void tmrNow_Tick(object sender, EventArgs e)
+        {
+            try
+            {
+                dtpDateLocal.Value = DateTime.Now;
+                dtpTimeLocal.Value = DateTime.Now;
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Rebuilds the bitmap for the picture box's new size and redraws. The radius follows the
+        /// height, so zoom and drag are kept. Both the form and the picture box raise it; nothing is
+        /// done while loading or minimised, when the box can be 0 pixels.
+        /// </summary>
+        private void frmChartAltAzView_Resize(object sender, EventArgs e)
+        {
+            try
+            {
+                if (gLoading || WindowState == FormWindowState.Minimized || picAltAzChart.Width == 0 || picAltAzChart.Height == 0)
+                {
+                    return;
+                }
+
+                if (gBitmapVirtualSize.Y > 0)
+                {
+                    gStereoSphereRadius = gStereoSphereRadius * picAltAzChart.Height / gBitmapVirtualSize.Y;
+                }
+
+                gBitmapVirtualSize.X = picAltAzChart.Width;
+                gBitmapVirtualSize.Y = picAltAzChart.Height;
+                gBitmapPhysicalSize.X = picAltAzChart.Width * gBitmapToPictureboxRatio;
+                gBitmapPhysicalSize.Y = picAltAzChart.Height * gBitmapToPictureboxRatio;
+                gImgCurrOffset.X = -picAltAzChart.Width;
+                gImgCurrOffset.Y = -picAltAzChart.Height;
+                createBitmap(gBitmapPhysicalSize.X, gBitmapPhysicalSize.Y);
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        private void frmConstStereoGraphic_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            try
+            {
+                // Puts the MDI background logo back once this chart has closed.
+                My.MyProject.Forms.frmMDI.RestablishMDILogo();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Redraws the chart with the current layers, limits, date and view.
+        /// </summary>
+        private void reDrawChart()
+        {
+            try
+            {
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Puts in force the view that the direction and field-of-view combo boxes show, with the
+        /// azimuth range they give. Load runs it once the controls are set up.
+        /// </summary>
+        private void startup()
+        {
+            try
+            {
+                gAzDegreesCentreLine = Math.Max(nESWview.Items.IndexOf(nESWview.Text), 0) * 90;
+                gFOVdegrees = Convert.ToInt32(cbFOV.Text, System.Globalization.CultureInfo.InvariantCulture);
+                setFOVrange();
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Back to the view the window opens with: facing south over 240 degrees (the combo boxes'
+        /// designer values), zoom 1, no drag. The chart is redrawn once.
+        /// </summary>
+        private void ResetViewToStartupView()
+        {
+            try
+            {
+                // gLoading keeps the combo boxes' handlers from redrawing on the way.
+                gLoading = true;
+                nESWview.Text = "South";
+                cbFOV.Text = "240";
+                gLoading = false;
+                gZoomAmount = 1d;
+                gStereoSphereRadius = gBitmapVirtualSize.Y * gRScaleFactor;
+                gImgCurrOffset.X = -gBitmapVirtualSize.X;
+                gImgCurrOffset.Y = -gBitmapVirtualSize.Y;
+                gEndOfDragOffset.X = 0;
+                gEndOfDragOffset.Y = 0;
+                gLeftMousePressed = false;
+                lblZoomFactor.Text = "Zoom: " + Math.Truncate(gZoomAmount) + " of " + g90DegreeYmargin;
+                startup();
+                drawChart(false);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodBase.GetCurrentMethod().Name);
+            }
+        }
+
+        /// <summary>
+        /// Turns the view to the compass direction nearest the constellation pConstCode at the
+        /// chart's date and time, and redraws. With pShowLocation its altitude and azimuth are
+        /// reported and, when above the horizon, its centre is flashed, as Find does for objects.
+        /// </summary>
+        private void showUserSelectedConstellation(string pConstCode, bool pShowLocation)
+        {
+            try
+            {
+                for (int i = 1; i <= ChartObjectsDataSets.totalConst; i++)
+                {
+                    if (string.Equals(ChartObjectsDataSets.constellations[i].code, pConstCode, StringComparison.OrdinalIgnoreCase))
+                    {
+                        int x = 0, y = 0;
+                        double alt = 0d, az = 0d;
+                        calcXYfromRADec(ChartObjectsDataSets.constellations[i].MidRA, ChartObjectsDataSets.constellations[i].MidDec, ref x, ref y, ref az, ref alt);
+                        gLoading = true;
+                        nESWview.SelectedIndex = (int)Math.Round(az / 90d) % 4;
+                        gLoading = false;
+                        gAzDegreesCentreLine = nESWview.SelectedIndex * 90;
+                        setFOVrange();
+                        drawChart(false);
+                        if (pShowLocation)
+                        {
+                            string msg = ChartObjectsDataSets.constellations[i].Name + "\r\n\r\nAltitude = " + Math.Round(alt).ToString(System.Globalization.CultureInfo.InvariantCulture) + ", Azimuth = " + Math.Round(az).ToString(System.Globalization.CultureInfo.InvariantCulture);
+                            if (alt < 0d)
+                            {
+                                msg += "\r\n\r\nBELOW HORIZON.";
+                            }
+
+                            AwbMsg.MsgOK(msg);
+                            if (alt >= 0d)
+                            {
+                                showFindLocation(ChartObjectsDataSets.constellations[i].MidRA, ChartObjectsDataSets.constellations[i].MidDec);
+                            }
+                        }
+
+                        return;
+                    }
+                }
             }
             catch (Exception ex)
             {
