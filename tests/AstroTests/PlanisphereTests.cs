@@ -362,7 +362,6 @@ namespace AstroTests
             };
             ChartObjectsDataSets.starsMag9.TotalStars = 1;
             ChartObjectsDataSets.starsMag9.StarsLoaded = true;
-            ChartObjectsDataSets.constellations = new ChartObjectsDataSets.ConstellationType[1];
             // The chart reads all 110 Messier objects; here they lie near the south pole, below
             // the horizon.
             ChartObjectsDataSets.messier = new ChartObjectsDataSets.TypeMessierCaldwell[111];
