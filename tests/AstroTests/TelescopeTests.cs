@@ -105,7 +105,7 @@ namespace AstroTests
         {
             ChartObjectsDataSets.messier[82] = new ChartObjectsDataSets.TypeMessierCaldwell
             {
-                no = 82, name = "Cigar Galaxy", constCode = "UMa", RA = 9.931, Dec = 69.68, Mag = 8.4, size = "11x4", chartObjectType = "G", description = ""
+                no = 82, name = "Cigar Galaxy", constCode = "UMa", RA = 9.931, Dec = 69.68, Mag = 8.4, size = "11x4", chartObjectType = "GAL", description = ""
             };
             using (var closer = new MessageBoxCloser())
             using (ConnectUnparkTrack())
