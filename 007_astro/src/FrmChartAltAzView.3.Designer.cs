@@ -703,6 +703,7 @@ public partial class FrmChartAltAzView : Form
         // 
         // menuDisplayMoon
         // 
+        _menuDisplayMoon.Checked = true;
         _menuDisplayMoon.CheckOnClick = true;
         _menuDisplayMoon.Name = "_menuDisplayMoon";
         _menuDisplayMoon.Size = new Size(248, 22);
@@ -711,6 +712,7 @@ public partial class FrmChartAltAzView : Form
         // 
         // menuDisplayPlanets
         // 
+        _menuDisplayPlanets.Checked = true;
         _menuDisplayPlanets.CheckOnClick = true;
         _menuDisplayPlanets.Name = "_menuDisplayPlanets";
         _menuDisplayPlanets.Size = new Size(248, 22);

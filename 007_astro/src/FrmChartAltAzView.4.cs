@@ -509,6 +509,8 @@ namespace astro
 			{
 				try
 				{
+					// The slew, go-to, RA/Dec and sync buttons are offered while a mount is connected.
+					btnSlewScope.Visible = btnSlewScope.Enabled = btnGotoSelectedObject.Visible = btnSlewToRAdec.Visible = btnSyncScope.Visible = scopeCtl.isConnected();
 					// A failed connection check is treated the same as being disconnected.
 					if (!scopeCtl.isConnected())
 					{
@@ -643,7 +645,9 @@ namespace astro
 
 				if (e.Button == MouseButtons.Right)
 				{
-
+					// A redraw since the pointer last moved leaves the last object drawn as the
+					// current one: the menu is for the object under the pointer.
+					img_MouseMove(sender, e);
 
 					try
 					{

@@ -701,6 +701,8 @@ namespace astro
                 FieldValidation.UtlChangeCursor(FieldValidation.Working);
 
                 txtItemDescription.Text = "No object currently under mouse pointer";
+                // The catalogues the chart draws, as the planisphere loads them.
+                dal.GetAllChartDataExceptGCVSandWDS();
                 // The star and star-name magnitude limits start at 6 and 3. The step buttons keep
                 // the name limit between -1 and 9.
                 txtDisplayStarsToMag.Text = "6";
@@ -709,10 +711,9 @@ namespace astro
                 gLoading = false;
                 startup();
 
-                // The chart is drawn here only when the window does not start maximised.
-                if (!globalSettings.StartupAltAzMaximised) {
-                    drawChart(false);
-                }
+                // Drawn now even when the window is to open maximised: without a window manager
+                // the resize that maximising causes never comes, and the chart would stay blank.
+                drawChart(false);
 
                 if (globalSettings.StarChartsShowClocks)
                 {
@@ -915,6 +916,9 @@ namespace astro
         {
             try
             {
+                // The wheel goes to the focused control, and a picture box is focused only when
+                // told to: the chart takes the focus while the pointer is over it, so the wheel zooms.
+                picAltAzChart.Focus();
                 if (gLeftMousePressed)
                 {
                     // measured from the press point and the offset the bitmap had then
@@ -1012,6 +1016,10 @@ namespace astro
         {
             try
             {
+                // A redraw makes each object drawn the current one in turn, so it waits while the
+                // right-click menu, which acts on the current object, is open.
+                if (RightClickMenu.Visible)
+                    return;
                 dtpDateLocal.Value = DateTime.Now;
                 dtpTimeLocal.Value = DateTime.Now;
             }

@@ -1449,9 +1449,10 @@ namespace astro
                 int raMins = 0;
                 double raSecs = 0;
                 calc.DecimalToHMS(pRA, ref raHrs, ref raMins, ref raSecs);
-                // The "00" format pads each part to two digits. Seconds are shown as whole
-                // numbers, so 5 hours, 3 minutes and 7.4 seconds reads "05:03:07".
-                pRAStr = raHrs.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + raMins.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + raSecs.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
+                // The "00" format pads each part to two digits. Seconds are cut to whole
+                // numbers, so 5 hours, 3 minutes and 7.4 seconds reads "05:03:07", and 59.9
+                // seconds "59", never "60".
+                pRAStr = raHrs.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + raMins.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + Math.Floor(raSecs).ToString("00", System.Globalization.CultureInfo.InvariantCulture);
 
                 int decDeg = 0;
                 int decMin = 0;
@@ -1468,7 +1469,7 @@ namespace astro
                 }
                 // The sign is taken from the original value and the degrees are made positive, so
                 // -0.5° is shown with a leading "-" and degree "00".
-                pDecStr = sign + Math.Abs(decDeg).ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + decMin.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + decSecs.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
+                pDecStr = sign + Math.Abs(decDeg).ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + decMin.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + Math.Floor(decSecs).ToString("00", System.Globalization.CultureInfo.InvariantCulture);
 
             }
             catch (Exception ex)

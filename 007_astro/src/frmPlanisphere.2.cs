@@ -45,6 +45,9 @@ public partial class frmPlanisphere : Form
 
         try
         {
+            // The wheel goes to the focused control, and a picture box is focused only when
+            // told to: the chart takes the focus while the pointer is over it, so the wheel zooms.
+            picPlanisphere.Focus();
 
             // ===================================================
             // move chart
@@ -359,6 +362,10 @@ public partial class frmPlanisphere : Form
     {
         try
         {
+            // A redraw makes each object drawn the current one in turn, so it waits while the
+            // right-click menu, which acts on the current object, is open.
+            if (RightClickMenu.Visible)
+                return;
             dtpDateLocal.Value = DateTime.Now;
             dtpTimeLocal.Value = DateTime.Now;
         }

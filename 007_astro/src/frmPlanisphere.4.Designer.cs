@@ -326,11 +326,9 @@ namespace astro
                 chkSyncTimeToNow.Checked = globalSettings.SyncToSystemStarCharts;
                 gLoading = false;
 
-                // only draw now if the start as maximised isn't set (otherwise the chart will be drawn twice)
-                if (globalSettings.StartupPlanisphereMaximised == false)
-                {
-                    drawChart();
-                }
+                // Drawn now even when the window is to open maximised: without a window manager
+                // the resize that maximising causes never comes, and the chart would stay blank.
+                drawChart();
 
                 if (globalSettings.StarChartsShowClocks)
                 {

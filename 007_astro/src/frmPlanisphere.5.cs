@@ -232,6 +232,9 @@ namespace astro
                 }
                 else if (e.Button == MouseButtons.Right)
                 {
+                    // A redraw since the pointer last moved leaves the last object drawn as the
+                    // current one: the menu is for the object under the pointer.
+                    picConstVis_MouseMove(sender, e);
                     bool isScopeConnected;
                     try
                     {

@@ -4,6 +4,7 @@ using System.Collections.Generic;
 using System.Drawing;
 using System.Reflection;
 using System.Windows.Forms;
+using ASCOM.Com.DriverAccess;
 using astro;
 using EvroRio;
 using RalroMex;
@@ -25,6 +26,7 @@ namespace AstroTests
         private const double SiriusRA = 6.7525, SiriusDec = -16.716;
         private readonly List<string> messages = new List<string>();
         private readonly Timer boxCloser = new Timer { Interval = 100 };
+        private readonly string oldDirectory = Environment.CurrentDirectory;
         private readonly FrmChartAltAzView frm;
 
         public AltAzViewTests()
@@ -43,6 +45,8 @@ namespace AstroTests
                 }
             };
             boxCloser.Start();
+            // Load reads the catalogues from DAL/ in the working folder, as astro.exe does.
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory;
             globalSettings.UserTZInfo = TimeZoneInfo.Utc;
             globalSettings.UserTZ = TimeSpan.Zero;
             globalSettings.UserLatitude = 52d;
@@ -69,6 +73,7 @@ namespace AstroTests
                 };
             }
             ChartObjectsDataSets.starsMag9.TotalStars = stars.Length;
+            ChartObjectsDataSets.starsMag9.StarsLoaded = true;
             ChartObjectsDataSets.constellations[1] = new ChartObjectsDataSets.ConstellationType { code = "LYR", Name = "Lyra", MidRA = 18.8, MidDec = 36 };
             ChartObjectsDataSets.totalConst = 1;
             ChartObjectsDataSets.constLoaded = true;
@@ -76,6 +81,8 @@ namespace AstroTests
             frm = new FrmChartAltAzView();
             Get<ToolStripMenuItem>("menuDisplayMessier").Checked = false;
             Get<ToolStripMenuItem>("menuDisplayConstShape").Checked = false;
+            Get<ToolStripMenuItem>("menuDisplayMoon").Checked = false;
+            Get<ToolStripMenuItem>("menuDisplayPlanets").Checked = false;
             // Checking black on white copies the menu into the toolbar (Moon and planets off).
             Get<ToolStripMenuItem>("chkDisplayBlackOnWhite").Checked = true;
             frm.Show();
@@ -86,13 +93,25 @@ namespace AstroTests
         {
             frm.Dispose();
             boxCloser.Dispose();
+            Environment.CurrentDirectory = oldDirectory;
             Assert.True(messages.Count == 0, string.Join(Environment.NewLine, messages));
         }
 
-        private T Get<T>(string name)
+        private static T Of<T>(FrmChartAltAzView f, string name)
         {
             var p = typeof(FrmChartAltAzView).GetProperty(name, Any);
-            return (T)(p != null ? p.GetValue(frm) : typeof(FrmChartAltAzView).GetField(name, Any).GetValue(frm));
+            return (T)(p != null ? p.GetValue(f) : typeof(FrmChartAltAzView).GetField(name, Any).GetValue(f));
+        }
+
+        private T Get<T>(string name) => Of<T>(frm, name);
+
+        /// <summary>A second chart, black on white like the first.</summary>
+        private static FrmChartAltAzView OpenOther()
+        {
+            var other = new FrmChartAltAzView();
+            Of<ToolStripMenuItem>(other, "chkDisplayBlackOnWhite").Checked = true;
+            other.Show();
+            return other;
         }
 
         private object Call(string name, params object[] args) => typeof(FrmChartAltAzView).GetMethod(name, Any).Invoke(frm, args);
@@ -340,6 +359,98 @@ namespace AstroTests
             Assert.Equal(0, Get<int>("gAzDegreesCentreLine"));
             var vega = Place(18.6156, 38.78);
             Assert.True(IsDrawnAt(vega.x, vega.y));
+        }
+        [Fact]
+        public void OpeningTheChartLoadsTheCataloguesItDraws()
+        {
+            ChartObjectsDataSets.messierLoaded = false;
+            ChartObjectsDataSets.messier = new ChartObjectsDataSets.TypeMessierCaldwell[111];
+            using (OpenOther())
+            {
+            }
+            Assert.Equal(5.5879, ChartObjectsDataSets.messier[42].RA, 3);
+        }
+
+        [Fact]
+        public void OpeningMaximisedDrawsAtOnceWithoutWaitingForTheResize()
+        {
+            // Without a window manager the resize that maximising causes never comes.
+            globalSettings.StartupAltAzMaximised = true;
+            using (var other = OpenOther())
+            {
+                Assert.True(Of<double>(other, "gDrawnStereoSphereRadius") > 0d);
+            }
+        }
+
+        [Fact]
+        public void EveryShippedMessierAndCaldwellObjectIsDescribedWithoutAnError()
+        {
+            // An object type that the one-line description does not know shows an error box at
+            // every draw that reaches the object.
+            ChartObjectsDataSets.messierLoaded = ChartObjectsDataSets.caldwellLoaded = false;
+            new DataAccessLayer().getAllMessierAsChartData();
+            new DataAccessLayer().getAllCaldwellAsChartData();
+            for (int i = 1; i <= 110; i++)
+                currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.Messier, i, 0, 0);
+            for (int i = 1; i <= ChartObjectsDataSets.CaldwellNbrLoaded; i++)
+                currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.Caldwell, i, 0, 0);
+            Assert.Empty(messages);
+        }
+
+        [Fact]
+        public void PointerOverTheChartGivesItTheWheel()
+        {
+            // The wheel goes to the focused control.
+            Get<DateTimePicker>("dtpDateLocal").Focus();
+            Mouse("img_MouseMove", MouseButtons.None, 10, 10);
+            Assert.True(Get<PictureBox>("picAltAzChart").Focused);
+        }
+
+        [Fact]
+        public void ADisplayMenuLayerKeepsTheToolbarsPlanetsAndMoon()
+        {
+            using (var other = OpenOther())
+            {
+                Of<ToolStripMenuItem>(other, "_menuDisplayCelestialPoles").PerformClick();
+                Assert.True(Of<ToolStripButton>(other, "showPlanets").Checked);
+                Assert.True(Of<ToolStripButton>(other, "btnShowMoon").Checked);
+            }
+        }
+
+        [Fact]
+        public void RightClickMenuActsOnTheStarUnderThePointerThoughTheChartIsRedrawn()
+        {
+            var sirius = Place(SiriusRA, SiriusDec);
+            var offset = Get<Point>("gImgCurrOffset");
+            Mouse("img_MouseMove", MouseButtons.None, sirius.x + offset.X, sirius.y + offset.Y);
+            // A redraw leaves the last object drawn as the current one.
+            Call("reDrawChart");
+            Mouse("picAltAzChart_MouseUp", MouseButtons.Right, sirius.x + offset.X, sirius.y + offset.Y);
+            Assert.Contains("Sirius", Get<ToolStripMenuItem>("RightClickMenuCurrObjectDetails").Text);
+            // While the menu is open the clock's tick waits.
+            Call("tmrNow_Tick", null, EventArgs.Empty);
+            Assert.Equal("Sirius", currentDSOobject.nbr);
+            Get<ContextMenuStrip>("RightClickMenu").Close();
+        }
+
+        [Fact]
+        public void WithTheMountConnectedTheScopeTimerOffersSlewGoToAndSync()
+        {
+            scopeCtl.gTelescope = new Telescope(Telescope.SimulatorId) { Connected = true };
+            try
+            {
+                Assert.False(Get<ToolStripButton>("btnSlewScope").Available);
+                Call("tmrShowScopePosition_Tick", null, EventArgs.Empty);
+                Assert.True(Get<ToolStripButton>("btnSlewScope").Available);
+                Assert.True(Get<ToolStripButton>("btnGotoSelectedObject").Available);
+                Assert.True(Get<ToolStripButton>("btnSlewToRAdec").Available);
+                Assert.True(Get<ToolStripButton>("btnSyncScope").Available);
+            }
+            finally
+            {
+                scopeCtl.gTelescope.Connected = false;
+                scopeCtl.gTelescope = null;
+            }
         }
     }
 }

@@ -310,6 +310,82 @@ namespace AstroTests
             });
         }
 
+        [Fact]
+        public void OpeningMaximised_DrawsAtOnce_WithoutWaitingForTheResize()
+        {
+            OnUiThread(() =>
+            {
+                using (OpenChart())
+                {
+                }
+                // Without a window manager the resize that maximising causes never comes.
+                globalSettings.StartupPlanisphereMaximised = true;
+                using (var frm = new frmPlanisphere())
+                {
+                    Control<ToolStripMenuItem>(frm, "chkDisplayBlackOnWhite").Checked = true;
+                    Control<ToolStripMenuItem>(frm, "chkDisplayMoon").Checked = false;
+                    frm.Show();
+                    Assert.True((int)Field(frm, "gPlanesphereRadius") > 0);
+                }
+            });
+        }
+
+        [Fact]
+        public void PointerOverTheChart_GivesItTheWheel()
+        {
+            OnUiThread(() =>
+            {
+                using (var frm = OpenChart())
+                {
+                    // The wheel goes to the focused control.
+                    Control<DateTimePicker>(frm, "dtpDateLocal").Focus();
+                    var pic = Control<PictureBox>(frm, "picPlanisphere");
+                    RaiseMouse(pic, "OnMouseMove", new MouseEventArgs(MouseButtons.None, 0, 10, 10, 0));
+                    Assert.True(pic.Focused);
+                }
+            });
+        }
+
+        [Fact]
+        public void RightClickMenu_ActsOnTheStarUnderThePointer_ThoughTheChartIsRedrawn()
+        {
+            OnUiThread(() =>
+            {
+                using (var frm = OpenChart())
+                {
+                    Point p = ToWindow(frm, ExpectedStarPosition(frm, ChartTime));
+                    var pic = Control<PictureBox>(frm, "picPlanisphere");
+                    RaiseMouse(pic, "OnMouseMove", new MouseEventArgs(MouseButtons.None, 0, p.X, p.Y, 0));
+                    // A redraw leaves the last object drawn as the current one.
+                    typeof(frmPlanisphere).GetMethod("drawChart", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(frm, null);
+                    RaiseMouse(pic, "OnMouseUp", new MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0));
+                    Assert.Equal("Show details for Star Capella", Control<ToolStripMenuItem>(frm, "RightClickMenuCurrObjectDetails").Text);
+                    // While the menu is open the clock's tick waits.
+                    typeof(frmPlanisphere).GetMethod("tmrNow_Tick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(frm, new object[] { null, EventArgs.Empty });
+                    Assert.Equal("Capella", currentDSOobject.nbr);
+                    Control<ContextMenuStrip>(frm, "RightClickMenu").Close();
+                }
+            });
+        }
+
+        [Fact]
+        public void TrackWindow_CutsTheSeconds_So59Point9NeverReads60()
+        {
+            OnUiThread(() =>
+            {
+                using (OpenChart())
+                {
+                }
+                double sixtieth = 59.9 / 3600d;
+                using (var track = new frmTrackCurrObjPosition { objectName = "Messier 41", ObjectRA = 6d + 45d / 60d + sixtieth, ObjectDec = -(20d + 45d / 60d + sixtieth) })
+                {
+                    track.Show();
+                    Assert.Equal("06:45:59", track.Controls.Find("txtObjectRA", true)[0].Text);
+                    Assert.Equal("-20:45:59", track.Controls.Find("txtObjectDec", true)[0].Text);
+                }
+            });
+        }
+
         // ---- the chart, its data and its settings ----
 
         /// <summary>
