@@ -667,7 +667,7 @@ namespace astro
                 if (NGCBestDS.Tables.Count == 0)
                 {
                     // Create new Table and DataSet  with data    
-                    using (DataTable ngcfinest_table = new DataTable("ngcfinest_table"))
+                    using (DataTable ngcfinest_table = new DataTable("row"))
                     {
                         ngcfinest_table.Columns.Add("ngcoric");
                         ngcfinest_table.Columns.Add("nbr");
@@ -775,27 +775,15 @@ namespace astro
                             if (ds.Tables.Count == 1)
                             {
                                 DataTable table = ds.Tables[0];
+                                // A column that no row of the file holds is added empty, so the
+                                // checks below report the missing value.
+                                foreach (string col in new[] { "ngcoric", "nbr", "ConstCode", "name", "type", "RAhrs", "RAmins", "RAsecs", "DecSign", "DecDegs", "DecMins", "DecSecs", "magV", "size", "CaldwellNbr", "MsrNbr", "notes" })
+                                {
+                                    if (!table.Columns.Contains(col))
+                                        table.Columns.Add(col);
+                                }
                                 foreach (DataRow dr in table.Rows)
                                 {
-                                    // Columns are added to the table just read from the file
-                                    // before each row is checked.
-                                    table.Columns.Add("ngcoric");
-                                    table.Columns.Add("nbr");
-                                    table.Columns.Add("ConstCode");
-                                    table.Columns.Add("name");
-                                    table.Columns.Add("type");
-                                    table.Columns.Add("RAhrs");
-                                    table.Columns.Add("RAmins");
-                                    table.Columns.Add("RAsecs");
-                                    table.Columns.Add("DecSign");
-                                    table.Columns.Add("DecDegs");
-                                    table.Columns.Add("DecMins");
-                                    table.Columns.Add("DecSecs");
-                                    table.Columns.Add("magV");
-                                    table.Columns.Add("size");
-                                    table.Columns.Add("CaldwellNbr");
-                                    table.Columns.Add("MsrNbr");
-                                    table.Columns.Add("notes");
                                     if (isNGCBestRecordValid(
                                       Convert.ToString(dr["ngcoric"]),
                                       Convert.ToString(dr["nbr"]),

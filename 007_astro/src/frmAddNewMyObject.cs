@@ -117,7 +117,7 @@ namespace astro
                         // Invariant culture so "12.5" parses the same on any locale and matches
                         // how the value is written at load. A blank box leaves mMag as it was: 0
                         // on a fresh form, the old value when editing.
-                        mMag = Convert.ToSingle(txtMag.Text, CultureInfo.InvariantCulture);
+                        mMag = Convert.ToDouble(txtMag.Text, CultureInfo.InvariantCulture);
                     }
 
                     mSize = txtSize.Text;

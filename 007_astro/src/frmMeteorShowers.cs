@@ -79,8 +79,14 @@ public class frmMeteorShowers : Form
 				// is missing.
 				return;
 			}
+			// The list-of-values button comes off while the grid rebinds, which would put it first.
+			if (dgvMeteorShowers.Columns["ConstCodeLOV"] != null)
+				dgvMeteorShowers.Columns.Remove("ConstCodeLOV");
 			dgvMeteorShowers.DataSource = this.DataSetMeteorShowers;
 			dgvMeteorShowers.DataMember = "shower";
+			// The list-of-values button beside the constellation, which CCDDataGridView_CellClick
+			// answers with FrmLOV.
+			dgvMeteorShowers.Columns.Insert(dgvMeteorShowers.Columns["radiantConstellation"].Index + 1, new DataGridViewButtonColumn { Name = "ConstCodeLOV", HeaderText = "", Width = 20 });
 			dgvMeteorShowers.Columns["name"].HeaderText = "Name";
 			dgvMeteorShowers.Columns["dateOfMax"].HeaderText = "Date of max";
 			dgvMeteorShowers.Columns["ZHR"].HeaderText = "ZHR";
@@ -149,7 +155,7 @@ public class frmMeteorShowers : Form
 			{
 				// Removes the row from the grid and its bound table only. The file changes on the
 				// next save.
-				dgvMeteorShowers.Rows.RemoveAt(dgvMeteorShowers.CurrentRow.Index);
+				((System.Data.DataRowView)dgvMeteorShowers.CurrentRow.DataBoundItem).Delete();
 			}
 		}
 		catch (Exception ex)

@@ -380,14 +380,22 @@ namespace astro
                 double dec_sec = Convert.ToDouble(dgvNGCBest.Rows[e.RowIndex].Cells["DecSecs"].Value);
                 // Any code other than "N", including an empty one, is shown as IC.
                 ngcoric = ngcoric == "N" ? "NGC" : "IC";
-                dgvNGCBest.Rows[e.RowIndex].Cells["NbrWithNGCorIC"].Value = ngcoric + " " + nbr;
-                dgvNGCBest.Rows[e.RowIndex].Cells["ra"].Value = ra_hrs.ToString("00") + ":" + ra_min.ToString("00") + ":" + ra_sec.ToString("00.0");
-                dgvNGCBest.Rows[e.RowIndex].Cells["dec"].Value = dec_sign + dec_deg.ToString("00") + ":" + dec_min.ToString("00") + ":" + dec_sec.ToString("00.0");
+                // A value is set only when it differs: setting a cell repaints its row, which
+                // would run this handler again without end.
+                setIfChanged(dgvNGCBest.Rows[e.RowIndex].Cells["NbrWithNGCorIC"], ngcoric + " " + nbr);
+                setIfChanged(dgvNGCBest.Rows[e.RowIndex].Cells["ra"], ra_hrs.ToString("00") + ":" + ra_min.ToString("00") + ":" + ra_sec.ToString("00.0"));
+                setIfChanged(dgvNGCBest.Rows[e.RowIndex].Cells["dec"], dec_sign + dec_deg.ToString("00") + ":" + dec_min.ToString("00") + ":" + dec_sec.ToString("00.0"));
             }
             catch (Exception ex)
             {
                 AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
+        }
+
+        private static void setIfChanged(DataGridViewCell pCell, string pValue)
+        {
+            if (!Equals(pCell.Value, pValue))
+                pCell.Value = pValue;
         }
 
         private void btnDelete_Click(object sender, EventArgs e)
@@ -400,9 +408,9 @@ namespace astro
                     return;
                 }
 
-                // Removing a bound grid row deletes it from the in-memory table only. The file
+                // Deleting the bound row takes it from the in-memory table only. The file
                 // keeps the record until Save.
-                dgvNGCBest.Rows.RemoveAt(dgvNGCBest.CurrentRow.Index);
+                ((DataRowView)dgvNGCBest.CurrentRow.DataBoundItem).Delete();
             }
             catch (Exception ex)
             {
@@ -434,6 +442,10 @@ namespace astro
 
         private void dgvNGCBest_CellValueChanged(object sender, DataGridViewCellEventArgs e)
         {
+            // Only the bound columns hold the file's values; NbrWithNGCorIC, RA and Dec are
+            // display copies set on each paint.
+            if (dgvNGCBest.Columns[e.ColumnIndex].DataPropertyName.Length > 0)
+                DGVAnyChanges = true;
         }
     }
 }

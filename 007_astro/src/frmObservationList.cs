@@ -78,11 +78,24 @@ namespace astro
                 // setup below is skipped.
                 if (DataSetMyObjects.Tables.Count == 0)
                     return;
+                // The list-of-values buttons come off while the grid rebinds: left on, they stand
+                // first and a row is entered before its bound columns are back.
+                foreach (string lov in new[] { "ConstCodeLOV", "TypeCodeLOV" })
+                {
+                    if (MyObjectsDataGridView.Columns[lov] != null)
+                        MyObjectsDataGridView.Columns.Remove(lov);
+                }
                 MyObjectsDataGridView.DataSource = (object)DataSetMyObjects;
                 // The loaded set must contain a table named row. Each column name below must also
                 // exist, or the indexer throws and the error is reported through the fatal
                 // message.
                 MyObjectsDataGridView.DataMember = "row";
+                // The list-of-values buttons beside the constellation and the type, which
+                // CCDDataGridView_CellClick answers with FrmLOV.
+                foreach (var (lov, beside) in new[] { ("ConstCodeLOV", "ConstCode"), ("TypeCodeLOV", "type") })
+                {
+                    MyObjectsDataGridView.Columns.Insert(MyObjectsDataGridView.Columns[beside].Index + 1, new DataGridViewButtonColumn { Name = lov, HeaderText = "", Width = 20 });
+                }
                 MyObjectsDataGridView.Columns["name"].HeaderText = "Name";
                 MyObjectsDataGridView.Columns["ConstCode"].HeaderText = "Constellation";
                 MyObjectsDataGridView.Columns["type"].HeaderText = "Type";
@@ -755,7 +768,7 @@ namespace astro
                 }
                 else
                 {
-                    MyObjectsDataGridView.Rows.RemoveAt(MyObjectsDataGridView.CurrentRow.Index);
+                    ((System.Data.DataRowView)MyObjectsDataGridView.CurrentRow.DataBoundItem).Delete();
                 }
             }
             catch (Exception ex)
@@ -988,7 +1001,7 @@ namespace astro
                 curObjDecDeg = calc.HmsToDecimal(Convert.ToInt32(MyObjectsDataGridView.Rows[e.RowIndex].Cells["DecDegs"].Value), 
                                                 Convert.ToInt32(MyObjectsDataGridView.Rows[e.RowIndex].Cells["DecMins"].Value), 
                                                 Convert.ToDouble(MyObjectsDataGridView.Rows[e.RowIndex].Cells["DecSecs"].Value));
-                if (Operators.CompareString(Convert.ToString(MyObjectsDataGridView.Rows[e.RowIndex].Cells["DecSign"].Value), " -", false) == 0)
+                if (Operators.CompareString(Convert.ToString(MyObjectsDataGridView.Rows[e.RowIndex].Cells["DecSign"].Value), "-", false) == 0)
                 {
                     curObjDecDeg = -curObjDecDeg;
                 }
