@@ -1965,8 +1965,7 @@ namespace astro
 						break;
 
 					case "period":
-						dt.DefaultView.Sort = "period " + pSortDirection;
-						dt = dt.DefaultView.ToTable();
+						dt = sortDataTableByFloatCol(dt, "period", pSortDirection);
 						break;
 
 					case "type":
@@ -3771,7 +3770,7 @@ namespace astro
 					foreach (var ngcObj in NGCObjects)
 					{
 						ConstObjectList item = new(
-							"NGC",
+							ngcObj.ngcIC == "N" ? "NGC" : "IC",
 							ngcObj.nbr,
 							ngcObj.type,
 							ngcObj.magV,

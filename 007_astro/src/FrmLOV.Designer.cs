@@ -67,7 +67,7 @@ namespace astro
             //
             //grdLOV
             //
-            _grdLOV.Anchor = ((AnchorStyles)((AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right)));
+            _grdLOV.Anchor = ((AnchorStyles)((AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right)));
             _grdLOV.ColumnHeadersHeightSizeMode = (DataGridViewColumnHeadersHeightSizeMode.AutoSize);
             _grdLOV.Location = new Point(2, 3);
             _grdLOV.Name = "_grdLOV";

@@ -193,8 +193,8 @@ namespace astro
                 dataGrid.initReadOnlyDataViewGrid(GrdNGC, true);
 
                 // The column order below is relied on by the header painting indexes. The hidden
-                // nbr column is the key used for the graph title, the image lookup and the
-                // observation list.
+                // nbr column is the key used for the graph title and the observation list; the
+                // image is looked up by the NGC or IC number shown.
                 int gridCol = GrdNGC.Columns.Add("nbr", "No.");
                 GrdNGC.Columns[gridCol].DataPropertyName = "nbr";
                 GrdNGC.Columns[gridCol].Visible = false;
@@ -240,7 +240,7 @@ namespace astro
                 GrdNGC.Columns[gridCol].DataPropertyName = "notes";
 
                 gridCol = GrdNGC.Columns.Add("ngc_ic", "NGC");
-                GrdNGC.Columns[gridCol].DataPropertyName = "ngc_ic";
+                GrdNGC.Columns[gridCol].DataPropertyName = "ngcIC";
                 GrdNGC.Columns[gridCol].Visible = false;
 
                 gridCol = GrdNGC.Columns.Add("ra", "ra");
@@ -364,7 +364,7 @@ namespace astro
                 {
                     Image downloaded = null;
                     // Get a preset NGC image
-                    downloaded = objectImages.getImage(pNbr, objectImages.imageType.ngc);
+                    downloaded = objectImages.getImage(pNbr, pNbr.StartsWith("IC") ? objectImages.imageType.ic : objectImages.imageType.ngc);
                     f_picture.Image = downloaded;
                 }
                 catch (Exception)
@@ -524,7 +524,7 @@ namespace astro
 
                 if (!string.IsNullOrEmpty(GrdNGC.Rows[e.RowIndex].Cells["ConstCode"].Value.ToString()))
                 {
-                    nbr = GrdNGC.Rows[e.RowIndex].Cells["nbr"].Value.ToString();
+                    nbr = GrdNGC.Rows[e.RowIndex].Cells["nbrWithICorNGC"].Value.ToString();
                     DisplayImage(nbr);
                     DisplayNotes(e.RowIndex);
 
@@ -584,13 +584,13 @@ namespace astro
         }
 
         /// <summary>
-        /// Only the sun times are refreshed here. The graph for the selected row is redrawn on the
-        /// next RowEnter.
+        /// The sun times, then the graph for the selected row, are redrawn for the new date.
         /// </summary>
         private void dtpDateLocal_ValueChanged(object sender, EventArgs e)
         {
             ShowSunRiseSet(dtpDateLocal.Value);
             GrdNGC.Focus();
+            if (GrdNGC.CurrentRow != null) GrdNGC_RowEnter(GrdNGC, new DataGridViewCellEventArgs(0, GrdNGC.CurrentRow.Index));
         }
 
         /// <summary>
@@ -641,6 +641,7 @@ namespace astro
 
                 // Every field is set before the write call below, which is given no arguments.
                 currentDSOobject.nbr = Convert.ToString(NGCRow.Cells["nbr"].Value);
+                currentDSOobject.NGCorIC = Convert.ToString(NGCRow.Cells["ngc_ic"].Value);
                 currentDSOobject.commonName = "";
                 currentDSOobject.chartObjectType = Convert.ToString(NGCRow.Cells["type"].Value);
                 currentDSOobject.size = Convert.ToString(NGCRow.Cells["size"].Value);

@@ -1056,9 +1056,6 @@ namespace astro
         // ShowSunRiseSet must run before Init12to12AltAzChart, which reads the sunrise and sunset
         // times that SunRiseSet stores on sun.
         this.ShowSunRiseSet(this.dtpDateLocal.Value);
-        // The grid is bound before _drawAltAzGraph exists. A RowEnter raised while it is still
-        // null ends in the empty catch of RowEnter.
-        this.PopulateGrid();
         // A property cannot be passed by ref, so a local is passed instead. It is written back to
         // the field in case AltAzGraph replaces the PictureBox.
         PictureBox altAzGraph = this.altAzGraph;
@@ -1067,6 +1064,8 @@ namespace astro
         // The chart starts empty with only the sun times. An object's points are added when a row
         // is entered.
         this._drawAltAzGraph.Init12to12AltAzChart(this.sun.RiseDblHorizon, this.sun.SetDblHorizon, false, false, false);
+        // The graph exists before the grid is bound, so the RowEnter of the first row draws it.
+        this.PopulateGrid();
         this.GrdCaldwell2.Select();
       }
       catch (Exception ex)
@@ -1264,10 +1263,10 @@ namespace astro
 
     private void dtpDateLocal_ValueChanged(object sender, EventArgs e)
     {
-      // A date change recomputes the sun times only. The chart and its title change on the next
-      // RowEnter.
+      // A date change recomputes the sun times, then redraws the chart and its title.
       this.ShowSunRiseSet(this.dtpDateLocal.Value);
       this.GrdCaldwell2.Focus();
+      if (this.GrdCaldwell2.CurrentRow != null) this.GrdCaldwell2_RowEnter(this.GrdCaldwell2, new DataGridViewCellEventArgs(0, this.GrdCaldwell2.CurrentRow.Index));
     }
 
     private void btnDayMinusOne_Click(object sender, EventArgs e)

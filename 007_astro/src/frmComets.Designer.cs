@@ -217,7 +217,7 @@ namespace astro
             // 
             btnAddToObsList.Location = new System.Drawing.Point(200, 391);
             btnAddToObsList.Name = "btnAddToObsList";
-            btnAddToObsList.Size = new System.Drawing.Size(151, 23);
+            btnAddToObsList.Size = new System.Drawing.Size(151, 24);
             btnAddToObsList.TabIndex = 61;
             btnAddToObsList.Text = "Add to obs list";
             btnAddToObsList.UseVisualStyleBackColor = true;
@@ -307,7 +307,7 @@ namespace astro
             btnSaveChanges.Enabled = false;
             btnSaveChanges.Location = new System.Drawing.Point(11, 391);
             btnSaveChanges.Name = "btnSaveChanges";
-            btnSaveChanges.Size = new System.Drawing.Size(183, 23);
+            btnSaveChanges.Size = new System.Drawing.Size(183, 24);
             btnSaveChanges.TabIndex = 2;
             btnSaveChanges.Text = "Save Data Grid Changes";
             btnSaveChanges.UseVisualStyleBackColor = true;
@@ -316,7 +316,7 @@ namespace astro
             // 
             btnDisplayNone.Location = new System.Drawing.Point(824, 19);
             btnDisplayNone.Name = "btnDisplayNone";
-            btnDisplayNone.Size = new System.Drawing.Size(111, 23);
+            btnDisplayNone.Size = new System.Drawing.Size(111, 24);
             btnDisplayNone.TabIndex = 0;
             btnDisplayNone.Text = "Not Displayed";
             btnDisplayNone.UseVisualStyleBackColor = true;
@@ -334,7 +334,7 @@ namespace astro
             // 
             btnDisplayAll.Location = new System.Drawing.Point(722, 19);
             btnDisplayAll.Name = "btnDisplayAll";
-            btnDisplayAll.Size = new System.Drawing.Size(96, 23);
+            btnDisplayAll.Size = new System.Drawing.Size(96, 24);
             btnDisplayAll.TabIndex = 9;
             btnDisplayAll.Text = "Displayed";
             btnDisplayAll.UseVisualStyleBackColor = true;
@@ -393,7 +393,7 @@ namespace astro
             // 
             btnDayPlusOne.Location = new System.Drawing.Point(181, 21);
             btnDayPlusOne.Name = "btnDayPlusOne";
-            btnDayPlusOne.Size = new System.Drawing.Size(23, 23);
+            btnDayPlusOne.Size = new System.Drawing.Size(23, 24);
             btnDayPlusOne.TabIndex = 24;
             btnDayPlusOne.Text = "+";
             btnDayPlusOne.UseVisualStyleBackColor = true;
@@ -402,7 +402,7 @@ namespace astro
             // 
             btnDayMinusOne.Location = new System.Drawing.Point(158, 21);
             btnDayMinusOne.Name = "btnDayMinusOne";
-            btnDayMinusOne.Size = new System.Drawing.Size(23, 23);
+            btnDayMinusOne.Size = new System.Drawing.Size(23, 24);
             btnDayMinusOne.TabIndex = 23;
             btnDayMinusOne.Text = "-";
             btnDayMinusOne.UseVisualStyleBackColor = true;

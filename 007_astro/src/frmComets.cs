@@ -463,10 +463,9 @@ namespace astro
 
             try
             {
-                // A date change recalculates only through RowEnter, which fires when the grid
-                // regains focus. If the grid already has focus, Focus() does nothing and no
-                // recalculation follows.
-                dgvCometData.Focus(); // trigger redraw
+                // A date change recalculates the selected comet's position and chart.
+                dgvCometData.Focus();
+                if (dgvCometData.CurrentRow != null) dgvCometData_RowEnter(dgvCometData, new System.Windows.Forms.DataGridViewCellEventArgs(0, dgvCometData.CurrentRow.Index));
             }
             catch (Exception ex)
             {

@@ -53,7 +53,7 @@ partial class frmConstObjectsList {
 		//
 		btnFind.Location = new Point(569, 18);
 		btnFind.Name = "_btnFind";
-		btnFind.Size = new Size(75, 23);
+		btnFind.Size = new Size(75, 25);
 		btnFind.TabIndex = 1;
 		btnFind.Text = "Find";
 		btnFind.UseVisualStyleBackColor = true;

@@ -40,6 +40,8 @@ namespace astro
             this.grdDGV.RowTemplate.Height = 25;
             this.grdDGV.Size = new global::System.Drawing.Size(800, 510);
             this.grdDGV.TabIndex = 0;
+            this.grdDGV.CellPainting += new System.Windows.Forms.DataGridViewCellPaintingEventHandler(this.grdDGV_CellPainting);
+            this.grdDGV.ColumnHeaderMouseClick += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.grdDGV_ColumnHeaderMouseClick);
             // 
             // frmDoubleStarsBest
             // 

@@ -104,5 +104,58 @@ namespace astro
             }
         }
         #endregion
+
+        #region Column sort
+        /// <summary>
+        /// Puts the sort icon in the header cells of the columns with a sort case: Constellation,
+        /// Designation, RA, Dec, Mag 1 and Mag 2.
+        /// </summary>
+        private void grdDGV_CellPainting(object sender, DataGridViewCellPaintingEventArgs e)
+        {
+            if (e.RowIndex == -1 && (e.ColumnIndex == 0 || e.ColumnIndex == 1 || e.ColumnIndex == 3 || e.ColumnIndex == 4 || e.ColumnIndex == 5 || e.ColumnIndex == 6))
+            {
+                e.PaintBackground(e.CellBounds, true);
+                e.PaintContent(e.CellBounds);
+                e.Graphics.DrawImage(ColumnSortIcon, new Rectangle(e.CellBounds.Left + e.CellBounds.Width - 17, 10, 8, 12), new Rectangle(8, 12, 8, 12), GraphicsUnit.Pixel);
+                e.Handled = true;
+                return;
+            }
+            e.Handled = false;
+        }
+
+        /// <summary>
+        /// Clicking the column sorted last flips ASC and DESC; another column starts at ASC. RA and
+        /// Dec sort by the data layer's "ra" and "dec" keys.
+        /// </summary>
+        private void grdDGV_ColumnHeaderMouseClick(object sender, DataGridViewCellMouseEventArgs e)
+        {
+            try
+            {
+                string sortKey = grdDGV.Columns[e.ColumnIndex].Name;
+                switch (sortKey)
+                {
+                    case "raStr":
+                        sortKey = "ra";
+                        break;
+                    case "decStr":
+                        sortKey = "dec";
+                        break;
+                    case "ConstCode":
+                    case "letter":
+                    case "mag1":
+                    case "mag2":
+                        break;
+                    default:
+                        return;
+                }
+                sortDirection = lastColumnSorted == sortKey ? (sortDirection == "ASC" ? "DESC" : "ASC") : "ASC";
+                PopulateGrid(sortKey, sortDirection);
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            }
+        }
+        #endregion
     }
 }

@@ -1112,16 +1112,14 @@ namespace astro
 				// Sun times must be computed before the chart is initialised, because
 				// Init12to12AltAzChart reads sun.HorizonSunRise/HorizonSunSet.
 				ShowSunRiseSet(dtpDateLocal.Value);
-				// The grid is bound before _drawAltAzGraph exists. Any RowEnter raised by this
-				// binding ends in RowEnter's silent catch.
-				PopulateGrid();
 				PictureBox graphBox = altAzGraph;
 				_drawAltAzGraph = new AltAzGraph(ref graphBox, "Messier Altitude / Azimuth", globalSettings.ColourAltAzGraphBorderLine, globalSettings.ColourAltAzGphBackground, globalSettings.ColourAltAzGph3DBorder, globalSettings.ColourAltAzGraphDataLines, globalSettings.ColourAltAzGraphContainerBackgroundStart, globalSettings.ColourAltAzGraphContainerBackgroundEnd, globalSettings.ColourAltAzGraphNight, globalSettings.ColourAltAzAltGraphLabel);
 				// AltAzGraph takes the PictureBox by ref, so whatever it leaves in graphBox is
 				// stored back.
 				altAzGraph = graphBox;
 				_drawAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false);
-
+				// The graph exists before the grid is bound, so the RowEnter of the first row draws it.
+				PopulateGrid();
 				GrdMessier2.Select();
 			}
 			catch (Exception ex)
@@ -1339,10 +1337,10 @@ namespace astro
 		{
 			try
 			{
-				// Only the sun times are refreshed. The chart and its title keep the old date
-				// until a row is entered again.
+				// The sun times, then the chart and its title, are redrawn for the new date.
 				ShowSunRiseSet(dtpDateLocal.Value);
 				GrdMessier2.Focus();
+				if (GrdMessier2.CurrentRow != null) GrdMessier2_RowEnter(GrdMessier2, new DataGridViewCellEventArgs(0, GrdMessier2.CurrentRow.Index));
 			}
 			catch (Exception ex)
 			{
