@@ -98,7 +98,8 @@ namespace astro
             {
                 if (gfrmLoading || pbChart.Width < 1 || pbChart.Height < 1)
                     return;
-                gbmpChart = new Bitmap(pbChart.Width, pbChart.Height, PixelFormat.Format24bppRgb);
+                // Mono paints a 24bpp image on a window as black; the other charts use this format too.
+                gbmpChart = new Bitmap(pbChart.Width, pbChart.Height, PixelFormat.Format32bppPArgb);
                 gGraphics.SetGraphicsObject(gbmpChart);
                 dco.SetGraphicsObject(gbmpChart, globalSettings.getDSOdrawingSizes());
                 gGraphics.ValrilinClear(globalSettings.ColourChartBackground);

@@ -98,7 +98,8 @@ namespace AstroTests
             try
             {
                 Assert.Equal(new[] { (10.00667, 30.05, 12.345) }, Loaded());
-                Assert.NotNull(((PictureBox)form.Controls.Find("pbChart", true).Single()).Image);
+                // Mono paints a 24bpp image on a window as black, so the chart must be 32bpp.
+                Assert.Equal(System.Drawing.Imaging.PixelFormat.Format32bppPArgb, ((PictureBox)form.Controls.Find("pbChart", true).Single()).Image.PixelFormat);
                 Assert.EndsWith("1 stars", form.Controls.Find("lblInfo", true).Single().Text);
             }
             finally
