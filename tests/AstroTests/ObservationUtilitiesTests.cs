@@ -49,6 +49,10 @@ namespace AstroTests
             Environment.CurrentDirectory = Output;
             constLoaded = false;
             deepSkyObjectTypeLoaded = false;
+            // The per-user lists are read from this test's own files.
+            NGCFinest.NGCFinestLoaded = false;
+            ObsListLoaded = false;
+            meteorShowersLoaded = false;
             globalSettings.UserTZInfo = TimeZoneInfo.Utc;
             globalSettings.UserTZ = TimeSpan.Zero;
             globalSettings.UserLatitude = 51.5;
