@@ -89,7 +89,7 @@ namespace astro
                 i = dgrdConstObjects.Columns.Add("type", "Type");
                 dgrdConstObjects.Columns[i].DataPropertyName = "type";
                 i = dgrdConstObjects.Columns.Add("magV", "Mag");
-                dgrdConstObjects.Columns[i].DataPropertyName = "magV";
+                dgrdConstObjects.Columns[i].DataPropertyName = "magnitude";
                 i = dgrdConstObjects.Columns.Add("raStr", "ra");
                 dgrdConstObjects.Columns[i].DataPropertyName = "raStr";
                 i = dgrdConstObjects.Columns.Add("decStr", "dec");

@@ -566,6 +566,10 @@ namespace astro
                             break;
                         }
 
+                    case DrawConstObject.DSOCatalogue.Quasar:
+                        gdco.DrawDSO(DrawConstObject.DSOCatalogue.Quasar, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);
+                        break;
+
                     case DrawConstObject.DSOCatalogue.Herschell:
                         {
                             gdco.DrawDSO(DrawConstObject.DSOCatalogue.Herschell, pChartObjectType, chkDisplaySizeMagDSO.Checked, TmpX, TmpY, (float)pMag, pSize);

@@ -212,6 +212,9 @@ namespace astro
                 // The image is captured before the preview opens, so the preview shows the form as
                 // it was when the menu was clicked.
                 prtFormImage = getFormImageForPrinting();
+                // Mono's preview leaves its own controller on the document and reuses whatever
+                // controller it finds there, so preview and print each start from the standard one.
+                pd.PrintController = new StandardPrintController();
                 prtPreview.Document = pd;
                 prtPreview.ShowDialog();
             }
@@ -237,6 +240,7 @@ namespace astro
                 DialogResult result = prtDialog.ShowDialog();
                 if (result == DialogResult.OK)
                 {
+                    pd.PrintController = new StandardPrintController();
                     pd.Print();  // then print it
                 }
             }

@@ -232,6 +232,9 @@ namespace astro
             InitializeComponent();
             // Page Setup, preview and print all share pd; pdPrintPage draws its one page.
             pd.PrintPage += pdPrintPage;
+            // Mono sends the mouse wheel to the focused control (the grid), not to the chart under
+            // the pointer, so the grid hands it on to the chart's zoom when the pointer is there.
+            dgvConstellations.MouseWheel += (s, e) => { var p = picConstVis.PointToClient(Cursor.Position); if (picConstVis.ClientRectangle.Contains(p)) picConstVis_MouseWheel(picConstVis, new MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta)); };
             // This copies whatever _DataSetConstellations holds once InitializeComponent has
             // finished.
             DataSetConstellations = _DataSetConstellations;

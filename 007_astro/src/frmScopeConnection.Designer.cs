@@ -404,7 +404,7 @@ namespace astro
 			// 
 			BtnSetAWBLocation.Location = new Point(339, 141);
 			BtnSetAWBLocation.Name = "BtnSetAWBLocation";
-			BtnSetAWBLocation.Size = new Size(163, 23);
+			BtnSetAWBLocation.Size = new Size(190, 25);
 			BtnSetAWBLocation.TabIndex = 56;
 			BtnSetAWBLocation.Text = "Set AWB to ASCOM values";
 			BtnSetAWBLocation.UseVisualStyleBackColor = true;
@@ -414,7 +414,7 @@ namespace astro
 			// 
 			BtnSetASCOMLocation.Location = new Point(339, 114);
 			BtnSetASCOMLocation.Name = "BtnSetASCOMLocation";
-			BtnSetASCOMLocation.Size = new Size(163, 23);
+			BtnSetASCOMLocation.Size = new Size(190, 25);
 			BtnSetASCOMLocation.TabIndex = 55;
 			BtnSetASCOMLocation.Text = "Set ASCOM to AWB values";
 			BtnSetASCOMLocation.UseVisualStyleBackColor = true;

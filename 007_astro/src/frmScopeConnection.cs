@@ -25,8 +25,9 @@ namespace astro
 				chooser.DeviceType = DeviceTypes.Telescope;
 				string deviceId = string.Empty;
 				string result = chooser.Choose(deviceId);
-				// Kept in global settings so Connect and later form loads use the chosen driver.
-				globalSettings.ASCOMUserSelectedTelescope = result;
+				// Saved in the settings so Connect and later form loads use the chosen driver, even
+				// after something reloads the settings from the file (a location copied from the mount).
+				globalSettings.SetUserTelescope(result);
 				txtTelescope.Text = result;
 			}
 			catch (Exception ex)
@@ -620,7 +621,7 @@ namespace astro
 			try
 			{
 				var propertiesForm = new FrmASCOMproperties();
-				propertiesForm.Show();
+				propertiesForm.ShowDialog();  // modal: Mono keeps this modal dialog above any form it merely shows
 			}
 			catch (Exception ex)
 			{

@@ -359,44 +359,45 @@ namespace astro
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Planet " + sTargetDesc;
-                        // Sets the current object first; copyFromCurrentObject below reads from
-                        // it, so this order matters.
+                        // The message comes before the current object is set: while it is up the
+                        // chart redraws, and each object drawn passes through currentDSOobject,
+                        // which copyFromCurrentObject below reads.
+                        MessageBox.Show("Slew to Planet " + sTargetDesc);
                         currentDSOobject.setValues(CatalogueType.Planet, iIndex, 0, 0);
                         bSlewOk = true;
-                        MessageBox.Show("Slew to Planet " + sTargetDesc);
                         break;
                     case "mnuScopeSlewAlignStar":
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Star " + sTargetDesc;
+                        MessageBox.Show("Slew to Align Star " + sTargetDesc);
                         currentDSOobject.setValues(CatalogueType.Star, iIndex, 0, 0);
                         bSlewOk = true;
-                        MessageBox.Show("Slew to Align Star " + sTargetDesc);
                         break;
                     case "mnuScopeSlewMessier":
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Messier " + sTargetDesc;
+                        MessageBox.Show("Slew to Messier " + sTargetDesc);
                         currentDSOobject.setValues(CatalogueType.Messier, iIndex, 0, 0);
                         bSlewOk = true;
-                        MessageBox.Show("Slew to Messier " + sTargetDesc);
                         break;
                     case "mnuScopeSlewCaldwell":
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "Caldwell " + sTargetDesc;
+                        MessageBox.Show("Slew to Caldwell " + sTargetDesc);
                         currentDSOobject.setValues(CatalogueType.Caldwell, iIndex, 0, 0);
                         bSlewOk = true;
-                        MessageBox.Show("Slew to Caldwell " + sTargetDesc);
                         break;
                     case "mnuScopeSlewBestNGC":
 
                         sTargetDesc = sBreakdown[1];
                         iIndex = Convert.ToInt32(sIndex);
                         sName = "NGC " + sTargetDesc;
+                        MessageBox.Show("Slew to NGC " + sTargetDesc);
                         currentDSOobject.setValues(CatalogueType.NGCFinest, iIndex, 0, 0);
                         bSlewOk = true;
-                        MessageBox.Show("Slew to NGC " + sTargetDesc);
                         break;
 
                     default:

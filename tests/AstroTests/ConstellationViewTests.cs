@@ -215,6 +215,19 @@ namespace AstroTests
         }
 
         [Fact]
+        public void TheMouseWheelOverTheChartZoomsItWhileTheGridHasTheFocus()
+        {
+            globalSettings.StarChartsZoomFactor = 0.5;
+            var frm = OpenView();
+            var pic = Field<PictureBox>(frm, "picConstVis");
+            Cursor.Position = pic.PointToScreen(new Point(pic.Width / 2, pic.Height / 2));
+
+            typeof(Control).GetMethod("OnMouseWheel", Any).Invoke(Field<DataGridView>(frm, "dgvConstellations"), new object[] { new MouseEventArgs(MouseButtons.None, 0, 5, 5, 120) });
+
+            Assert.Equal(1.5, Field<double>(frm, "gZoomAmount"));
+        }
+
+        [Fact]
         public void TheEndOfADragMovesTheChartByTheDragAndPaintsItInPlace()
         {
             var frm = OpenView();
@@ -264,8 +277,8 @@ namespace AstroTests
             list.Show();
 
             var rows = Field<DataGridView>(list, "dgrdConstObjects").Rows.Cast<DataGridViewRow>()
-                .Select(r => r.Cells["source"].Value + " " + r.Cells["nbr"].Value).ToList();
-            Assert.Equal(new[] { "Messier 31" }, rows);
+                .Select(r => r.Cells["source"].Value + " " + r.Cells["nbr"].Value + " " + r.Cells["magV"].Value).ToList();
+            Assert.Equal(new[] { "Messier 31 3.4" }, rows);
             Assert.Equal("Andromeda Objects", list.Text);
         }
     }
