@@ -59,6 +59,9 @@ namespace AstroTests
             globalSettings.UserLongitude = -0.1;
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home);
             Directory.CreateDirectory(UserFile(""));
+            // Mono's file dialog opens in the folder its history (~/.mono/mwf_config) remembers, and
+            // in a virtual "Desktop" that takes no typed path when that folder is gone.
+            typeof(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(null, new object[] { "FileDialog", "LastFolder", home });
 
             boxTimer.Tick += (s, e) =>
             {
@@ -129,7 +132,7 @@ namespace AstroTests
         /// <summary>Answers the next file dialog with a path, as a user types it and presses Save or Open.</summary>
         private void AnswerFileDialog(string path) => dialogs.Enqueue(d =>
         {
-            AllControls(d).OfType<ComboBox>().First(c => c.GetType() == typeof(ComboBox) && c.Text == "").Text = path;
+            AllControls(d).OfType<ComboBox>().First(c => c.GetType() == typeof(ComboBox) && c.DropDownStyle == ComboBoxStyle.DropDown).Text = path;
             AllControls(d).OfType<Button>().First(b => b.Text == "Save" || b.Text == "Open").PerformClick();
         });
 
