@@ -83,9 +83,9 @@ namespace AstroTests
         public static IEnumerable<object[]> Catalogues() => new[]
         {
             Case("constellations.xml", d => { constLoaded = false; d.getAllConstellationsAsChartData(); },
-                () => { var c = constellations.First(x => x.code == "ORI"); return (totalConst, c.MidRA, c.MidDec, 0); }, 14, 5.6667, 3, 0),
+                () => { var c = constellations.First(x => x.code == "TRI"); return (totalConst, c.MidRA, c.MidDec, 0); }, 88, 2, 32.5, 0),
             Case("constellation_boundaries.xml", d => { constLoaded = false; ConstBoundaryPointsLoaded = false; d.getConstBoundaryPointsAsChartData(); },
-                () => (TotalBoundaryPts, ConstBoundaryPoints[1].Ra, ConstBoundaryPoints[1].Dec, 0), 825, 23.4302, 53.187, 0),
+                () => (TotalBoundaryPts, ConstBoundaryPoints[1].Ra, ConstBoundaryPoints[1].Dec, 0), 4780, 23.4302, 53.187, 0),
             Case("constellation_shapes.xml", d => { constFigPtsLoaded = false; d.getAllConstellationShapesAsChartData(); },
                 () => (totalConstFigPts, constFigure[1].Ra, constFigure[1].Dec, 0), 183, 0.1398, 29.0904, 0),
             Case("DeepSkyObjectTypes.xml", d => { deepSkyObjectTypeLoaded = false; d.getAllDeepSkyObjectTypes(); },
