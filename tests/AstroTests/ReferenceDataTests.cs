@@ -321,7 +321,7 @@ namespace AstroTests
 
         public static IEnumerable<object[]> Lists() => new[]
         {
-            new object[] { "MenuItemConstellations_Click", typeof(frmConstellations), "grdDataGrid2", 14, "area_sq_degrees", 1, "ConstCode", "CRU" },
+            new object[] { "MenuItemConstellations_Click", typeof(frmConstellations), "grdDataGrid2", 88, "area_sq_degrees", 1, "ConstCode", "CRU" },
             new object[] { "MenuItemBrightestStars_Click", typeof(frmBrightestStars), "grdDataGrid2", 28, "raStr", 1, "name", "Achernar" },
             new object[] { "MenuItemAllChartStars_Click", typeof(frmPPMStars), "grdDataGrid2", 684, null, 0, null, null },
             // Period sorts as a number: 2335 days first, downwards.
