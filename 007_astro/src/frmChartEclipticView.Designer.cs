@@ -186,7 +186,6 @@ namespace astro
             Label1.Size = new System.Drawing.Size(77, 16);
             Label1.TabIndex = 9;
             Label1.Text = "Alt / Az now:";
-            Label1.Visible = false;
             // 
             // lblAltAzNow
             // 
@@ -201,7 +200,6 @@ namespace astro
             lblAltAzNow.Size = new System.Drawing.Size(31, 16);
             lblAltAzNow.TabIndex = 10;
             lblAltAzNow.Text = "0 / 0";
-            lblAltAzNow.Visible = false;
             // 
             // chkShowMessier
             // 
@@ -216,7 +214,6 @@ namespace astro
             chkShowMessier.TabIndex = 0;
             chkShowMessier.Text = "Messier";
             chkShowMessier.UseVisualStyleBackColor = false;
-            chkShowMessier.Visible = false;
             // 
             // chkShowBestNGC
             // 
@@ -231,7 +228,6 @@ namespace astro
             chkShowBestNGC.TabIndex = 2;
             chkShowBestNGC.Text = "NGC Best";
             chkShowBestNGC.UseVisualStyleBackColor = false;
-            chkShowBestNGC.Visible = false;
             // 
             // chkShowCaldwell
             // 
@@ -246,7 +242,6 @@ namespace astro
             chkShowCaldwell.TabIndex = 1;
             chkShowCaldwell.Text = "Caldwell";
             chkShowCaldwell.UseVisualStyleBackColor = false;
-            chkShowCaldwell.Visible = false;
             // 
             // btnDayMinusOne
             // 

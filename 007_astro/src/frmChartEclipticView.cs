@@ -125,7 +125,7 @@ namespace astro
                 }
                 // A new bitmap each draw matches the picture box's current size. Both drawing
                 // helpers are pointed at it before anything is drawn.
-                gbmpChart = new Bitmap(pbEcliptic.Width, pbEcliptic.Height, PixelFormat.Format24bppRgb);
+                gbmpChart = new Bitmap(pbEcliptic.Width, pbEcliptic.Height, PixelFormat.Format32bppPArgb);
                 gGraphics.SetGraphicsObject(gbmpChart);
                 dco.SetGraphicsObject(gbmpChart, globalSettings.getDSOdrawingSizes());
                 gXaxisSize = pbEcliptic.Width - (GRID_MARGIN_X * 2);
@@ -422,16 +422,16 @@ namespace astro
                 // index used as total number of milky way points may change depending on
                 //  magnitude filters
                 int totMilkyWay = ChartObjectsDataSets.totalMilkyWayOuterTopLoaded + ChartObjectsDataSets.totalMilkyWayOuterBottomLoaded;
-                int indxPoints = 0; // point array requires +1
-                var xpoints = new Point[totMilkyWay + 1];
+                int indxPoints = 0; // one slot a point: a spare slot would add a corner at (0,0) to the fill
+                var xpoints = new Point[totMilkyWay];
                 if (globalSettings.MilkyWayShowOuterRegion)
                 {
                     // The top edge is walked forward and the bottom edge backward, so the points
                     // form one ring around the band for the polygon fill.
                     for (var i = 0; i <= ChartObjectsDataSets.totalMilkyWayOuterTopLoaded - 1; i++)
                     {
-                        Ra = ChartObjectsDataSets.milyWayOuterRegionTopRADec[i].X;
-                        Dec = ChartObjectsDataSets.milyWayOuterRegionTopRADec[i].Y;
+                        Ra = ChartObjectsDataSets.milyWayOuterRegionTopRADec[wrapIndex(ChartObjectsDataSets.milyWayOuterRegionTopRADec, i)].X;
+                        Dec = ChartObjectsDataSets.milyWayOuterRegionTopRADec[wrapIndex(ChartObjectsDataSets.milyWayOuterRegionTopRADec, i)].Y;
                         CalcXandYfromRADec(Ra, Dec, ref X, ref Y);
                         if (i == 0)
                         {
@@ -450,8 +450,8 @@ namespace astro
 
                     for (int i = ChartObjectsDataSets.totalMilkyWayOuterBottomLoaded - 1; i >= 0; i -= 1)
                     {
-                        Ra = ChartObjectsDataSets.milyWayOuterRegionBottomRADec[i].X;
-                        Dec = ChartObjectsDataSets.milyWayOuterRegionBottomRADec[i].Y;
+                        Ra = ChartObjectsDataSets.milyWayOuterRegionBottomRADec[wrapIndex(ChartObjectsDataSets.milyWayOuterRegionBottomRADec, i)].X;
+                        Dec = ChartObjectsDataSets.milyWayOuterRegionBottomRADec[wrapIndex(ChartObjectsDataSets.milyWayOuterRegionBottomRADec, i)].Y;
                         CalcXandYfromRADec(Ra, Dec, ref X, ref Y);
                         if (i == 0)
                         {
@@ -478,12 +478,12 @@ namespace astro
                 {
                     // The inner region gets its own array and restarts the index, leaving the
                     // outer points as they were after their fill.
-                    xpoints = new Point[ChartObjectsDataSets.totalMilkyWayInnerTopLoaded + ChartObjectsDataSets.totalMilkyWayInnerBottomLoaded + 1];
+                    xpoints = new Point[ChartObjectsDataSets.totalMilkyWayInnerTopLoaded + ChartObjectsDataSets.totalMilkyWayInnerBottomLoaded];
                     indxPoints = 0;
                     for (var i = 0; i <= ChartObjectsDataSets.totalMilkyWayInnerTopLoaded - 1; i++)
                     {
-                        Ra = ChartObjectsDataSets.milyWayInnerRegionTopRADec[i].X;
-                        Dec = ChartObjectsDataSets.milyWayInnerRegionTopRADec[i].Y;
+                        Ra = ChartObjectsDataSets.milyWayInnerRegionTopRADec[wrapIndex(ChartObjectsDataSets.milyWayInnerRegionTopRADec, i)].X;
+                        Dec = ChartObjectsDataSets.milyWayInnerRegionTopRADec[wrapIndex(ChartObjectsDataSets.milyWayInnerRegionTopRADec, i)].Y;
                         CalcXandYfromRADec(Ra, Dec, ref X, ref Y);
                         if (i == 0)
                         {
@@ -502,8 +502,8 @@ namespace astro
 
                     for (int i = ChartObjectsDataSets.totalMilkyWayInnerBottomLoaded - 1; i >= 0; i -= 1)
                     {
-                        Ra = ChartObjectsDataSets.milyWayInnerRegionBottomRADec[i].X;
-                        Dec = ChartObjectsDataSets.milyWayInnerRegionBottomRADec[i].Y;
+                        Ra = ChartObjectsDataSets.milyWayInnerRegionBottomRADec[wrapIndex(ChartObjectsDataSets.milyWayInnerRegionBottomRADec, i)].X;
+                        Dec = ChartObjectsDataSets.milyWayInnerRegionBottomRADec[wrapIndex(ChartObjectsDataSets.milyWayInnerRegionBottomRADec, i)].Y;
                         CalcXandYfromRADec(Ra, Dec, ref X, ref Y);
                         if (i == 0)
                         {
@@ -530,6 +530,20 @@ namespace astro
             {
                 AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
             }
+        }
+
+        /// <summary>
+        /// Each Milky Way edge is a loop around the sky. Read from its point of least RA, an edge
+        /// runs from 0h to 24h across the chart, and the ring of both edges does not cut across
+        /// the chart where the RA wraps.
+        /// </summary>
+        private static int wrapIndex(PointF[] pEdge, int i)
+        {
+            int least = 0;
+            for (int j = 1; j < pEdge.Length; j++)
+                if (pEdge[j].X < pEdge[least].X)
+                    least = j;
+            return (i + least) % pEdge.Length;
         }
 
         private void drawStars()
@@ -673,14 +687,51 @@ namespace astro
 
         private void drawMessier()
         {
+            // The Messier table is read at fixed indexes 1 to 110, as the other charts do.
+            for (int i = 1; i <= 110; i++)
+                drawDSO(DrawConstObject.DSOCatalogue.Messier, ChartObjectsDataSets.messier[i].chartObjectType, ChartObjectsDataSets.messier[i].RA, ChartObjectsDataSets.messier[i].Dec, ChartObjectsDataSets.messier[i].Mag, ChartObjectsDataSets.messier[i].maxSizeArcMins, "M " + ChartObjectsDataSets.messier[i].no.ToString(CultureInfo.InvariantCulture));
         }
 
         private void drawCaldwell()
         {
+            for (int i = 1; i <= ChartObjectsDataSets.CaldwellNbrLoaded; i++)
+                drawDSO(DrawConstObject.DSOCatalogue.Caldwell, ChartObjectsDataSets.caldwell[i].chartObjectType, ChartObjectsDataSets.caldwell[i].RA, ChartObjectsDataSets.caldwell[i].Dec, ChartObjectsDataSets.caldwell[i].Mag, ChartObjectsDataSets.caldwell[i].maxSizeArcMins, "C " + ChartObjectsDataSets.caldwell[i].no.ToString(CultureInfo.InvariantCulture));
         }
 
         private void drawBestNGC()
         {
+            for (int i = 1; i <= ChartObjectsDataSets.NGCFinest.Total; i++)
+            {
+                var ngc = ChartObjectsDataSets.NGCFinest.pos[i];
+                // Objects that are also Messier or Caldwell objects are drawn here only when the
+                // preferences ask for those duplicates, as on the other charts.
+                if ((ngc.CaldwellNbr.Length > 0 & globalSettings.NGCBestDisplayCaldwell) || (ngc.MsrNbr.Length > 0 & globalSettings.NGCBestDisplayMessier) || (ngc.CaldwellNbr.Length == 0 & ngc.MsrNbr.Length == 0))
+                    drawDSO(DrawConstObject.DSOCatalogue.NGCFinest, ngc.chartObjectType, ngc.RA, ngc.Dec, ngc.Magnitude, ngc.maxSizeArcMins, (ngc.ngcoric == "N" ? "NGC " : "IC ") + ngc.id);
+            }
+        }
+
+        /// <summary>
+        /// Draws one deep sky object with its label, when it lies inside the declination range.
+        /// </summary>
+        private void drawDSO(DrawConstObject.DSOCatalogue pCatalogue, string pChartObjectType, double pRA, double pDec, double pMag, int pSize, string pLabel)
+        {
+            int X = 0;
+            int Y = 0;
+            try
+            {
+                if (pDec > gMinDec & pDec < gMaxDec)
+                {
+                    CalcXandYfromRADec(pRA, pDec, ref X, ref Y);
+                    dco.DrawDSO(pCatalogue, pChartObjectType, false, X, Y, (float)pMag, pSize);
+                    gGraphics.VALRILINCurrentX = X + 10;
+                    gGraphics.VALRILINCurrentY = Y - 10;
+                    gGraphics.ValrilinPrintText(pLabel, gGraphics.VALRILINCurrentX, gGraphics.VALRILINCurrentY, globalSettings.ColourChartObjectText, globalSettings.FontChartConstellationObject);
+                }
+            }
+            catch (Exception ex)
+            {
+                AwbMsg.MsgFatal(ex.Message, MethodBase.GetCurrentMethod().Name);
+            }
         }
 
         private void drawSun()
@@ -781,8 +832,9 @@ namespace astro
             {
                 int m_x = e.X;
                 int m_y = e.Y;
-                double radRA = 0.0d;
-                double radDec = 0.0d;
+                // The inverse of CalcXandYfromRADec: the RA and Dec under the pointer.
+                double radRA = (gXaxisSize + GRID_MARGIN_X - m_x) / (60d * gPxlsPerRAmin);
+                double radDec = gMinDec + (gYaxisSize + GRID_MARGIN_Y - m_y) / (60d * gPxlsPerDecmin);
                 int raHr = 0;
                 int raMin = 0;
                 double raSec = 0.0d;

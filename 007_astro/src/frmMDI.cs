@@ -643,7 +643,6 @@ namespace astro
             // MenuItemScaleToFitPage
             // 
             this.MenuItemScaleToFitPage.Checked = true;
-            this.MenuItemScaleToFitPage.CheckOnClick = true;
             this.MenuItemScaleToFitPage.CheckState = System.Windows.Forms.CheckState.Checked;
             this.MenuItemScaleToFitPage.Name = "MenuItemScaleToFitPage";
             this.MenuItemScaleToFitPage.Size = new System.Drawing.Size(160, 22);
@@ -1250,9 +1249,16 @@ namespace astro
                     // Takes its resolution from the child's Graphics, so the capture matches the
                     // screen.
                     prtFormImage = new Bitmap(sFormSize.Width, sFormSize.Height, objGraphics);
-                    // Draws the whole window, borders and title bar included, into prtFormImage.
+                    // Copies the whole window as the screen shows it, borders and title bar
+                    // included, into prtFormImage (Mono's DrawToBitmap draws the form's background
+                    // only, without its controls). The window is repainted first, so no part the
+                    // closing menu covered is left stale; a part off the screen stays blank.
                     // pd_PrintPage draws prtFormImage only after this method has returned true.
-                    frmActiveChild.DrawToBitmap(prtFormImage, new Rectangle(0, 0, sFormSize.Width, sFormSize.Height));
+                    frmActiveChild.Refresh();
+                    Rectangle window = new Rectangle(frmActiveChild.Parent.PointToScreen(frmActiveChild.Location), sFormSize);
+                    Rectangle shown = Rectangle.Intersect(window, Screen.FromControl(frmActiveChild).Bounds);
+                    using (var g = Graphics.FromImage(prtFormImage))
+                        g.CopyFromScreen(shown.Location, new Point(shown.X - window.X, shown.Y - window.Y), shown.Size);
                     return true;
                 }
                 else
@@ -2098,6 +2104,9 @@ namespace astro
                         PD.Document = pd;
                         if (PD.ShowDialog() == DialogResult.OK)
                         {
+                            // Mono's preview leaves its own controller on pd, which would take
+                            // this print too; the printer's controller is put back first.
+                            pd.PrintController = new PrintControllerWithStatusDialog(new StandardPrintController());
                             pd.Print();
                         }
                     }
