@@ -57,6 +57,16 @@ namespace AstroTests
                 object value = f.GetValue(null);
                 saved[f] = value is Array a ? a.Clone() : value;
             }
+            // Nothing read yet, as at the program's start: other tests leave their own tables loaded.
+            foreach (FieldInfo f in saved.Keys.Where(f => f.FieldType == typeof(bool) && f.Name.EndsWith("Loaded")))
+                f.SetValue(null, false);
+            foreach (FieldInfo f in saved.Keys.Where(f => f.FieldType.IsValueType))
+                foreach (FieldInfo loaded in f.FieldType.GetFields().Where(l => l.FieldType == typeof(bool) && l.Name.EndsWith("Loaded")))
+                {
+                    object table = f.GetValue(null);
+                    loaded.SetValue(table, false);
+                    f.SetValue(null, table);
+                }
             // astro.exe reads DAL/ and its help file from its working folder.
             Environment.CurrentDirectory = Output;
             // The per-user files as start.sh puts them in place.
