@@ -26,17 +26,11 @@ namespace AstroTests
         const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance | BindingFlags.Static;
         readonly string dir = Path.Combine(Path.GetTempPath(), "constview" + Guid.NewGuid().ToString("N"));
         readonly string oldDir = Environment.CurrentDirectory;
-        readonly Dictionary<FieldInfo, object> saved = new Dictionary<FieldInfo, object>();
+        readonly SavedStatics saved = new SavedStatics(typeof(ChartObjectsDataSets), typeof(globalSettings), typeof(objectImages));
         readonly List<Form> forms = new List<Form>();
 
         public ConstellationViewTests()
         {
-            foreach (var f in typeof(ChartObjectsDataSets).GetFields(BindingFlags.Public | BindingFlags.Static)
-                     .Concat(typeof(globalSettings).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Concat(new[] { typeof(objectImages).GetField("imagesLoaded") })
-                     .Where(f => !f.IsLiteral && !f.IsInitOnly))
-                saved[f] = f.GetValue(null);
-
             Directory.CreateDirectory(Path.Combine(dir, "DAL"));
             // Cells are read by position (dVGConst_RowEnter): 0-2 code, name, 0h flag, 3-4 the
             // mid-points, 13-17 the chart's start/end Dec and RA and its shape.
@@ -90,8 +84,7 @@ namespace AstroTests
                 frm.Close();
                 frm.Dispose();
             }
-            foreach (var kv in saved)
-                kv.Key.SetValue(null, kv.Value);
+            saved.Dispose();
             Environment.CurrentDirectory = oldDir;
             Directory.Delete(dir, true);
         }

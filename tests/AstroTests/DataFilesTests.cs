@@ -26,7 +26,7 @@ namespace AstroTests
         private readonly string oldDirectory = Environment.CurrentDirectory;
         private readonly List<string> messages = new List<string>();
         private readonly Timer boxCloser = new Timer { Interval = 100 };
-        private readonly Dictionary<FieldInfo, object> saved = new Dictionary<FieldInfo, object>();
+        private readonly SavedStatics saved = new SavedStatics(typeof(ChartObjectsDataSets), typeof(globalSettings), typeof(objectImages));
 
         static DataFilesTests()
         {
@@ -38,14 +38,6 @@ namespace AstroTests
         public DataFilesTests()
         {
             // The loaders fill the program's tables; the other tests find them as they left them.
-            foreach (FieldInfo f in typeof(ChartObjectsDataSets).GetFields(BindingFlags.Public | BindingFlags.Static)
-                     .Concat(typeof(globalSettings).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Concat(typeof(objectImages).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Where(f => !f.IsLiteral && !f.IsInitOnly))
-            {
-                object value = f.GetValue(null);
-                saved[f] = value is Array a ? a.Clone() : value;
-            }
             // The loaders read DAL/ from the working folder, as astro.exe does from its own.
             Environment.CurrentDirectory = Output;
             // A loader that fails shows an error box, which would block the test: closed and recorded.
@@ -67,8 +59,7 @@ namespace AstroTests
         public void Dispose()
         {
             boxCloser.Dispose();
-            foreach (var kv in saved)
-                kv.Key.SetValue(null, kv.Value);
+            saved.Dispose();
             Environment.CurrentDirectory = oldDirectory;
         }
 

@@ -29,7 +29,7 @@ namespace AstroTests
         private const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance;
         private static readonly string Output = AppDomain.CurrentDomain.BaseDirectory;
         private readonly string oldDirectory = Environment.CurrentDirectory;
-        private readonly Dictionary<FieldInfo, object> saved = new Dictionary<FieldInfo, object>();
+        private readonly SavedStatics saved = new SavedStatics(typeof(ChartObjectsDataSets), typeof(globalSettings), typeof(objectImages));
         private readonly Timer closer = new Timer { Interval = 100 };
         /// <summary>Message boxes shown: title and text.</summary>
         private readonly List<string> boxes = new List<string>();
@@ -49,18 +49,10 @@ namespace AstroTests
 
         public MainWindowTests()
         {
-            foreach (FieldInfo f in typeof(ChartObjectsDataSets).GetFields(BindingFlags.Public | BindingFlags.Static)
-                     .Concat(typeof(globalSettings).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Concat(typeof(objectImages).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Where(f => !f.IsLiteral && !f.IsInitOnly))
-            {
-                object value = f.GetValue(null);
-                saved[f] = value is Array a ? a.Clone() : value;
-            }
             // Nothing read yet, as at the program's start: other tests leave their own tables loaded.
-            foreach (FieldInfo f in saved.Keys.Where(f => f.FieldType == typeof(bool) && f.Name.EndsWith("Loaded")))
+            foreach (FieldInfo f in saved.Fields.Where(f => f.FieldType == typeof(bool) && f.Name.EndsWith("Loaded")))
                 f.SetValue(null, false);
-            foreach (FieldInfo f in saved.Keys.Where(f => f.FieldType.IsValueType))
+            foreach (FieldInfo f in saved.Fields.Where(f => f.FieldType.IsValueType))
                 foreach (FieldInfo loaded in f.FieldType.GetFields().Where(l => l.FieldType == typeof(bool) && l.Name.EndsWith("Loaded")))
                 {
                     object table = f.GetValue(null);
@@ -102,8 +94,7 @@ namespace AstroTests
                 f.Dispose();
             // Setting the instance to null disposes it, as the program's end does.
             astro.My.MyProject.Forms.frmMDI = null;
-            foreach (var kv in saved)
-                kv.Key.SetValue(null, kv.Value);
+            saved.Dispose();
             Environment.CurrentDirectory = oldDirectory;
         }
 

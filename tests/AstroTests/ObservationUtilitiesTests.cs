@@ -27,7 +27,7 @@ namespace AstroTests
         private readonly string home = Path.Combine(Path.GetTempPath(), "astro-obsutil-" + Guid.NewGuid().ToString("N"));
         private readonly string oldConfig = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME");
         private readonly string oldDirectory = Environment.CurrentDirectory;
-        private readonly Dictionary<FieldInfo, object> saved = new Dictionary<FieldInfo, object>();
+        private readonly SavedStatics saved = new SavedStatics(typeof(ChartObjectsDataSets), typeof(globalSettings));
         private readonly List<string> messages = new List<string>();
         private readonly Queue<Action<Form>> dialogs = new Queue<Action<Form>>();
         // Two timers: a dialog's OK may open a message box, which the other one answers meanwhile.
@@ -38,13 +38,6 @@ namespace AstroTests
 
         public ObservationUtilitiesTests()
         {
-            foreach (FieldInfo f in typeof(ChartObjectsDataSets).GetFields(BindingFlags.Public | BindingFlags.Static)
-                     .Concat(typeof(globalSettings).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Where(f => !f.IsLiteral && !f.IsInitOnly))
-            {
-                object value = f.GetValue(null);
-                saved[f] = value is Array a ? a.Clone() : value;
-            }
             // The constellation and object type checks read the shipped DAL/ beside the tests.
             Environment.CurrentDirectory = Output;
             constLoaded = false;
@@ -90,8 +83,7 @@ namespace AstroTests
             astro.My.MyProject.Forms.frmMDI = null;
             boxTimer.Dispose();
             dialogTimer.Dispose();
-            foreach (var kv in saved)
-                kv.Key.SetValue(null, kv.Value);
+            saved.Dispose();
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", oldConfig);
             Environment.CurrentDirectory = oldDirectory;
             try { Directory.Delete(home, true); } catch (IOException) { }

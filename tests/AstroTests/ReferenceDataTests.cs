@@ -26,7 +26,7 @@ namespace AstroTests
         private readonly string oldDirectory = Environment.CurrentDirectory;
         private readonly string oldConfig = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME");
         private readonly string home = Path.Combine(Path.GetTempPath(), "refdata-" + Guid.NewGuid().ToString("N"));
-        private readonly Dictionary<FieldInfo, object> saved = new Dictionary<FieldInfo, object>();
+        private readonly SavedStatics saved = new SavedStatics(typeof(ChartObjectsDataSets), typeof(globalSettings), typeof(objectImages), typeof(currentDSOobject));
         private readonly List<string> messages = new List<string>();
         private readonly List<Form> opened = new List<Form>();
         private readonly Timer boxCloser = new Timer { Interval = 100 };
@@ -55,15 +55,6 @@ namespace AstroTests
         {
             settingsFile = SettingsFile();
             settings = File.Exists(settingsFile) ? File.ReadAllBytes(settingsFile) : null;
-            foreach (FieldInfo f in typeof(ChartObjectsDataSets).GetFields(BindingFlags.Public | BindingFlags.Static)
-                     .Concat(typeof(globalSettings).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Concat(typeof(objectImages).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Concat(typeof(currentDSOobject).GetFields(BindingFlags.Public | BindingFlags.Static))
-                     .Where(f => !f.IsLiteral && !f.IsInitOnly))
-            {
-                object value = f.GetValue(null);
-                saved[f] = value is Array a ? a.Clone() : value;
-            }
             // The tables the forms check codes against come from the shipped files.
             constLoaded = false;
             deepSkyObjectTypeLoaded = false;
@@ -112,8 +103,7 @@ namespace AstroTests
             astro.My.MyProject.Forms.frmMDI.Close();
             astro.My.MyProject.Forms.frmMDI.Dispose();
             boxCloser.Dispose();
-            foreach (var kv in saved)
-                kv.Key.SetValue(null, kv.Value);
+            saved.Dispose();
             if (settings != null)
                 File.WriteAllBytes(settingsFile, settings);
             else
