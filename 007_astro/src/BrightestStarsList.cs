@@ -35,10 +35,9 @@ namespace astro
             letter = pStarLetter;
             notes = pnotes;
 
-            // Seconds are formatted with "00", so fractional seconds are rounded in the text but
-            // kept in ra.
-            raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-            decStr = pdecSign+pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + pdecSecs.ToString("00");
+            // Seconds are cut to whole digits in the text but kept in ra.
+            raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+            decStr = pdecSign+pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
 
             ra = calc.HmsToDecimal(praHrs, praMins, praSecs);
             // Degrees, minutes and seconds are converted with the same sexagesimal routine as

@@ -46,9 +46,9 @@ namespace astro
             // "NGC7000".
             ngcStr = pngcIc + pngcICnbr.ToString(CultureInfo.InvariantCulture);
 
-            // Seconds are shown rounded to a whole number, while ra keeps the fractional value.
-            raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-            decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + pdecSecs.ToString("00");
+            // Seconds are shown cut to a whole number, while ra keeps the fractional value.
+            raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+            decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
             ra = calc.HmsToDecimal(praHrs, praMins, praSecs);
             // The declination magnitude is converted first and the sign is applied afterwards, so
             // -00:30 still comes out negative.

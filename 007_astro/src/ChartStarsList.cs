@@ -1,3 +1,4 @@
+using System;
 using EvroRio;
 
 namespace astro
@@ -37,8 +38,8 @@ namespace astro
             calc.DecimalToHMS(ra / 15, ref rahr, ref raMin, ref raSec);
             calc.DecimalToHMS(dec, ref decDeg, ref decMin, ref decSec);
 
-            raStr = rahr.ToString("00") + ":" + raMin.ToString("00") + ":" + raSec.ToString("00");
-            decStr = decDeg.ToString("00") + ":" + decMin.ToString("00") + ":" + decSec.ToString("00");
+            raStr = rahr.ToString("00") + ":" + raMin.ToString("00") + ":" + Math.Floor(raSec).ToString("00");
+            decStr = decDeg.ToString("00") + ":" + decMin.ToString("00") + ":" + Math.Floor(decSec).ToString("00");
             // A "+" is added only for dec >= 0; the minus sign of a negative value comes from the
             // formatted degrees.
             if (dec >= 0) { decStr = "+" + decStr; }

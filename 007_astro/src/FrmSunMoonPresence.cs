@@ -63,7 +63,12 @@ namespace astro
             // Maximum. For example, moving from 15 February to 31 March needs Maximum 31 before
             // Value 31. Lowering Maximum clamps the current Value.
             this.tbMoonDay.Maximum = DateTime.DaysInMonth(this.dtpDate.Value.Year, this.dtpDate.Value.Month);
-            this.tbMoonDay.Value = this.dtpDate.Value.Day;
+            // The track bar raises no event when the day is unchanged, so the moon graph for the
+            // new month is drawn here then.
+            if (this.tbMoonDay.Value == this.dtpDate.Value.Day)
+                tbMoonDay_ValueChanged(sender, e);
+            else
+                this.tbMoonDay.Value = this.dtpDate.Value.Day;
             drawSunGraph();
         }
 

@@ -129,10 +129,9 @@ public class MessierList
         // "NGC1952". Invariant culture keeps the digits free of local formatting.
         ngcStr = pngcIc + pngcICnbr.ToString(System.Globalization.CultureInfo.InvariantCulture);
 
-        // Seconds are doubles, and "00" rounds them to whole digits, so 59.6 seconds shows as
-        // "60".
-        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + pdecSecs.ToString("00");
+        // Seconds are doubles and are cut to whole digits, so 59.6 seconds shows as "59".
+        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
         ra = calc.HmsToDecimal(praHrs, praMins, praSecs);
         // Degrees are converted without their sign, and the sign is applied afterwards. This keeps
         // small southern values such as -00:30:00 negative, which a signed degree count of zero

@@ -1,3 +1,5 @@
+using System;
+
 namespace astro;
 
 /// <summary>
@@ -147,8 +149,8 @@ public class NGCList
         MsrNbr = pMsrNbr;
         CaldwellNbr = pCaldwellNbr;
 
-        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + pdecSecs.ToString("00");
+        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
 
         // Only an exact "N" gives the NGC prefix. Any other value, including null, is labelled IC.
         if (pngcIc == "N")

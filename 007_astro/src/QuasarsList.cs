@@ -97,9 +97,9 @@ public class QuasarsList
         absMagnitude = Math.Round(pAbsMagnitude,1);
         dist = pDist;
         notes = pnotes;
-        // Double seconds are rounded to two digits by "00", so 59.7 shows as "60".
-        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + pdecSecs.ToString("00");
+        // Double seconds are cut to two whole digits, so 59.7 shows as "59".
+        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
         ra =calc.HmsToDecimal(praHrs, praMins, praSecs);
         // The magnitude of the declination is converted first. Only a sign of exactly "-" then
         // flips it, so a zero degree count in the south stays negative.

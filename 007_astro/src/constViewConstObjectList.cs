@@ -1,3 +1,4 @@
+using System;
 using EvroRio;
 
 namespace astro
@@ -28,8 +29,8 @@ namespace astro
             magnitude = pmagnitude;
             notes = pnotes;
 
-            raStr = praHr.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-            decStr = pdecDeg.ToString("00") + ":" + pdecMIns.ToString("00") + ":" + pdecSecs.ToString("00");
+            raStr = praHr.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+            decStr = pdecDeg.ToString("00") + ":" + pdecMIns.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
             // The sign comes only from pdecDeg, so a declination between 0 and -1 degree, whose
             // degrees part is 0, is shown with "+".
             if (pdecDeg >= 0) { decStr = "+" + decStr; }

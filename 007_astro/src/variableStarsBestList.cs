@@ -118,10 +118,10 @@ public class variableStarsBestList
         period = pperiod;
         spectralType = pspectralType;
         notes = pnotes;
-        // Fractional seconds are rounded to whole digits in the text, but the decimal ra keeps
+        // Fractional seconds are cut to whole digits in the text, but the decimal ra keeps
         // them.
-        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + praSecs.ToString("00");
-        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + pdecSecs.ToString("00");
+        raStr = praHrs.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
+        decStr = pdecSign + pdecDegs.ToString("00") + ":" + pdecMins.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
         ra = calc.HmsToDecimal(praHrs, praMins, praSecs);
         // The unsigned degrees are converted here, and the sign is applied next. Only "-" gives a
         // southern declination.

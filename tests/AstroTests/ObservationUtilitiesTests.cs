@@ -528,15 +528,19 @@ namespace AstroTests
         public void SunAndMoonPresenceDrawsTheMonthTheMoonOfTheSliderDayAndTheReadoutUnderTheMouse()
         {
             var frm = OpenFromMenu<FrmSunMoonPresence>("MenuItemSunAndMoonPresence_Click");
-            frm.dtpDate.Value = new DateTime(2024, 6, 15);
+            frm.dtpDate.Value = new DateTime(2024, 12, 22);
+            // The same day of another month leaves the slider's day as it was, and the moon is
+            // still drawn for the new month: full moon was on 22 June 2024 (last quarter in December).
+            frm.dtpDate.Value = new DateTime(2024, 6, 22);
             Assert.Equal("Sun rise and set for June 2024", frm.gbSun.Text);
+            Assert.Equal("Moon altitude for 22 June 2024", frm.gbMoon.Text);
             Assert.NotNull(frm.picSun.Image);
+            Assert.True(Phase(frm) > 95, frm.txtMoonDayData.Text);
 
-            // Full moon was on 22 June 2024.
-            frm.tbMoonDay.Value = 22;
-            Assert.Equal("Moon altitude / azimuth for 22 June 2024", frm.gbMoon.Text);
-            int phase = int.Parse(frm.txtMoonDayData.Text.Split(' ')[1]);
-            Assert.True(phase > 95, frm.txtMoonDayData.Text);
+            // New moon was on 6 June 2024.
+            frm.tbMoonDay.Value = 6;
+            Assert.Equal("Moon altitude / azimuth for 6 June 2024", frm.gbMoon.Text);
+            Assert.True(Phase(frm) < 5, frm.txtMoonDayData.Text);
 
             // Day 10 of the month, in UTC at London: sunrise 03:4x, sunset 20:1x.
             var grph = Field<DrawSunRiseSetGraph>(frm, "grph");
@@ -546,6 +550,8 @@ namespace AstroTests
             Assert.Contains("Rise: 03:4", frm.txtSunRiseSet.Text);
             Assert.Contains("Set: 20:1", frm.txtSunRiseSet.Text);
         }
+
+        private static int Phase(FrmSunMoonPresence frm) => int.Parse(frm.txtMoonDayData.Text.Split(' ')[1]);
 
         [Fact]
         public void PlanetaryPresenceGivesEachPlanetItsRiseAndSetForThePickedDate()

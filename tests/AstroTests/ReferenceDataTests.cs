@@ -124,6 +124,8 @@ namespace AstroTests
             var grid = frm.GrdMessier2;
             var graph = Get<ObneFen.AltAzGraph>(frm, "_drawAltAzGraph");
             Assert.Equal(110, grid.Rows.Count);
+            // M41's RA seconds are 59.9 in the data: cut, not rounded up to 60.
+            Assert.Equal("06:45:59", grid.Rows.Cast<DataGridViewRow>().Single(r => r.Cells["nbr"].Value.ToString() == "41").Cells["raStr"].Value);
             // The first row is graphed on opening.
             Assert.StartsWith("Altitude & Azimuth for M1 on", graph.Title);
 
