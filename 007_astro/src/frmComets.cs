@@ -38,7 +38,7 @@ namespace astro
                 // can raise RowEnter, and RowEnter draws on this graph. The graph renders into
                 // pbMoonAltAz.
                 gCometAltAzGraph = new AltAzGraph(ref pbMoonAltAz, "", System.Drawing.Color.Black, System.Drawing.Color.Blue, System.Drawing.Color.Cyan, System.Drawing.Color.Red, System.Drawing.Color.White, System.Drawing.Color.DeepSkyBlue, System.Drawing.Color.Gray, System.Drawing.Color.White);
-                txtCometDataURL.Text = "https://www.minorplanetcenter.net/iau/MPCORB/CometEls.txt";
+                txtCometDataURL.Text = globalSettings.CometDataURL;
                 var d = globalSettings.CometLastDataLoadDate;
                 // DateTime.MinValue marks that no download has ever been recorded.
                 if (globalSettings.CometLastDataLoadDate == System.DateTime.MinValue)

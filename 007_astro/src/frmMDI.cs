@@ -2129,7 +2129,7 @@ namespace astro
                     // On .NET 8, UseShellExecute defaults to false. It must be true for the shell
                     // to open a document with its associated program. The relative name is
                     // resolved against the current working directory.
-                    ProcessStartInfo startInfo = new ProcessStartInfo("AWBStarChartsHelp.pdf") { UseShellExecute = true, Verb = "open" };
+                    ProcessStartInfo startInfo = ShellOpenInfo("AWBStarChartsHelp.pdf");
                     fileopener.StartInfo = startInfo;
                     fileopener.Start();
                 }
@@ -2147,7 +2147,7 @@ namespace astro
             {
                 using (Process fileopener = new Process())
                 {
-                    ProcessStartInfo startInfo = new ProcessStartInfo("www.starmap-software.example") { UseShellExecute = true, Verb = "open" };
+                    ProcessStartInfo startInfo = ShellOpenInfo("www.starmap-software.example");
                     fileopener.StartInfo = startInfo;
                     fileopener.Start();
                 }
@@ -2156,6 +2156,18 @@ namespace astro
             {
                 AwbMsg.MsgFatal(ex.Message, System.Reflection.MethodInfo.GetCurrentMethod().Name);
             }
+        }
+
+        /// <summary>
+        /// Opens a document or address with the desktop's program for it. Mono off Windows runs
+        /// a shell-executed name itself instead of handing it on, so there xdg-open is started
+        /// with it.
+        /// </summary>
+        private static ProcessStartInfo ShellOpenInfo(string pDocument)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT)
+                return new ProcessStartInfo(pDocument) { UseShellExecute = true, Verb = "open" };
+            return new ProcessStartInfo("xdg-open", pDocument) { UseShellExecute = false };
         }
 
         private void MenuItemAbout_Click(object sender, EventArgs e)

@@ -144,6 +144,7 @@ namespace astro
             get;
             set;
         }
+        public static String CometDataURL;
         public static Boolean ASCOMEnabled;
         public static Boolean ASCOMShowMountPosition;
         public static Boolean ASCOMChartDtmComparisonWarning;
@@ -416,6 +417,7 @@ namespace astro
                 customLocation3LatMins = appSettings.customLocation3LatMins;
                 customLocation3LatSecs = appSettings.customLocation3LatSecs;
                 CometLastDataLoadDate = appSettings.CometLastDataLoadDate;
+                CometDataURL = appSettings.CometDataURL;
                 AgendaAddMsgAcknowledge = appSettings.AgendaAddMsgAcknowledge;
             }
             catch (Exception ex)
@@ -775,6 +777,7 @@ namespace astro
                 // This sets only the static property. The InitGlobals call below assigns it again
                 // from the settings just saved.
                 CometLastDataLoadDate = DateTime.MinValue;
+                mySettings.CometDataURL = "https://www.minorplanetcenter.net/iau/MPCORB/CometEls.txt";
 
                 // The settings must be saved before InitGlobals, because InitGlobals reads the
                 // file rather than this object.

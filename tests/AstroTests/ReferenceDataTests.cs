@@ -255,6 +255,8 @@ namespace AstroTests
         {
             string file = Path.Combine(UserFolder, "CometEls.txt");
             File.WriteAllLines(file, new[] { CometLine("    CK20F030", "C/2020 F3 (NEOWISE)", 1), CometLine("0002P", "2P/Encke", 2) });
+            string fetched = Path.Combine(home, "CometEls.txt");
+            globalSettings.CometDataURL = new Uri(fetched).AbsoluteUri;
             var frm = Open<frmComets>("MenuItemComets_Click");
             var grid = frm.dgvCometData;
             Assert.Equal("2 found out of 2", frm.txtCometTotal.Text);
@@ -276,10 +278,9 @@ namespace AstroTests
             Click(frm.btnAddToObsList);
             Assert.Contains("<name>Comet C/2020 F3 (NEOWISE)</name>", File.ReadAllText(Path.Combine(UserFolder, "MyObjects.xml")));
 
-            // A new comet file, fetched from the address in the form, gains the record numbers and flags.
-            string fetched = Path.Combine(home, "CometEls.txt");
+            // A new comet file, fetched from the address the settings give, gains the record numbers and flags.
             File.WriteAllLines(fetched, new[] { CometLine("    CK20F030", "C/2020 F3 (NEOWISE)"), CometLine("0002P", "2P/Encke"), CometLine("0012P", "12P/Pons-Brooks") });
-            frm.txtCometDataURL.Text = new Uri(fetched).AbsoluteUri;
+            Assert.Equal(globalSettings.CometDataURL, frm.txtCometDataURL.Text);
             Click(frm.btnDownloadCometData);
             Assert.StartsWith("000000003Y0012P", File.ReadAllLines(file)[2]);
             Assert.Equal("3 found out of 3", frm.txtCometTotal.Text);
@@ -293,6 +294,8 @@ namespace AstroTests
             string file = Path.Combine(UserFolder, "CometEls.txt");
             string bad = CometLine("0002P", "2P/Encke", 2).Replace("0.294651", "0.29x651");
             File.WriteAllLines(file, new[] { CometLine("0001P", "1P/Halley", 1), bad });
+            string fetched = Path.Combine(home, "CometEls.txt");
+            globalSettings.CometDataURL = new Uri(fetched).AbsoluteUri;
             var frm = Open<frmComets>("MenuItemComets_Click");
             Assert.Equal(0, frm.dgvCometData.Rows.Count);
             Assert.Contains("does not match expected IAU MPC format", messages.Single());
@@ -300,9 +303,7 @@ namespace AstroTests
             string good = CometLine("0001P", "1P/Halley", 1);
             File.WriteAllLines(file, new[] { good });
             Click(frm.btnCometSearch);
-            string fetched = Path.Combine(home, "CometEls.txt");
             File.WriteAllLines(fetched, new[] { bad.Substring(10) });
-            frm.txtCometDataURL.Text = new Uri(fetched).AbsoluteUri;
             Click(frm.btnDownloadCometData);
             Assert.Contains("Any previous file will be retained", messages[messages.Count - 2]);
             Assert.Equal(new[] { good }, File.ReadAllLines(file));

@@ -289,6 +289,11 @@ namespace astro.BAL
         public System.DateTime CometLastDataLoadDate { get; set; }
 
         /// <summary>
+        /// The address Comets > Download reads the comet elements file from.
+        /// </summary>
+        public string CometDataURL { get; set; }
+
+        /// <summary>
         /// Throws if the file is missing or unreadable, and InvalidOperationException if the XML
         /// does not match this type; the caller must handle both. Unknown elements are ignored, so
         /// files containing extra elements still load.
