@@ -373,7 +373,7 @@ namespace AstroTests
             string help = Path.Combine(Environment.CurrentDirectory, "AWBStarChartsHelp.pdf");
             Assert.StartsWith("%PDF", File.ReadAllText(help).Substring(0, 4));
 
-            // Under Mono a document is not opened through a viewer; the file is found all the same.
+            // Off Windows the file is handed to xdg-open, which finds it.
             Click(Item(mdi, "MenuItemHelpPdf"));
             Assert.DoesNotContain(boxes, b => b.Contains("Cannot find"));
         }
