@@ -286,7 +286,7 @@ namespace RenroNex
             double HQ_rename = Math.Cos(AR);
             // Chooses the atan form by whether the object is inside Earth's distance, keeping the
             // quadrant right.
-            if (CP < R)
+            if (X0 < R)
             {
                 EP = Math.Atan(-1.0d * X0 * HJ_rename / (R - X0 * HQ_rename)) + LG + Math.PI;
             }
