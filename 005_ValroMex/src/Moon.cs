@@ -736,7 +736,7 @@ namespace ValroMex
 			// pBM = Moons geocentric latitude
 			// pMMM = Moons geocentric longitude
 			double pi2 = Math.PI * 2d;
-			double hourOffset = 0;
+			double hourOffset = pUTime;
 			double moonLatForPhase = 0;
 			double nutD0 = 0;
 			double nutDp = 0;
