@@ -23,7 +23,7 @@ namespace ValroMex
         {
             // Seconds are dropped, and the minute is rounded to the nearest whole number.
             DateTime localDateHrMinute = new DateTime(pLocalDate.Year, pLocalDate.Month, 
-                pLocalDate.Day, pLocalHr, (int)Math.Round(pLocalMin), 0);
+                pLocalDate.Day, pLocalHr, 0, 0).AddMinutes(Math.Round(pLocalMin));
 
             DateTime utDateHrMin = calc.LocalToUTC(localDateHrMinute, pTZ, pDS);
            
