@@ -3969,7 +3969,7 @@ namespace astro
 				foreach (DataRow row in pDt.Rows)
 				{
 					if (row[pColName].ToString().Trim().Length == 0)
-						row[pColName] = null;
+						row[pColName] = DBNull.Value;
 				}
 				dt = pDt.Clone();
 
