@@ -163,10 +163,10 @@ namespace astro
                     return "No sun rise and set chart has been constructed";
                 }
 
-                // pX is divided without taking off mMargin, so the day found is the nearest
-                // multiple of the spacing; the result is then clamped to 1..mLastDay.
-                var day = (int)Math.Round((double)pX / mSunDayXAxisSpacing);
-                day = Convert.ToInt32(day == 0 ? 1 : day);
+                // mMargin is taken off pX before dividing, so the day found is the nearest bar;
+                // the result is then clamped to 1..mLastDay.
+                var day = (int)Math.Round((double)(pX - mMargin) / mSunDayXAxisSpacing) + 1;
+                day = Convert.ToInt32(day < 1 ? 1 : day);
                 day = Convert.ToInt32(day > mLastDay ? mLastDay : day);
                 var datetime = new DateTime(pDate.Year, pDate.Month, day);
 
