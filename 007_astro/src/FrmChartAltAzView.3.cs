@@ -479,7 +479,7 @@ public partial class FrmChartAltAzView : Form
                 daylightSaving = 1;
             // Date and time come from two separate pickers. They are joined as invariant-format
             // text so that ParseExact reads them the same way under any user culture.
-            DateTime dtLocal = DateTime.ParseExact(dtpDateLocal.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) + " " + dtpTimeLocal.Value.ToString("HH:mm:ss", CultureInfo.InvariantCulture), "dd/MM/yyyy HH:mm:ss", null);
+            DateTime dtLocal = DateTime.ParseExact(dtpDateLocal.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) + " " + dtpTimeLocal.Value.ToString("HH:mm:ss", CultureInfo.InvariantCulture), "dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture);
             TimeZoneInfo.ConvertTimeToUtc(dtLocal, localZone);
             sun.SunRiseSet(dtLocal, daylightSaving, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
             // The Sun's RA and Dec are taken for 12:00 of the selected day, not for the selected
