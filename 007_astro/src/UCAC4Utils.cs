@@ -117,7 +117,7 @@ namespace astro
 
                         foreach (var f in sFileArray1)
                         {
-                            using (var fsInstance = new FileStream(globalSettings.UCAC4DataPath + "/" + f, FileMode.Open))
+                            using (var fsInstance = new FileStream(globalSettings.UCAC4DataPath + "/" + f, FileMode.Open, FileAccess.Read))
                             {
                                 if (!fsInstance.CanRead)
                                 {
