@@ -125,30 +125,30 @@ namespace astro
 
                 diffX = pX - pPlanespherecpX;
                 diffY = pY - pPlanespherecpY;
-                // A point exactly on either axis through the centre matches no branch and keeps az
-                // at 0 before rotation.
-                if (diffX > 0 & diffY < 0)
+                // A point exactly at the centre matches no branch and keeps az at 0 before
+                // rotation.
+                if (diffX > 0 & diffY <= 0)
                 {
                     xp = Math.Abs(diffX);
                     yp = Math.Abs(diffY);
                     tanTheta = yp / (double)xp;
                     az = 270 + (Math.Atan(tanTheta) * (180 / Math.PI));
                 }
-                if (diffX < 0 & diffY < 0)
+                if (diffX <= 0 & diffY < 0)
                 {
                     xp = Math.Abs(diffX);
                     yp = Math.Abs(diffY);
                     tanTheta = yp / (double)xp;
                     az = 90 - (Math.Atan(tanTheta) * (180 / Math.PI));
                 }
-                if (diffX < 0 & diffY > 0)
+                if (diffX < 0 & diffY >= 0)
                 {
                     xp = Math.Abs(diffX);
                     yp = Math.Abs(diffY);
                     tanTheta = yp / (double)xp;
                     az = 90 + (Math.Atan(tanTheta) * (180 / Math.PI));
                 }
-                if (diffX > 0 & diffY > 0)
+                if (diffX >= 0 & diffY > 0)
                 {
                     xp = Math.Abs(diffX);
                     yp = Math.Abs(diffY);
