@@ -32,11 +32,11 @@ namespace astro
             calc.DecimalToHMS(plongitude, ref argDeg, ref min, ref sec);
             // Longitude has three padded digits and always carries a sign; for example, -2.5 gives
             // "-002° 30' 00\"".
-            longitudeStr = argDeg.ToString("+000;-000") + globalConsts.gDeg + " " + min.ToString("00") +
+            longitudeStr = (plongitude < 0 ? "-" : "+") + System.Math.Abs(argDeg).ToString("000") + globalConsts.gDeg + " " + min.ToString("00") +
                            "' " + sec.ToString("00") + '\"';
 
             calc.DecimalToHMS(platitude, ref argDeg, ref min, ref sec);
-            latitudeStr = argDeg.ToString("+00;-00") + globalConsts.gDeg + " " + min.ToString("00") + "' " +
+            latitudeStr = (platitude < 0 ? "-" : "+") + System.Math.Abs(argDeg).ToString("00") + globalConsts.gDeg + " " + min.ToString("00") + "' " +
                           sec.ToString("00") + '\"';
         }
         public string country
