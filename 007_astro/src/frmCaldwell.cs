@@ -1371,17 +1371,17 @@ namespace astro
           case "nbr":
             // The sort toggle works like this. A click on the column that was sorted last flips
             // the direction (ASC becomes DESC, DESC becomes ASC). A click on a different column
-            // starts again at ASC. The filter parameters are left at their empty defaults here.
+            // starts again at ASC. The current filter fields are passed through here.
             this.sortDirection = !(this.lastColumnSorted == "nbr") ? "ASC" : (this.sortDirection == "ASC" ? "DESC" : "ASC");
-            this.PopulateGrid(pSortDirection: this.sortDirection);
+            this.PopulateGrid(this.f_find_nbr.Text, this.f_find_const.Text, this.f_find_type.Text, pSortDirection: this.sortDirection);
             break;
           case "name":
             this.sortDirection = !(this.lastColumnSorted == "name") ? "ASC" : (this.sortDirection == "ASC" ? "DESC" : "ASC");
-            this.PopulateGrid(pSortByCol: "name", pSortDirection: this.sortDirection);
+            this.PopulateGrid(this.f_find_nbr.Text, this.f_find_const.Text, this.f_find_type.Text, pSortByCol: "name", pSortDirection: this.sortDirection);
             break;
           case "ConstCode":
             this.sortDirection = !(this.lastColumnSorted == "ConstCode") ? "ASC" : (this.sortDirection == "ASC" ? "DESC" : "ASC");
-            this.PopulateGrid(pSortByCol: "ConstCode", pSortDirection: this.sortDirection);
+            this.PopulateGrid(this.f_find_nbr.Text, this.f_find_const.Text, this.f_find_type.Text, pSortByCol: "ConstCode", pSortDirection: this.sortDirection);
             break;
           // The RA and Dec headers show the string columns, but the sort key is the numeric "ra"
           // or "dec". PopulateGrid stores that key in lastColumnSorted, so the comparison has to
@@ -1389,15 +1389,15 @@ namespace astro
           // direction would stay ASC.
           case "raStr":
             this.sortDirection = !(this.lastColumnSorted == "ra") ? "ASC" : (this.sortDirection == "ASC" ? "DESC" : "ASC");
-            this.PopulateGrid(pSortByCol: "ra", pSortDirection: this.sortDirection);
+            this.PopulateGrid(this.f_find_nbr.Text, this.f_find_const.Text, this.f_find_type.Text, pSortByCol: "ra", pSortDirection: this.sortDirection);
             break;
           case "decStr":
             this.sortDirection = !(this.lastColumnSorted == "dec") ? "ASC" : (this.sortDirection == "ASC" ? "DESC" : "ASC");
-            this.PopulateGrid(pSortByCol: "dec", pSortDirection: this.sortDirection);
+            this.PopulateGrid(this.f_find_nbr.Text, this.f_find_const.Text, this.f_find_type.Text, pSortByCol: "dec", pSortDirection: this.sortDirection);
             break;
           case "magV":
             this.sortDirection = !(this.lastColumnSorted == "magV") ? "ASC" : (this.sortDirection == "ASC" ? "DESC" : "ASC");
-            this.PopulateGrid(pSortByCol: "magV", pSortDirection: this.sortDirection);
+            this.PopulateGrid(this.f_find_nbr.Text, this.f_find_const.Text, this.f_find_type.Text, pSortByCol: "magV", pSortDirection: this.sortDirection);
             break;
         }
       }
