@@ -305,16 +305,16 @@ namespace astro
 
 							var currentUTCTime = calc.LocalToUTC(currentLocalTime, dateTimeLocation.timeZone, dateTimeLocation.daylightSaving);
 
-							// Day number plus the fraction of a day: (hours * gPlanesphereMargin +
+							// Day number plus the fraction of a day: (hours * 60 +
 							// minutes) / 1440, where 1440 is the number of minutes in a day. The
 							// hour and minute are the local ones even though the day, month and
 							// year come from the UTC conversion.
-							sol2eq_ecl_J = currentUTCTime.Day + (dateTimeLocation.localHr * gPlanesphereMargin + dateTimeLocation.localMin) / 1440.0d;
+							sol2eq_ecl_J = currentUTCTime.Day + (dateTimeLocation.localHr * 60 + dateTimeLocation.localMin) / 1440.0d;
 							sol2eq_ecl_M = currentUTCTime.Month;
 							sol2eq_ecl_Y = currentUTCTime.Year;
 							// Takes the same value as sol2eq_ecl_J, so the comet's position is
 							// worked out for the chart's own date and time.
-							sol2eq_ecl_T = currentUTCTime.Day + (dateTimeLocation.localHr * gPlanesphereMargin + dateTimeLocation.localMin) / 1440.0d;
+							sol2eq_ecl_T = currentUTCTime.Day + (dateTimeLocation.localHr * 60 + dateTimeLocation.localMin) / 1440.0d;
 							sol2eq_ecl_Tmonth = currentUTCTime.Month;
 							sol2eq_ecl_Tyear = currentUTCTime.Year;
 
