@@ -41,7 +41,7 @@ namespace astro
 						if ((posQ.Alt > 0))
 						{
 							// −99 is passed for the size argument that quasars do not use.
-							this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Quasar, "QSR", this.chkDisplaySizeMagDSO.Checked, Xpos, YPos, System.Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[ctr].mag), -99, "");
+							this.gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Quasar, "QSR", this.chkDisplaySizeMagDSO.Checked, Xpos, YPos, System.Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[ctr].mag, CultureInfo.InvariantCulture), -99, "");
 							// Each plotted object is recorded with its screen position so later
 							// mouse actions on the chart can find it. Objects below the horizon
 							// are never recorded.
