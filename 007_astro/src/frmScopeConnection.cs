@@ -25,6 +25,10 @@ namespace astro
 				chooser.DeviceType = DeviceTypes.Telescope;
 				string deviceId = string.Empty;
 				string result = chooser.Choose(deviceId);
+				if (string.IsNullOrEmpty(result))
+				{
+					return;
+				}
 				// Saved in the settings so Connect and later form loads use the chosen driver, even
 				// after something reloads the settings from the file (a location copied from the mount).
 				globalSettings.SetUserTelescope(result);
