@@ -172,7 +172,7 @@ namespace astro
                     if (i != (pPtCount - 1))
                     {
                         Array.Resize(ref pmwPoints, i + 1);
-                        pPtCount = i;
+                        pPtCount = i + 1;
                     }
 
                 }
@@ -223,6 +223,7 @@ namespace astro
             // The distance threshold is half the circle radius. Math.Round rounds halves to even,
             // so a radius of 301 gives 150.5, which becomes 150.
             int radiusby2 = (int)Math.Round((double)pAltAzCircleRadius / 2);
+            int rotations = 0;
            
             // move the first points to the end if they are all are valid azimiuth points
             if (pPoints[0].Alt >0 ) // then all points are above horizon
@@ -288,6 +289,9 @@ namespace astro
                 }
                 pPoints[0] = firstPoint;
                 removeMultipleLeadingAndTrailingAltZero(ref pPoints, ref pPtCount);
+                rotations++;
+                if (rotations >= pPtCount)
+                    break;
             }
             removeMultipleLeadingAndTrailingAltZero(ref pPoints, ref pPtCount);
         }
