@@ -89,7 +89,7 @@ namespace astro
                         Point polarGridLinesDec0, polarGridLinesDec90;
 
                         //  Draw DEC grid lines and labels
-                        for (int iDecDeg = pCurrConst.startDec; iDecDeg <= pCurrConst.endDec; iDecDeg += gridIncrementDecDeg)
+                        for (int iDecDeg = pCurrConst.startDec; iDecDeg <= pCurrConst.endDec; iDecDeg = (iDecDeg < pCurrConst.endDec && iDecDeg + gridIncrementDecDeg > pCurrConst.endDec) ? pCurrConst.endDec : iDecDeg + gridIncrementDecDeg)
                         {
                             verticalGridLinesPVarray = new Point[xNumLines + 1];
                             maxRAindex = 0;
@@ -219,15 +219,15 @@ namespace astro
                 if (pCurrConst.gridCentreDec >= 0)
                 {
                     pX = (int)Math.Round(pVirtualBmpWidth / 2.0 + X);
-                    // Vertical offset from the pole is sqrt(r^2 - X^2), which equals
-                    // r*|cos(deltaRA)|. The sign of the cosine is dropped, so points more than 6
-                    // hr of RA from the grid centre fold back onto the same side of the pole.
-                    py = (int)Math.Round((pCurrConst.PolarYorigin + Math.Sqrt(deltaDec * deltaDec - X * X)));
+                    // Vertical offset from the pole is r*cos(deltaRA). The sign of the cosine is
+                    // kept, so points more than 6 hr of RA from the grid centre lie on the far
+                    // side of the pole.
+                    py = (int)Math.Round((pCurrConst.PolarYorigin + Math.Cos(deltaRA * (Math.PI / 180)) * deltaDec));
                 }
                 else
                 {
                     pX = (int)Math.Round(pVirtualBmpWidth / 2.0 - X);
-                    py = (int)Math.Round((pCurrConst.PolarYorigin - Math.Sqrt(deltaDec * deltaDec - X * X)));
+                    py = (int)Math.Round((pCurrConst.PolarYorigin + Math.Cos(deltaRA * (Math.PI / 180)) * deltaDec));
                 }
 
                 //  Adjust for any drag/pan
@@ -262,10 +262,9 @@ namespace astro
                     // pixels per degree (PolarPixelsPerMin * 60) gives the angle from the pole.
                     // E.g. 900 px at 0.5 px/arcmin is 30 deg, so Dec is 60.
                     pDec = 90 - (pDec / ((pCurrConst.PolarPixelsPerMin) * 60));
-                    // Atan (not Atan2) gives the angle only in -90..+90 degrees, i.e. -6..+6 hr
-                    // from the grid centre. deltaY of 0 gives +/-infinity from the division, and
-                    // Atan returns +/-pi/2 for that.
-                    pRA = Math.Atan(deltaX / deltaY);
+                    // Atan2 gives the angle in -180..+180 degrees, i.e. -12..+12 hr from the grid
+                    // centre, and handles deltaY of 0 without a division.
+                    pRA = Math.Atan2(deltaX, deltaY);
                     pRA = pRA * 180 / Math.PI / 15;
                     pRA = pRA + pCurrConst.gridCentreRA;
                 }
@@ -275,13 +274,13 @@ namespace astro
                     deltaY = (pCurrConst.PolarYorigin - pY) + pEndOfDragOffsetY;
                     pDec = Math.Sqrt(deltaX * deltaX + deltaY * deltaY);
                     pDec = (-90) + (pDec / ((pCurrConst.PolarPixelsPerMin) * 60));
-                    pRA = Math.Atan(deltaX / deltaY);
+                    pRA = Math.Atan2(deltaX, deltaY);
                     pRA = pRA * 180 / Math.PI / 15;
                     pRA = pRA + pCurrConst.gridCentreRA;
                 }
 
-                // Wraps RA into 0..24. A single correction is enough because the Atan result stays
-                // within +/-6 hr of a centre that lies in 0..24.
+                // Wraps RA into 0..24. A single correction is enough because the Atan2 result stays
+                // within +/-12 hr of a centre that lies in 0..24.
                 if (pRA < 0)
                     pRA = 24 - System.Math.Abs(pRA);
                 if (pRA >= 24)
