@@ -872,10 +872,10 @@ namespace astro
                 int lRAhour = 0, lRAmin = 0, lDecDeg = 0, lDecMin = 0;
                 double lRAsec = 0d, lDecSec = 0d;
                 // DecimalToHMS is reused to split declination into degrees, minutes and seconds.
-                // The "+00;-00" format keeps the sign visible.
+                // The sign is taken from the declination itself, so -0.5 shows as -00:30.
                 gCalc.DecimalToHMS(currDec, ref lDecDeg, ref lDecMin, ref lDecSec);
                 gCalc.DecimalToHMS(currRA, ref lRAhour, ref lRAmin, ref lRAsec);
-                txtRADec.Text = lRAhour.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + lRAmin.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " / " + lDecDeg.ToString("+00;-00", System.Globalization.CultureInfo.InvariantCulture) + ":" + lDecMin.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
+                txtRADec.Text = lRAhour.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + lRAmin.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " / " + (currDec < 0 ? "-" : "+") + Math.Abs(lDecDeg).ToString("00", System.Globalization.CultureInfo.InvariantCulture) + ":" + lDecMin.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
             }
             catch (Exception ex)
             {

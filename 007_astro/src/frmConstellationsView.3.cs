@@ -380,11 +380,11 @@ namespace astro
                 }
                 calcRAandDecFromXY(lcurrMouseX, lcurrMouseY, ref lXX, ref lYY, gCurrConst, gBitmapVirtualSize.X, gBitmapVirtualSize.Y);
                 calc.DecimalToHMS(lXX, ref lHH, ref lMM, ref lSS);
-                // The same HMS split is reused for declination, so lDegs carries the sign. The
-                // "+00;-00" format shows it. A Dec between 0 and -1 degree may show as +00 if the
-                // split puts the sign only on the whole degrees.
+                // The same HMS split is reused for declination. The sign is taken from lYY itself,
+                // because the split puts it only on the whole degrees, which are 0 between 0 and
+                // -1 degree.
                 calc.DecimalToHMS(lYY, ref lDegs, ref lMins, ref lSecs);
-                txtRADec.Text = lHH.ToString("00", CultureInfo.InvariantCulture) + ":" + lMM.ToString("00", CultureInfo.InvariantCulture) + " / " + lDegs.ToString("+00;-00", CultureInfo.InvariantCulture) + ":" + lMins.ToString("00", CultureInfo.InvariantCulture);
+                txtRADec.Text = lHH.ToString("00", CultureInfo.InvariantCulture) + ":" + lMM.ToString("00", CultureInfo.InvariantCulture) + " / " + (lYY < 0 ? "-" : "+") + Math.Abs(lDegs).ToString("00", CultureInfo.InvariantCulture) + ":" + lMins.ToString("00", CultureInfo.InvariantCulture);
                 gCurrRA = lXX;
                 gCurrDec = lYY;
                 // calculate the altaz

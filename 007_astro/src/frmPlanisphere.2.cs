@@ -121,7 +121,7 @@ public partial class frmPlanisphere : Form
                             ":" +
                             RAm.ToString("00", CultureInfo.InvariantCulture) +
                             " / " +
-                            DecD.ToString("+00;-00", CultureInfo.InvariantCulture) +
+                            (dblDec < 0 ? "-" : "+") + Math.Abs(DecD).ToString("00", CultureInfo.InvariantCulture) +
                             ":" +
                             DecM.ToString("00", CultureInfo.InvariantCulture);
 

@@ -89,9 +89,9 @@ namespace astro
                 calc.DecimalToHMS(objectRAValue, ref raHours, ref raMins, ref raSecs);
                 txtObjectRA.Text = raHours.ToString("00") + ":" + raMins.ToString("00") + ":" + Math.Floor(raSecs).ToString("00");
                 calc.DecimalToHMS(objectDecValue, ref decDeg, ref decMins, ref decSecs);
-                // The section format always shows a sign: 12 gives "+12", -5 gives "-05", 0 gives
-                // "+00".
-                txtObjectDec.Text = decDeg.ToString("+00;-00") + ":" + decMins.ToString("00") + ":" + Math.Floor(decSecs).ToString("00");
+                // The sign is taken from the declination itself: 12 gives "+12", -5 gives "-05",
+                // -0.5 gives "-00:30".
+                txtObjectDec.Text = (objectDecValue < 0 ? "-" : "+") + Math.Abs(decDeg).ToString("00") + ":" + decMins.ToString("00") + ":" + Math.Floor(decSecs).ToString("00");
                 // nightTime is 1 while the user's time zone is in daylight saving, else 0. The
                 // same flag goes to both SunRiseSet and GetRADec12to12AltAz, so the night shading
                 // and the altitude curve use the same clock.
