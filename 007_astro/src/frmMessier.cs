@@ -1434,37 +1434,37 @@ namespace astro
 				{
 					case "nbr":
 						// Clicking the column sorted last flips ASC/DESC; clicking a different
-						// column starts at ASC. The query runs with empty filters, so the list is
-						// unfiltered after a header sort.
+						// column starts at ASC. The current filter fields are passed through, so a
+						// filtered list stays filtered.
 						sortDirection = lastColumnSorted == "nbr" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "nbr", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "nbr", sortDirection);
 						break;
 					case "type":
 						sortDirection = lastColumnSorted == "type" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "type", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "type", sortDirection);
 						break;
 					case "name":
 						sortDirection = lastColumnSorted == "name" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "name", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "name", sortDirection);
 						break;
 					case "ConstCode":
 						sortDirection = lastColumnSorted == "ConstCode" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "ConstCode", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "ConstCode", sortDirection);
 						break;
 					case "raStr":
 						// The RA and Dec headers sort on the numeric "ra"/"dec" keys, not on their
 						// display strings. PopulateGrid stores that key in lastColumnSorted, so
 						// the comparison must use "ra", or the direction would never toggle.
 						sortDirection = lastColumnSorted == "ra" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "ra", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "ra", sortDirection);
 						break;
 					case "decStr":
 						sortDirection = lastColumnSorted == "dec" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "dec", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "dec", sortDirection);
 						break;
 					case "magV":
 						sortDirection = lastColumnSorted == "magV" ? (sortDirection == "ASC" ? sortDirection = "DESC" : sortDirection = "ASC") : sortDirection = "ASC";
-						PopulateGrid("", "", "", "magV", sortDirection);
+						PopulateGrid(f_find_nbr.Text, f_find_const.Text, f_find_type.Text, "magV", sortDirection);
 						break;
 				}
 
