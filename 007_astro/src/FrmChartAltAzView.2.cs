@@ -247,7 +247,7 @@ namespace astro
                             // currRA > 0 additionally drops objects lying exactly on the horizon.
                             if (isAltAzInProectionView((int)Math.Round(currRA), (int)Math.Round(currAlt)) && currRA > 0)
                             {
-                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Quasar, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag));
+                                gdco.DrawDSO(ObneFen.DrawConstObject.DSOCatalogue.Quasar, "QSR", chkDisplaySizeMagDSO.Checked, currX, currY, Convert.ToSingle(RalroMex.ChartObjectsDataSets.brightQuasars[I].mag, System.Globalization.CultureInfo.InvariantCulture));
                                 newObject = currentDSOobject.setValues(RalroMex.ChartObjectsDataSets.CatalogueType.Quasar, I, currX, currY);
                                 gChartObjects.Add(newObject);
                                 gGraphics.VALRILINCurrentX = newObject.Xpos + TEXT_OFF;

@@ -29,7 +29,7 @@ namespace astro
                 // slot 0 is never drawn.
                 for (int lp = 1, loopTo = brightQuasarsNbrLoaded; lp <= loopTo; lp++)
                 {
-                    mag = Convert.ToDouble(brightQuasars[lp].mag);
+                    mag = Convert.ToDouble(brightQuasars[lp].mag, CultureInfo.InvariantCulture);
                     RA = brightQuasars[lp].RA;
                     Dec = brightQuasars[lp].Dec;
                     if (isRAandDecInRange(RA, Dec, pRaMin, pRAMax, pDecMin, pDecMax) & mag <= pMagMax)
