@@ -196,6 +196,23 @@ namespace AstroTests
         }
 
         [Fact]
+        public void PolarProjectionPutsPointsTwelveHoursFromTheCentreBeyondThePoleAndReadsThemBack()
+        {
+            var plr = new polarProjectionConst();
+            // Ursa Minor's chart runs all round the north pole; centred on 12h, 1 px per arcmin.
+            var umi = new constDataItems.currConst { startRA = 0, endRA = 24, startDec = 60, endDec = 90, gridCentreRA = 12, gridCentreDec = 75, PolarPixelsPerMin = 1, PolarYorigin = 100 };
+            int x = 0, y = 0;
+            plr.calcPolarXYfromRADec(12, 80, ref x, ref y, 1000, 1000, umi, 0, 0);
+            Assert.Equal(new Point(500, 100 + 600), new Point(x, y));
+            plr.calcPolarXYfromRADec(0, 80, ref x, ref y, 1000, 1000, umi, 0, 0);
+            Assert.Equal(new Point(500, 100 - 600), new Point(x, y));
+
+            double ra = 0, dec = 0;
+            plr.calcRAandDecFromPolarXY(x, y, ref ra, ref dec, umi, 1000, 1000, 0, 0);
+            Assert.Equal((0.0, 80.0), (Math.Round(ra, 6), Math.Round(dec, 6)));
+        }
+
+        [Fact]
         public void ResizingTheWindowRedrawsTheChartAtTheNewSize()
         {
             var frm = OpenView();

@@ -386,6 +386,24 @@ namespace AstroTests
             });
         }
 
+        [Fact]
+        public void MilkyWayEdge_KeepsOneHorizonPointAtItsEnd_AndAShortEdgeIsReorderedWithoutHanging()
+        {
+            var milkyWay = new milyWayDrawingUtils();
+            ChartObjectsDataSets.MilkyWayPointsType At(int alt, int x) => new ChartObjectsDataSets.MilkyWayPointsType { Alt = alt, PointXY = new Point(x, 100) };
+
+            var edge = new[] { At(5, 0), At(0, 10), At(0, 20), At(0, 30) };
+            int count = 4;
+            milkyWay.removeMultipleLeadingAndTrailingAltZero(ref edge, ref count);
+            Assert.Equal((2, 0), (count, edge[count - 1].Alt));
+
+            // Every point lies within half the 300 px radius of the others.
+            var shortEdge = new[] { At(0, 100), At(5, 105), At(0, 110) };
+            count = 3;
+            milkyWay.reorder(ref shortEdge, ref count, 300);
+            Assert.Equal(2, count);
+        }
+
         // ---- the chart, its data and its settings ----
 
         /// <summary>

@@ -256,6 +256,8 @@ namespace AstroTests
             {
                 cities.txtFindCity.Text = "lon";
                 cities.btnFind.PerformClick();
+                // London lies less than a degree west: its sign comes from the longitude, not the zero degrees.
+                Assert.StartsWith("-000", cities.dgvCities.Rows[0].Cells["longitudeStr"].Value.ToString());
                 cities.dgvCities.CurrentCell = cities.dgvCities.Rows[0].Cells[0];
                 cities.btnOK.PerformClick();
             });

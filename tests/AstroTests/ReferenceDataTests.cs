@@ -178,6 +178,9 @@ namespace AstroTests
             Click(frm.b_type_lov);
             Click(frm.CmdFind);
             Assert.Equal("13", Single(grid, "nbr"));
+            // A header sort keeps the filter that the fields show.
+            HeaderClick(grid, "name");
+            Assert.Equal("13", Single(grid, "nbr"));
             DateTime before = frm.dtpDateLocal.Value.AddDays(-1);
             Click(frm.btnDayMinusOne);
             Assert.Equal("Altitude & Azimuth for C13 on " + before.ToLongDateString(), graph.Title);
