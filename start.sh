@@ -4,7 +4,7 @@
 # (ApplicationData/AWBStarCharts, as the program names it) when the user has none, never
 # overwriting a user's file, then runs the program from its own folder (it reads DAL/ from there).
 set -e
-exe_dir=$(cd "${1:-$(dirname "$0")/007_astro/astro/bin/Debug/net48}" && pwd)
+exe_dir=$(cd "${1:-$(dirname "$0")/astro/astro/bin/Debug/net48}" && pwd)
 user_dir="${XDG_CONFIG_HOME:-$HOME/.config}/AWBStarCharts"
 mkdir -p "$user_dir"
 for f in "$exe_dir"/defaults/*; do

@@ -15,8 +15,8 @@ using static RalroMex.ChartObjectsDataSets;
 namespace AstroTests
 {
     /// <summary>
-    /// The shipped data files (007_astro/DAL, copied beside the tests as beside astro.exe) and the
-    /// per-user defaults (007_astro/defaults) read through the program's own loaders. The loaded
+    /// The shipped data files (astro/DAL, copied beside the tests as beside astro.exe) and the
+    /// per-user defaults (astro/defaults) read through the program's own loaders. The loaded
     /// tables are the program's statics, so these run in the collection of the other tests of them.
     /// </summary>
     [Collection("astro statics")]
