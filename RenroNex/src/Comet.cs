@@ -50,7 +50,7 @@ namespace RenroNex
             double AX = 0;
             double ND = 0;
             // temporaries
-            double IN_RENAME, OM = 0, AR = 0;
+            double IN, OM = 0, AR = 0;
             double L0, S0;
             double P0, V0;
             double EP, BP;
@@ -89,14 +89,14 @@ namespace RenroNex
             else
                 ND = BT;
 
-            IN_RENAME = calc.DegreesToRads(IW);
+            IN = calc.DegreesToRads(IW);
             a = calc.DegreesToRads(AX);
             OM = calc.DegreesToRads(OW);
             // Relem takes radians and returns inclination, perihelion and node in XX, YY and ZZ.
             // Note that YY and ZZ land in AR and OM in that order.
-            Relem(DU_UTC, MU, YU, DY_UTC, MN, YR, IN_RENAME, a, OM, out XX, out YY, out ZZ);
+            Relem(DU_UTC, MU, YU, DY_UTC, MN, YR, IN, a, OM, out XX, out YY, out ZZ);
 
-            IN_RENAME = calc.RadsToDegrees(XX);
+            IN = calc.RadsToDegrees(XX);
             OM = calc.RadsToDegrees(ZZ);
             AR = calc.RadsToDegrees(YY);
 
@@ -115,7 +115,7 @@ namespace RenroNex
             QP,                  // QP
             ND,                  // ND
             PX,                  // semi-major axis
-            IN_RENAME,           // aPlanetInclination
+            IN,           // aPlanetInclination
             OM,                  // aLongitudeAscendingNode
             aLatitude,           // aLongitude
             DH_UTC,              // pMinPlanDayUTC
@@ -207,7 +207,7 @@ namespace RenroNex
               double AX, // mean anomaly at epoch (degrees)
               double ND, // aMeanDailyMotion
               double PX, // semi-major axis
-              double IN_RENAME, // aPlanetInclination
+              double IN, // aPlanetInclination
               double OM, // LongitudeOfAscendingNode
               double PE, // aLongitude
               double DH, // MinPlanDay
@@ -249,7 +249,7 @@ namespace RenroNex
                 CP = PX * (1.0 - EC * EC) / (1.0 + EC * Math.Cos(AT));
                 double TE = AT + calc.DegreesToRads(PE) - calc.DegreesToRads(OM);
                 double HK = Math.Sin(TE), CK = Math.Cos(TE);
-                double HR = calc.DegreesToRads(IN_RENAME), CR = Math.Cos(HR);
+                double HR = calc.DegreesToRads(IN), CR = Math.Cos(HR);
                 HJ = HK * Math.Sin(HR);
                 double HQ = HK * CR;
                 double G0 = Math.Asin(HJ);
@@ -282,24 +282,24 @@ namespace RenroNex
                 }
             }
 
-            double HJ_rename = Math.Sin(AR);
-            double HQ_rename = Math.Cos(AR);
-            // Chooses the atan form by whether the object is inside Earth's distance, keeping the
-            // quadrant right.
+            double HA = Math.Sin(AR);
+            double CA = Math.Cos(AR);
+            // Chooses the atan form by whether the object's distance projected on the ecliptic (X0)
+            // is inside Earth's, so the denominator stays positive and the quadrant right.
             if (X0 < R)
             {
-                EP = Math.Atan(-1.0d * X0 * HJ_rename / (R - X0 * HQ_rename)) + LG + Math.PI;
+                EP = Math.Atan(-1.0d * X0 * HA / (R - X0 * CA)) + LG + Math.PI;
             }
             else
             {
-                EP = Math.Atan((R * HJ_rename) / (X0 - R * HQ_rename)) + GP;
+                EP = Math.Atan((R * HA) / (X0 - R * CA)) + GP;
             }
             while (EP < 0.0d)
                 EP += g2PI;
             while (EP > g2PI)
                 EP -= g2PI;
 
-            BP = Math.Atan(X0 * HJ * Math.Sin(EP - GP) / (ZR * R * HJ_rename));
+            BP = Math.Atan(X0 * HJ * Math.Sin(EP - GP) / (ZR * R * HA));
         }
 
 
@@ -614,7 +614,7 @@ namespace RenroNex
         (double pDY,        // Day required (Dynamic universal time)
             int pMN, int pYR,   // Month,Year required (Dynamic universal time)
             double pUT,         // Time required (Universal Time)
-            double pIN_RENAME,      // Inclination of orbit to ecliptic at epoch
+            double pIN,      // Inclination of orbit to ecliptic at epoch
             double pOM,         // longitude of ascending node
             double pAR,         // longitude of perihelion
             double pDI,         // Date of epoch (Earth dynamic time)
@@ -672,7 +672,7 @@ namespace RenroNex
                 // Computation of heliocentric ecliptic co-ordinates:-
                 HK = Math.Sin(AL);
                 HQ = Math.Cos(AL);
-                HR = calc.DegreesToRads(pIN_RENAME);
+                HR = calc.DegreesToRads(pIN);
                 SW = HK * Math.Sin(HR); // sw is re-used as a temporary below and in GP
                 GP = Math.Asin(SW); // gp is re-used (see above) but is still on range -pi/2 to +pi/2 unliked elsewhere in code
                 HL = Math.Atan(HK * Math.Cos(HR) / HQ) + calc.DegreesToRads(pOM);
