@@ -359,17 +359,17 @@ namespace astro
                 double peri_q, om, w, i;
                 int tP_M, tP_Y;
                 double tP_D;
-                double ecc;
+                double equinoxDay;
 
 
-                double RA = 0;
-                double Dec = 0;
-                string DecStr = "";
+                double helioEclipticLong = 0;
+                double helioEclipticLat = 0;
+                string radiusVector = "";
 
                 double RAFORUTC = 0, DecFORUTC = 0;
-                string RAHMSFORUTC = "";
-                double AU = 0;
-                double thevalue = 0;
+                string earthDistanceAU = "";
+                double geoEclipticLong = 0;
+                double geoEclipticLat = 0;
                 string solarAngle = "";
 
 
@@ -397,9 +397,9 @@ namespace astro
                     tP_Y = Convert.ToInt32(dgvCometData.Rows[e.RowIndex].Cells["YearOfPerihelionPassage"].Value, System.Globalization.CultureInfo.InvariantCulture);
 
                     peri_q = Convert.ToDouble(dgvCometData.Rows[e.RowIndex].Cells["PerihelionDistanceAU"].Value, System.Globalization.CultureInfo.InvariantCulture);
-                    ecc = 0.5;
-                    int mP = 1; // params
-                    int kP = 2000;
+                    equinoxDay = 0.5;
+                    int equinoxMonth = 1; // params
+                    int equinoxYear = 2000;
                     // The epoch and UT dates both come from the picker's calendar day. The time of
                     // day is not passed, which matches the "Position at midnight UTC" group.
                     double mE = dtpDateLocal.Value.Day; // params
@@ -410,7 +410,7 @@ namespace astro
                     int fUT = dtpDateLocal.Value.Year;
 
 
-                    comets.CometCalc (i, om, w, tP_D, tP_M, tP_Y, peri_q, ecc, mP, kP, mE, kE, fE, mUT, kUT, fUT, ref RA, ref Dec, ref DecStr, ref AU, ref thevalue, ref RAHMSFORUTC, ref RAFORUTC, ref DecFORUTC, ref solarAngle);
+                    comets.CometCalc (i, om, w, tP_D, tP_M, tP_Y, peri_q, equinoxDay, equinoxMonth, equinoxYear, mE, kE, fE, mUT, kUT, fUT, ref helioEclipticLong, ref helioEclipticLat, ref radiusVector, ref geoEclipticLong, ref geoEclipticLat, ref earthDistanceAU, ref RAFORUTC, ref DecFORUTC, ref solarAngle);
 
 
                     int IDecPartTemp = 0;
@@ -423,7 +423,7 @@ namespace astro
                     txtRA.Text = IDecPartTemp.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " " + IRAMinPartTemp.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " " + RadSecPartTemp.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
                     calc.DecimalToHMS (DecFORUTC, ref IDecPartTemp, ref IRAMinPartTemp, ref RadSecPartTemp);
                     txtDec.Text = IDecPartTemp.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " " + IRAMinPartTemp.ToString("00", System.Globalization.CultureInfo.InvariantCulture) + " " + RadSecPartTemp.ToString("00", System.Globalization.CultureInfo.InvariantCulture);
-                    txtDistance.Text = RAHMSFORUTC.Trim();
+                    txtDistance.Text = earthDistanceAU.Trim();
                     txtSolarElongation.Text = solarAngle.Trim();
 
                     // Create Alt Az chart for period centred on midnight rather than on current objects source

@@ -247,7 +247,7 @@ namespace astro
 					int Tmonth = 0;
 					int Tyear = 0;
 					double qval = 0.0d;
-					double eccentricity = 0.5d;
+					double equinoxDay = 0.5d;
 					int equinoxMonth = 1;
 					int equinoxYear = 2000;
 					double sol2eq_ecl_J;
@@ -257,18 +257,18 @@ namespace astro
 					int sol2eq_ecl_Tmonth;
 					int sol2eq_ecl_Tyear;
 
-					string RA = "";
+					string solarElongation = "";
 
 					int Jday = 0;
 					int Jmonth = 0;
 					double RAcurrentObj = 0.0d;
 					double Dcurrentobj = 0.0d;
-					string sDate = "";
+					string radiusVector = "";
 
 					// comets
-					double vcurrentobj = 0.0d;
-					double rsuncurrentobj = 0.0d;
-					string designation = "";
+					double geoEclipticLong = 0.0d;
+					double geoEclipticLat = 0.0d;
+					string earthDistanceAU = "";
 
 					double dummyia = 0.0d;    // unused outputs
 					double dummyib = 0.0d;
@@ -295,10 +295,10 @@ namespace astro
 							Tmonth = Convert.ToInt32(rowView.MonthOfPerihelionPassage, CultureInfo.InvariantCulture);
 							Tyear = Convert.ToInt32(rowView.YearOfPerihelionPassage, CultureInfo.InvariantCulture);
 							qval = Convert.ToDouble(rowView.PerihelionDistanceAU, CultureInfo.InvariantCulture);
-							// Eccentricity and equinox are reset to fixed values for every row;
-							// only the angles, perihelion date and perihelion distance come from
-							// the comet list.
-							eccentricity = 0.5d;
+							// The equinox of the elements (day 0.5 of January 2000) is reset for
+							// every row; only the angles, perihelion date and perihelion distance
+							// come from the comet list.
+							equinoxDay = 0.5d;
 							equinoxMonth = 1;
 							equinoxYear = 2000;
 							var currentLocalTime = new DateTime(dateTimeLocation.localYear, dateTimeLocation.localMonth, dateTimeLocation.localDay, dateTimeLocation.localHr, dateTimeLocation.localMin, 0);
@@ -319,8 +319,8 @@ namespace astro
 							sol2eq_ecl_Tyear = currentUTCTime.Year;
 
 							// get the comets position
-							comets.CometCalc(i, omega, w, Tp, Tmonth, Tyear, qval, eccentricity, equinoxMonth, equinoxYear, sol2eq_ecl_J, sol2eq_ecl_M, sol2eq_ecl_Y, sol2eq_ecl_T, sol2eq_ecl_Tmonth, sol2eq_ecl_Tyear, ref dummyia, ref dummyib, ref sDate, ref vcurrentobj, ref rsuncurrentobj, ref designation,
-								ref RAcurrentObj, ref Dcurrentobj, ref RA);
+							comets.CometCalc(i, omega, w, Tp, Tmonth, Tyear, qval, equinoxDay, equinoxMonth, equinoxYear, sol2eq_ecl_J, sol2eq_ecl_M, sol2eq_ecl_Y, sol2eq_ecl_T, sol2eq_ecl_Tmonth, sol2eq_ecl_Tyear, ref dummyia, ref dummyib, ref radiusVector, ref geoEclipticLong, ref geoEclipticLat, ref earthDistanceAU,
+								ref RAcurrentObj, ref Dcurrentobj, ref solarElongation);
 
 
 							EvroRio.RADecToAltAzType.RADecResult radecResult = radec.RADecToAltAz(RAcurrentObj, Dcurrentobj, dateTimeLocation.longitudeDegrees, dateTimeLocation.latitudeRads, dateTimeLocation.localDay, dateTimeLocation.localMonth, dateTimeLocation.localYear,
