@@ -172,9 +172,8 @@ public partial class FrmChartAltAzView : Form
                 s = dtpTimeLocal.Value.Second;
                 double decimalTime = gCalc.HmsToDecimal(h, n, s);
                 double lat = gCalc.DegreesToRads(gObserversLatitude);
-                double azRounded = (int)Math.Round(az);
-                calcXYfromRADec(ChartObjectsDataSets.planetData.RA[i], ChartObjectsDataSets.planetData.Dec[i], ref outX, ref outY, ref alt, ref az);
-                if (isAltAzInProectionView((int)Math.Round(az), (int)Math.Round(alt)))
+                calcXYfromRADec(ChartObjectsDataSets.planetData.RA[i], ChartObjectsDataSets.planetData.Dec[i], ref outX, ref outY, ref az, ref alt);
+                if (isAltAzInProectionView((int)Math.Round(alt), (int)Math.Round(az)))
                 {
                     gdco.DrawDSO(DrawConstObject.DSOCatalogue.Planets, "PLT", chkDisplaySizeMagDSO.Checked, outX, outY, Convert.ToSingle(ChartObjectsDataSets.planetData.Mag[i]), (int)Math.Round(ChartObjectsDataSets.planetData.Size[i]), "");
                     gGraphics.VALRILINCurrentX = outX + TEXT_OFF;
