@@ -166,8 +166,8 @@ namespace astro
                 // mMargin is taken off pX before dividing, so the day found is the nearest bar;
                 // the result is then clamped to 1..mLastDay.
                 var day = (int)Math.Round((double)(pX - mMargin) / mSunDayXAxisSpacing) + 1;
-                day = Convert.ToInt32(day < 1 ? 1 : day);
-                day = Convert.ToInt32(day > mLastDay ? mLastDay : day);
+                day = day < 1 ? 1 : day;
+                day = day > mLastDay ? mLastDay : day;
                 var datetime = new DateTime(pDate.Year, pDate.Month, day);
 
                 var hr1 = 0; var min1 = 0; double secs1 = 0;

@@ -17,7 +17,7 @@ namespace astro
             {
                 // once window is loaded, changing textbox dateLocal will cause redraw and the text when entering code
                 // is not yet assigned at the start 
-                if (((Control)dtpDateLocal).Text.Length == 0)
+                if (dtpDateLocal.Text.Length == 0)
                     return;
 
                 // These early exits happen before the busy cursor is set, so nothing needs

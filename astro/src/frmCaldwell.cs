@@ -54,7 +54,7 @@ namespace astro
     private readonly BasDataGridUtils dataGrid = new BasDataGridUtils();
     private readonly XMLHelper xmlh = new XMLHelper();
     private readonly DataAccessLayer dal = new DataAccessLayer();
-    private readonly Image ColumnSortIcon = (Image) Resources.columnSort.ToBitmap();
+    private readonly Image ColumnSortIcon = Resources.columnSort.ToBitmap();
     private string lastColumnSorted = string.Empty;
     /// <summary>
     /// Only "ASC" or "DESC" is ever stored here. The header click handler flips between the two.
@@ -557,11 +557,11 @@ namespace astro
       this._b_clear.TabIndex = 36;
       this._b_clear.TabStop = false;
       this._b_clear.Text = "Reset";
-      this._ToolTip1.SetToolTip((Control) this._b_clear, "Clear all fields for a new search");
+      this._ToolTip1.SetToolTip(this._b_clear, "Clear all fields for a new search");
       this._b_clear.UseVisualStyleBackColor = false;
       this._b_clear.Click += new EventHandler(this.b_clear_Click);
       this._Frame4.BackColor = SystemColors.Control;
-      this._Frame4.Controls.Add((Control) this._txtNotes);
+      this._Frame4.Controls.Add(this._txtNotes);
       this._Frame4.Font = new Font("Microsoft Sans Serif", 9.75f, FontStyle.Regular, GraphicsUnit.Point);
       this._Frame4.ForeColor = SystemColors.ControlText;
       this._Frame4.Location = new Point(5, 304);
@@ -582,15 +582,15 @@ namespace astro
       this._txtNotes.TabStop = false;
       this._txtNotes.Enter += new EventHandler(this.txtNotes_Enter);
       this._Frame1.BackColor = SystemColors.Control;
-      this._Frame1.Controls.Add((Control) this._b_type_lov);
-      this._Frame1.Controls.Add((Control) this._f_find_type);
-      this._Frame1.Controls.Add((Control) this._CmdFind);
-      this._Frame1.Controls.Add((Control) this._b_const_lov);
-      this._Frame1.Controls.Add((Control) this._f_find_const);
-      this._Frame1.Controls.Add((Control) this._f_find_nbr);
-      this._Frame1.Controls.Add((Control) this._Label5);
-      this._Frame1.Controls.Add((Control) this._Label2);
-      this._Frame1.Controls.Add((Control) this._Label1);
+      this._Frame1.Controls.Add(this._b_type_lov);
+      this._Frame1.Controls.Add(this._f_find_type);
+      this._Frame1.Controls.Add(this._CmdFind);
+      this._Frame1.Controls.Add(this._b_const_lov);
+      this._Frame1.Controls.Add(this._f_find_const);
+      this._Frame1.Controls.Add(this._f_find_nbr);
+      this._Frame1.Controls.Add(this._Label5);
+      this._Frame1.Controls.Add(this._Label2);
+      this._Frame1.Controls.Add(this._Label1);
       this._Frame1.Font = new Font("Microsoft Sans Serif", 9.75f, FontStyle.Regular, GraphicsUnit.Point);
       this._Frame1.ForeColor = SystemColors.ControlText;
       this._Frame1.Location = new Point(5, 4);
@@ -607,7 +607,7 @@ namespace astro
       this._b_type_lov.Size = new Size(22, 22);
       this._b_type_lov.TabIndex = 27;
       this._b_type_lov.TabStop = false;
-      this._ToolTip1.SetToolTip((Control) this._b_type_lov, "Show pick list of all object types");
+      this._ToolTip1.SetToolTip(this._b_type_lov, "Show pick list of all object types");
       this._b_type_lov.UseVisualStyleBackColor = false;
       this._b_type_lov.Click += new EventHandler(this.b_type_lov_Click);
       this._f_find_type.BackColor = SystemColors.Window;
@@ -619,7 +619,7 @@ namespace astro
       this._f_find_type.Name = "_f_find_type";
       this._f_find_type.Size = new Size(40, 22);
       this._f_find_type.TabIndex = 1;
-      this._ToolTip1.SetToolTip((Control) this._f_find_type, "Enter an Object type for query");
+      this._ToolTip1.SetToolTip(this._f_find_type, "Enter an Object type for query");
       this._f_find_type.Enter += new EventHandler(this.f_find_type_Enter);
       this._f_find_type.KeyPress += new KeyPressEventHandler(this.f_find_type_KeyPress);
       this._f_find_type.Validating += new CancelEventHandler(this.f_find_type_Validating);
@@ -632,7 +632,7 @@ namespace astro
       this._CmdFind.TabIndex = 11;
       this._CmdFind.TabStop = false;
       this._CmdFind.Text = "&Find";
-      this._ToolTip1.SetToolTip((Control) this._CmdFind, "Execute query");
+      this._ToolTip1.SetToolTip(this._CmdFind, "Execute query");
       this._CmdFind.UseVisualStyleBackColor = false;
       this._CmdFind.Click += new EventHandler(this.CmdFind_Click);
       this._b_const_lov.BackColor = SystemColors.Control;
@@ -643,7 +643,7 @@ namespace astro
       this._b_const_lov.Size = new Size(22, 22);
       this._b_const_lov.TabIndex = 10;
       this._b_const_lov.TabStop = false;
-      this._ToolTip1.SetToolTip((Control) this._b_const_lov, "Show pick list of all Constellation Codes");
+      this._ToolTip1.SetToolTip(this._b_const_lov, "Show pick list of all Constellation Codes");
       this._b_const_lov.UseVisualStyleBackColor = false;
       this._b_const_lov.Click += new EventHandler(this.b_const_lov_Click);
       this._f_find_const.BackColor = SystemColors.Window;
@@ -655,7 +655,7 @@ namespace astro
       this._f_find_const.Name = "_f_find_const";
       this._f_find_const.Size = new Size(40, 22);
       this._f_find_const.TabIndex = 2;
-      this._ToolTip1.SetToolTip((Control) this._f_find_const, "Enter a constellation code for query");
+      this._ToolTip1.SetToolTip(this._f_find_const, "Enter a constellation code for query");
       this._f_find_const.Enter += new EventHandler(this.f_find_const_Enter);
       this._f_find_const.KeyPress += new KeyPressEventHandler(this.f_find_const_KeyPress);
       this._f_find_const.Validating += new CancelEventHandler(this.f_find_const_Validating);
@@ -667,7 +667,7 @@ namespace astro
       this._f_find_nbr.Name = "_f_find_nbr";
       this._f_find_nbr.Size = new Size(31, 22);
       this._f_find_nbr.TabIndex = 0;
-      this._ToolTip1.SetToolTip((Control) this._f_find_nbr, "Enter a M No. for query");
+      this._ToolTip1.SetToolTip(this._f_find_nbr, "Enter a M No. for query");
       this._f_find_nbr.Enter += new EventHandler(this.f_find_nbr_Enter);
       this._f_find_nbr.KeyPress += new KeyPressEventHandler(this.f_find_nbr_KeyPress);
       this._f_find_nbr.Validating += new CancelEventHandler(this.f_find_nbr_Validating);
@@ -696,9 +696,9 @@ namespace astro
       this._Label1.TabIndex = 12;
       this._Label1.Text = "Nbr:";
       this._Frame3.BackColor = SystemColors.Control;
-      this._Frame3.Controls.Add((Control) this._CmdAddToObsList);
-      this._Frame3.Controls.Add((Control) this._f_picture_std);
-      this._Frame3.Controls.Add((Control) this._GrdCaldwell2);
+      this._Frame3.Controls.Add(this._CmdAddToObsList);
+      this._Frame3.Controls.Add(this._f_picture_std);
+      this._Frame3.Controls.Add(this._GrdCaldwell2);
       this._Frame3.Font = new Font("Microsoft Sans Serif", 9.75f, FontStyle.Regular, GraphicsUnit.Point);
       this._Frame3.ForeColor = SystemColors.ControlText;
       this._Frame3.Location = new Point(5, 55);
@@ -734,8 +734,8 @@ namespace astro
       this._GrdCaldwell2.ColumnHeaderMouseClick += new DataGridViewCellMouseEventHandler(this._GrdCaldwell2_ColumnHeaderMouseClick);
       this._GrdCaldwell2.RowEnter += new DataGridViewCellEventHandler(this.GrdCaldwell2_RowEnter);
       this._FrameTime.BackColor = SystemColors.Control;
-      this._FrameTime.Controls.Add((Control) this._f_sun_set);
-      this._FrameTime.Controls.Add((Control) this._f_sun_rise);
+      this._FrameTime.Controls.Add(this._f_sun_set);
+      this._FrameTime.Controls.Add(this._f_sun_rise);
       this._FrameTime.Font = new Font("Microsoft Sans Serif", 9.75f, FontStyle.Regular, GraphicsUnit.Point);
       this._FrameTime.ForeColor = SystemColors.ControlText;
       this._FrameTime.Location = new Point(654, 4);
@@ -762,9 +762,9 @@ namespace astro
       this._altAzGraph.TabIndex = 38;
       this._altAzGraph.TabStop = false;
       this._Frame2.BackColor = SystemColors.Control;
-      this._Frame2.Controls.Add((Control) this._btnDayMinusOne);
-      this._Frame2.Controls.Add((Control) this._btnDayPlusOne);
-      this._Frame2.Controls.Add((Control) this._dtpDateLocal);
+      this._Frame2.Controls.Add(this._btnDayMinusOne);
+      this._Frame2.Controls.Add(this._btnDayPlusOne);
+      this._Frame2.Controls.Add(this._dtpDateLocal);
       this._Frame2.ForeColor = SystemColors.ControlText;
       this._Frame2.Location = new Point(418, 3);
       this._Frame2.Name = "_Frame2";
@@ -794,13 +794,13 @@ namespace astro
       this.AutoScaleBaseSize = new Size(6, 15);
       this.BackColor = SystemColors.Control;
       this.ClientSize = new Size(857, 605);
-      this.Controls.Add((Control) this._Frame2);
-      this.Controls.Add((Control) this._altAzGraph);
-      this.Controls.Add((Control) this._b_clear);
-      this.Controls.Add((Control) this._Frame4);
-      this.Controls.Add((Control) this._Frame1);
-      this.Controls.Add((Control) this._Frame3);
-      this.Controls.Add((Control) this._FrameTime);
+      this.Controls.Add(this._Frame2);
+      this.Controls.Add(this._altAzGraph);
+      this.Controls.Add(this._b_clear);
+      this.Controls.Add(this._Frame4);
+      this.Controls.Add(this._Frame1);
+      this.Controls.Add(this._Frame3);
+      this.Controls.Add(this._FrameTime);
       this.Font = new Font("Microsoft Sans Serif", 9.75f, FontStyle.Regular, GraphicsUnit.Point);
       this.ForeColor = SystemColors.ControlText;
       this.FormBorderStyle = FormBorderStyle.FixedSingle;
@@ -1088,7 +1088,7 @@ namespace astro
             this.lastColumnSorted = pSortByCol;
             // The source is detached first so the columns below can be rebuilt before the new list
             // is bound.
-            this.GrdCaldwell2.DataSource = (object)null;
+            this.GrdCaldwell2.DataSource = null;
             var caldwellList = dal.getAllCaldwellAsFilteredList(pFindNbr, pFindConstCode, pFindTypeCode, pSortByCol, pSortDirection);
 
             this.dataGrid.initReadOnlyDataViewGrid(this.GrdCaldwell2, true);
@@ -1230,8 +1230,8 @@ namespace astro
         this.sun.SunRiseSet(pDate, num, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
         // Invariant "00" formatting pads each part to two digits. For example, 6 and 5 give
         // "06:05".
-        this.f_sun_rise.Text = string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseHrsHorizon) + ":" + string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseMinsHorizon);
-        this.f_sun_set.Text = string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetHrsHorizon) + ":" + string.Format((IFormatProvider) CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetMinsHorizon);
+        this.f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseMinsHorizon);
+        this.f_sun_set.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetMinsHorizon);
       }
       catch (Exception ex)
       {

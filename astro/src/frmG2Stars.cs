@@ -22,7 +22,7 @@ namespace astro
         #region Local variables
 
         BasDataGridUtils dataGrid = new BasDataGridUtils();
-        private readonly Image ColumnSortIcon = (Image)Resources.columnSort.ToBitmap();
+        private readonly Image ColumnSortIcon = Resources.columnSort.ToBitmap();
         string lastColumnSorted = string.Empty;
         string sortDirection = "ASC";  // Default
 

@@ -179,7 +179,7 @@ namespace astro
                 {
                     try
                     {
-                        float.Parse(strValueEntered, (IFormatProvider)CultureInfo.InvariantCulture);
+                        float.Parse(strValueEntered, CultureInfo.InvariantCulture);
                     }
                     catch (FormatException)
                     {
@@ -194,7 +194,7 @@ namespace astro
                 {
                     try
                     {
-                        int.Parse(strValueEntered, (IFormatProvider)CultureInfo.InvariantCulture);
+                        int.Parse(strValueEntered, CultureInfo.InvariantCulture);
                     }
                     catch (FormatException)
                     {
@@ -203,7 +203,7 @@ namespace astro
                     try
                     {
                         // Negative values such as -5 parse but are flagged here; zero is accepted.
-                        if (Convert.ToInt32(strValueEntered, (IFormatProvider)CultureInfo.InvariantCulture) < 0)
+                        if (Convert.ToInt32(strValueEntered, CultureInfo.InvariantCulture) < 0)
                             MyObjectsDataGridView.Rows[e.RowIndex].Cells[e.ColumnIndex].ErrorText = MyObjectsDataGridView.Columns[e.ColumnIndex].Name + " must br greater than 0";
                     }
                     catch (FormatException)
