@@ -1140,7 +1140,7 @@ namespace astro
             num = this.GrdCaldwell2.Columns.Add("notes", "Notes");
             this.GrdCaldwell2.Columns[num].DataPropertyName = "notes";
             this.GrdCaldwell2.Columns[num].Visible = false;
-            this.GrdCaldwell2.DataSource = (object)caldwellList;
+            this.GrdCaldwell2.DataSource = caldwellList;
             // Column widths are sized to the displayed cells once the data is bound. The notes
             // column then fills the remaining width.
             this.GrdCaldwell2.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells);
@@ -1230,8 +1230,8 @@ namespace astro
         this.sun.SunRiseSet(pDate, num, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
         // Invariant "00" formatting pads each part to two digits. For example, 6 and 5 give
         // "06:05".
-        this.f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.RiseMinsHorizon);
-        this.f_sun_set.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", (object) this.sun.SetMinsHorizon);
+        this.f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", this.sun.RiseHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", this.sun.RiseMinsHorizon);
+        this.f_sun_set.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", this.sun.SetHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", this.sun.SetMinsHorizon);
       }
       catch (Exception ex)
       {
