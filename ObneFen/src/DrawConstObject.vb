@@ -21,8 +21,8 @@ Public Class DrawConstObject
     'The images must not be read only
     Private ReadOnly sunImg As Bitmap
     ''' <summary>
-    ''' starBmpMag*, moon0 to moon100 and cometBmp are reassigned after construction, by the
-    ''' colour-mode methods and by DrawDeepSkyObject, so they cannot be ReadOnly.
+    ''' starBmpMag* and moon0 to moon100 are reassigned after construction, by the
+    ''' colour-mode methods, so they cannot be ReadOnly.
     ''' </summary>
     Private starBmpMagMn1 As Bitmap
     Private starBmpMag0 As Bitmap
@@ -52,7 +52,7 @@ Public Class DrawConstObject
     Private ReadOnly ucac4StarBmpMag14 As Bitmap
     Private ReadOnly ucac4StarBmpMag15 As Bitmap
     Private ReadOnly ucac4StarBmpMag16 As Bitmap
-    Private cometBmp As Bitmap
+    Private ReadOnly cometBmp As Bitmap
     ''' <summary>
     ''' Do not keep references to moon0 to moon100 across a colour-mode switch; those bitmaps are
     ''' disposed and replaced when the mode changes.
@@ -296,6 +296,7 @@ Public Class DrawConstObject
         ' bitmap. Images drawn here and shapes drawn through draw therefore land on one chart.
         ' Methods that paint through mGraphics throw if this has not been called, because
         ' mGraphics is still Nothing.
+        If mGraphics IsNot Nothing Then mGraphics.Dispose()
         mGraphics = Graphics.FromImage(bmp)
 
         ' These favour speed over quality; the moon scaling in DrawMoon uses the low interpolation
@@ -540,7 +541,11 @@ Public Class DrawConstObject
                 spSubType = ""
             End If
             GetRGBforSpectralType(spType, spSubType, rgb)
-            ChangStarImageToSpectralColour(starBmp, rgb)
+            Dim spectralBmp As New Bitmap(starBmp)
+            ChangStarImageToSpectralColour(spectralBmp, rgb)
+            mGraphics.DrawImage(spectralBmp, pX - xOrg, pY - yOrg)
+            spectralBmp.Dispose()
+            Return
         End If
 
         mGraphics.DrawImage(starBmp, pX - xOrg, pY - yOrg)
@@ -964,10 +969,11 @@ Public Class DrawConstObject
                 draw.ValrilinDrawLine(pX - a, pY + a, pX + a, pY - a, Color.White, 1, DashStyle.Solid, Nothing)
 
             Case DeepSkyDrawType.comet
-                cometBmp = ResizeImage(cometBmp, mDSOObjectSize.comet, mDSOObjectSize.comet)
-                xOrg = CInt(mDSOObjectSize.comet / 2)
-                yOrg = CInt(mDSOObjectSize.comet / 2)
-                mGraphics.DrawImage(cometBmp, pX - xOrg, pY - yOrg)
+                Using sizedComet As Bitmap = ResizeImage(cometBmp, mDSOObjectSize.comet, mDSOObjectSize.comet)
+                    xOrg = CInt(mDSOObjectSize.comet / 2)
+                    yOrg = CInt(mDSOObjectSize.comet / 2)
+                    mGraphics.DrawImage(sizedComet, pX - xOrg, pY - yOrg)
+                End Using
 
             Case DeepSkyDrawType.ngcObject
                 xOrg = CInt(mDSOObjectSize.ngcObject / 2)
@@ -1203,6 +1209,8 @@ Public Class DrawConstObject
             starBmpMag4.Dispose()
             starBmpMag5.Dispose()
             starBmpMag6.Dispose()
+            starBmpMag7.Dispose()
+            starBmpMag8.Dispose()
             moon0.Dispose()
             moon7.Dispose()
             moon10.Dispose()
@@ -1224,6 +1232,8 @@ Public Class DrawConstObject
             starBmpMag4 = New Bitmap(My.Resources.StarMag4)
             starBmpMag5 = New Bitmap(My.Resources.StarMag5)
             starBmpMag6 = New Bitmap(My.Resources.StarMag6)
+            starBmpMag7 = New Bitmap(My.Resources.StarMag7)
+            starBmpMag8 = New Bitmap(My.Resources.StarMag8)
             moon0 = New Bitmap(My.Resources.moon_0)
             moon7 = New Bitmap(My.Resources.moon_7)
             moon10 = New Bitmap(My.Resources.moon_10)
@@ -1245,6 +1255,8 @@ Public Class DrawConstObject
             starBmpMag4.MakeTransparent()
             starBmpMag5.MakeTransparent()
             starBmpMag6.MakeTransparent()
+            starBmpMag7.MakeTransparent(Color.Black)
+            starBmpMag8.MakeTransparent(Color.Black)
             moon0.MakeTransparent(Color.Black)
             moon7.MakeTransparent(Color.Black)
             moon10.MakeTransparent(Color.Black)
@@ -1417,8 +1429,10 @@ Public Class DrawConstObject
             cometBmp.Dispose()
             sunImg.Dispose()
 
-            mGraphics.Dispose()
-            mGraphics.Dispose()
+            If mGraphics IsNot Nothing Then
+                mGraphics.Dispose()
+                mGraphics.Dispose()
+            End If
         End If
     End Sub
 

@@ -51,4 +51,27 @@ Public Class ObneFenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DrawStarKeepsEachStarsOwnColourAndImage()
+        Using bmp As New Bitmap(40, 40), dco As New DrawConstObject()
+            Using g = Graphics.FromImage(bmp)
+                g.Clear(Color.Blue)
+            End Using
+            dco.SetGraphicsObject(bmp, New DrawConstObject.DSOSizes())
+            ' An M star is orange; the next star of that magnitude with no type stays white.
+            dco.DrawStar(2, 10, 10, "M")
+            dco.DrawStar(2, 30, 10)
+            Assert.True(bmp.GetPixel(10, 10).B < 200, bmp.GetPixel(10, 10).ToString())
+            Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(30, 10).ToArgb())
+
+            ' Back from black on white, magnitude 8 is its own 3 px disc again, not magnitude 6's
+            ' 5 px one: the top row of its 5 px image is transparent.
+            dco.SetBlackOnWhiteColours()
+            dco.SetDefaultColours()
+            dco.DrawStar(8, 20, 30)
+            Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(20, 30).ToArgb())
+            Assert.Equal(Color.Blue.ToArgb(), bmp.GetPixel(19, 28).ToArgb())
+        End Using
+    End Sub
+
 End Class
