@@ -156,13 +156,12 @@ Public Class AltAzGraph
         Dim w As Integer = Math.Max(1, mPictureBox.Width)
         Dim h As Integer = Math.Max(1, mPictureBox.Height)
         If mBmp Is Nothing OrElse mBmp.Width <> w OrElse mBmp.Height <> h Then
-            ' The old Graphics and bitmap go only once the PictureBox shows the new one.
+            ' The old bitmap goes only once the PictureBox shows the new one. SetGraphicsObject
+            ' disposes the old Graphics.
             Dim oldBmp As Bitmap = mBmp
-            Dim oldGraphics As Graphics = draw.GraphicsObject
             mBmp = New Bitmap(w, h)
             draw.SetGraphicsObject(mBmp)
             mPictureBox.Image = mBmp
-            If oldGraphics IsNot Nothing Then oldGraphics.Dispose()
             If oldBmp IsNot Nothing Then oldBmp.Dispose()
         End If
 

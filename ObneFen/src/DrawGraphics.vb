@@ -38,6 +38,7 @@ Public Class DrawGraphics
   End Property
 
   Public Sub SetGraphicsObject(ByVal bmp As Bitmap)
+    If mGraphics IsNot Nothing Then mGraphics.Dispose()
     mGraphics = Graphics.FromImage(bmp)
     ' These settings favour speed. Smoothing is off and scaling is nearest-neighbour, so edges
     ' come out hard.
@@ -248,8 +249,11 @@ Public Class DrawGraphics
   Public Shared Function ImageFromByteArray(ByVal pBytes() As Byte) As Image
     Using ms As New IO.MemoryStream(pBytes, 0, pBytes.Length)
       ms.Write(pBytes, 0, pBytes.Length)
+      ms.Position = 0
       ' Passing True makes FromStream check that the bytes hold image data.
-      Return Image.FromStream(ms, True)
+      Using img As Image = Image.FromStream(ms, True)
+        Return New Bitmap(img)
+      End Using
     End Using
   End Function
 
