@@ -14,7 +14,7 @@ Public Class MoonPoistion
     Public Sub CalcMoonRADec(ByVal pLocalDate As Date, ByVal pLocalHr As Integer, ByVal pLocalMin As Double, ByVal pTZ As Double, ByVal pDS As Integer, ByVal pLatitudeDegs As Double, ByVal pLongitudeDegs As Double, ByRef pRATopocentric As Double, ByRef pDecTopocentric As Double, ByRef pRAGeocentric As Double, ByRef pDecGeocentric As Double)
         ' Fractional minutes are rounded to a whole minute and seconds are set to zero, so the
         ' position is only resolved to the minute.
-        Dim localdate As New Date(pLocalDate.Year, pLocalDate.Month, pLocalDate.Day, pLocalHr, CInt(pLocalMin), 0)
+        Dim localdate As Date = New Date(pLocalDate.Year, pLocalDate.Month, pLocalDate.Day, pLocalHr, 0, 0).AddMinutes(CInt(pLocalMin))
         Dim utcDate As Date = calc.LocalToUTC(localdate, pTZ, pDS)
         ' Only the UTC calendar date, hour and minute are passed on, so the day number below is
         ' built from whole UTC minutes.
