@@ -89,6 +89,7 @@ Public Class Saturn
         gmp = 9.554747
         obliq = 23.43928 * dr
 
+        ReDim result.satdata(8)
         result.satdata(0).Satellitename = "Mimas"
         result.satdata(1).Satellitename = "Enceladus"
         result.satdata(2).Satellitename = "Tethys"
@@ -158,9 +159,9 @@ Public Class Saturn
         '*** Julian date
         a = 1.0#
 
-        ' With a = 0 the Gregorian correction is dropped, so years up to 1585 are taken as Julian
-        ' calendar dates.
-        If NYEAR <= 1585 Then
+        ' With a = 0 the Gregorian correction is dropped, so dates before 15 October 1582 are taken
+        ' as Julian calendar dates.
+        If NYEAR < 1582 OrElse (NYEAR = 1582 AndAlso (NMONTH < 10 OrElse (NMONTH = 10 AndAlso NDAY < 15))) Then
 
             a = 0.0
         End If
