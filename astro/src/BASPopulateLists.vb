@@ -24,9 +24,9 @@ Public Class BASPopulateLists
         Using ds As New DataSet
 
             Dim constList As New List(Of ConstellationShortList)
-            ' This relative path is resolved against the process's current directory, not the
-            ' executable's folder.
-            Dim constAbrXMLFile As String = "DAL/constellations.xml"
+            ' This relative path is resolved against the executable's folder, not the
+            ' process's current directory.
+            Dim constAbrXMLFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DAL/constellations.xml")
 
             ds.ReadXml(constAbrXMLFile)
 
@@ -193,6 +193,7 @@ Public Class BASPopulateLists
         Dim ngcHelper = New EvroRio.NGC2021
         Dim sDesc As String
         Dim dec_degs As Integer
+        Dim dec_mins As Integer
 
         If pShowBrightStars = True Then
 
@@ -251,14 +252,17 @@ Public Class BASPopulateLists
                 sDesc = ngcHelper.getNGC2021Description(row)
 
                 ' ConstObjectList has no separate sign argument, so the sign is folded into the
-                ' degrees. For example, DecSign "-" with DecDegs 5 gives -5.
+                ' degrees, or into the minutes when the degrees are zero. For example, DecSign "-"
+                ' with DecDegs 5 gives -5.
                 If row("DecSign").ToString = "-" Then
                     dec_degs = -CInt(row("DecDegs"))
+                    dec_mins = If(dec_degs = 0, -CInt(row("DecMins")), CInt(row("DecMins")))
                 Else
                     dec_degs = CInt(row("DecDegs"))
+                    dec_mins = CInt(row("DecMins"))
                 End If
 
-                cObject = New ConstObjectList("NGC", CStr(row("Nbr")), row("TYPE").ToString & "", row("VMAG").ToString() & "", CInt(row("RAHrs")), CInt(row("RAMins")), dec_degs, CInt(row("DecMins")), sDesc)
+                cObject = New ConstObjectList("NGC", CStr(row("Nbr")), row("TYPE").ToString & "", row("VMAG").ToString() & "", CInt(row("RAHrs")), CInt(row("RAMins")), dec_degs, dec_mins, sDesc)
                 objList.Add(cObject)
 
             Next
@@ -518,7 +522,7 @@ Public Class BASPopulateLists
 
 
                 ' Degrees are passed unsigned, and the sign travels separately in displaySign.
-                Dim myAstro As New NGCList(CInt(row("id")), CStr(row("type")), CStr(row("const_code")), row("magnitude").ToString() & "", "", CInt(row("ra_hrs")), CInt(row("ra_mins")), Math.Abs(CInt(row("dec_degs"))), displaySign, CInt(row("dec_mins")), CStr(row("size")), CStr(row("remarks")), "N", row("MsrNbr").ToString() & "", row("CaldwellNbr").ToString() & "")
+                Dim myAstro As New NGCList(CInt(row("id")), CStr(row("type")), CStr(row("const_code")), row("magnitude").ToString() & "", "", CInt(row("ra_hrs")), CInt(row("ra_mins")), Math.Abs(CInt(row("dec_degs"))), displaySign, Math.Abs(CInt(row("dec_mins"))), CStr(row("size")), CStr(row("remarks")), "N", row("MsrNbr").ToString() & "", row("CaldwellNbr").ToString() & "")
                 MyList.Add(myAstro)
 
             Next
