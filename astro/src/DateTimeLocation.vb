@@ -52,7 +52,7 @@ Public NotInheritable Class DateTimeLocation
         '   use local time number time zone info from
         '   https://msdn.microsoft.com/en-us/library/system.timezoneinfo.isdaylightsavingtime(v=vs.110).aspx
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        If globalSettings.gTZInfo.IsDaylightSavingTime(pdate.Date) Then
+        If globalSettings.gTZInfo.IsDaylightSavingTime(pdate.Date.Add(pTime.TimeOfDay)) Then
             aDtLoc.daylightSaving = 1
         Else
             aDtLoc.daylightSaving = 0
