@@ -403,7 +403,8 @@ Public Class GetXMLData
                 Dim constCode As String = star.SelectSingleNode("const_code").InnerText
                 Dim ra_hr As Integer = star.SelectSingleNode("ra_hr").InnerText
                 Dim ra_mins As Double = star.SelectSingleNode("ra_mins").InnerText
-                Dim dec_degs As Integer = star.SelectSingleNode("dec_degs").InnerText
+                Dim dec_degs_text As String = star.SelectSingleNode("dec_degs").InnerText.Trim()
+                Dim dec_degs As Integer = dec_degs_text
                 Dim dec_mins As Integer = star.SelectSingleNode("dec_mins").InnerText
                 Dim magV As Double = star.SelectSingleNode("V").InnerText
                 Dim magB_V As String = star.SelectSingleNode("BV").InnerText
@@ -423,8 +424,9 @@ Public Class GetXMLData
                 ' fraction as seconds, so 41.5 gives 41 minutes and 30 seconds.
                 brightStars.pos(X).Ra = calc.HmsToDecimal(ra_hr, CInt(Math.Truncate(ra_mins)), getFractionalAsSeconds(ra_mins))
                 brightStars.pos(X).Dec = calc.HmsToDecimal(dec_degs, dec_mins, 0)
-                ' Dec takes its sign only from dec_degs. No sign element is read, and DecSign is
-                ' left blank.
+                If dec_degs_text.StartsWith("-", StringComparison.Ordinal) Then brightStars.pos(X).Dec = -Math.Abs(brightStars.pos(X).Dec)
+                ' Dec takes its sign from the dec_degs text, so "-0" keeps it, or from a negative
+                ' dec_mins. No sign element is read, and DecSign is left blank.
                 brightStars.pos(X).DecSign = ""
                 brightStars.pos(X).MagVisual = magV
                 brightStars.pos(X).Name = name
@@ -1441,8 +1443,7 @@ Public Class GetXMLData
                             ' read. A dropped row is undone by stepping X back so the next row
                             ' overwrites its slot, and by reversing the NGC or IC count added when
                             ' its ICORNGC element was read. The description is fetched by X, the
-                            ' compacted index, which no longer matches the row's position in the
-                            ' file once any row has been dropped.
+                            ' compacted index, which is the slot this row's values were read into.
                             If X > 0 Then 'Do not process to first row
                                 'Test if we must delete the object
                                 If (ngcOrIC.ToUpper(CultureInfo.InvariantCulture) = "NGC" And ChartObjectsDataSets.NGC2021.pos(X).NGCorIC = "N") _
