@@ -84,6 +84,23 @@ Namespace astro
                 iDSec = CInt(dblDSec)
                 ' Degrees are stored without a sign because the sign travels separately in sDSign.
                 iDDeg = Math.Abs(iDDeg)
+                ' A part rounded up to 60 carries into the next larger part.
+                If iSecs = 60 Then
+                    iSecs = 0
+                    min += 1
+                End If
+                If min = 60 Then
+                    min = 0
+                    h = (h + 1) Mod 24
+                End If
+                If iDSec = 60 Then
+                    iDSec = 0
+                    iDMin += 1
+                End If
+                If iDMin = 60 Then
+                    iDMin = 0
+                    iDDeg += 1
+                End If
 
                 ' The sign comes from decDouble, not from iDDeg. For -0.5, iDDeg is 0 and carries
                 ' no sign, yet the record must still read "-" 0 deg 30 min.
