@@ -176,10 +176,10 @@ Namespace astro
 
             ' Format "00" pads each part to two digits, so 5 and 7 give "05:07".
             raStr = Format(raHrs, "00") & ":" & Format(raMins, "00")
-            decStr = Format(decDegs, "00") & ":" & Format(decMins, "00")
+            decStr = Format(Math.Abs(decDegs), "00") & ":" & Format(decMins, "00")
             ' Zero and positive declinations get an explicit "+", so northern and southern entries
             ' line up in the same width.
-            If dec >= 0 Then decStr = "+" & decStr
+            If dec >= 0 Then decStr = "+" & decStr Else decStr = "-" & decStr
 
         End Sub
     End Class
