@@ -344,8 +344,8 @@ Public Class frmConstViewLOV
             If lovObject = "MESSIER" Or lovObject = "CALDWELL" Or lovObject = "NGC" Or lovObject = "STAR NAME" Then
                 ' The cell holds the invariant-culture string written in populateGrid, converted
                 ' back to Double here.
-                _ra = CType(dgvLOV.CurrentRow.Cells(6).Value, Double)
-                _dec = CType(dgvLOV.CurrentRow.Cells(7).Value, Double)
+                _ra = Double.Parse(dgvLOV.CurrentRow.Cells(6).Value.ToString, Globalization.CultureInfo.InvariantCulture)
+                _dec = Double.Parse(dgvLOV.CurrentRow.Cells(7).Value.ToString, Globalization.CultureInfo.InvariantCulture)
             Else
                 _ra = 0D
                 _dec = 0D
