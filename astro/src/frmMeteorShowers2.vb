@@ -416,8 +416,8 @@ Public Class frmMeteorShowers2
             ' Integer.Parse accepts values that Convert.ToInt16 cannot hold. For example, "40000"
             ' overflows here, goes to the outer Catch and returns False.
             If Convert.ToInt16(cell.Value.ToString, System.Globalization.CultureInfo.InvariantCulture) < 0 Or Convert.ToInt16(cell.Value.ToString, System.Globalization.CultureInfo.InvariantCulture) > 23 Then
-                ' Only the row message is set on an out-of-range value. The cell keeps the
-                ' ErrorText from CellValidating.
+                ' Both the cell and the row get the message on an out-of-range value.
+                cell.ErrorText = "RA hours must be between 0 and 23"
                 dgvMeteorShowers.Rows(cell.RowIndex).ErrorText = "RA hours must be between 0 and 23"
                 Return False
             End If
