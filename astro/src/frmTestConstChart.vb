@@ -31,6 +31,7 @@ Public Class frmTestConstChart
     Const gDefaultRAMinutesAxisSpacing = 60
     Dim gCurrConstCentreRA As Double
     Dim gCurrConstCentreDec As Double
+    Dim gConstGridParamsOK As Boolean
 
 
     '---------------
@@ -97,6 +98,9 @@ Public Class frmTestConstChart
     '------------
     Private Sub drawChart()
         ' The bitmap must exist before calcConstGridParameters, which sizes the axes from it.
+        If gbmpChart IsNot Nothing Then
+            gbmpChart.Dispose()
+        End If
         gbmpChart = New Bitmap(pbChart.Width, pbChart.Height, Imaging.PixelFormat.Format32bppPArgb)
         gdco.SetGraphicsObject(gbmpChart, globalSettings.getDSOdrawingSizes)
         gGraphics.SetGraphicsObject(gbmpChart)
@@ -104,6 +108,10 @@ Public Class frmTestConstChart
 
         'calc chart parameters - needed twice
         calcConstGridParameters()
+        If Not gConstGridParamsOK Then
+            pbChart.Refresh()
+            Return
+        End If
         drawPolarRAandDecGrid()
 
         pbChart.Refresh()
@@ -252,6 +260,7 @@ Public Class frmTestConstChart
     ' Calculate chart parameters for Constellation
     '---------------------------------------------
     Private Sub calcConstGridParameters()
+        gConstGridParamsOK = False
         Try
             'get limits for x axis in chart
             gCurrConstEndRA = CType(txtRAMax.Text, Integer)
@@ -299,6 +308,7 @@ Public Class frmTestConstChart
             ' 0.107, so 0.107 is used.
             xpixelsperRAMinute = xpixelsperRAMinute / 15
             gCurrConstPolarPixelsPerMin = Math.Min(xpixelsperRAMinute, ypixelsperDecDegree)
+            gConstGridParamsOK = True
 
         Catch ex As Exception
             AwbMsg.UtlErr(ex.Message, MethodBase.GetCurrentMethod.Name)
@@ -314,7 +324,9 @@ Public Class frmTestConstChart
     End Sub
 
     Private Sub pbChart_Resize(sender As Object, e As EventArgs) Handles pbChart.Resize
-        drawChart()
+        If pbChart.Width > 0 AndAlso pbChart.Height > 0 Then
+            drawChart()
+        End If
     End Sub
 
     Private Sub btnDraw_Click(sender As Object, e As EventArgs) Handles btnDraw.Click
