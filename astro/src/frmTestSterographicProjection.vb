@@ -32,9 +32,11 @@ Public Class frmTestSterographicProjection
 
         txtMsg.Clear()
 
+        Dim oldBmp As Bitmap = gbmp
         gbmp = New Bitmap(pbChart.Width, pbChart.Height, Imaging.PixelFormat.Format32bppPArgb)
         gdco.SetGraphicsObject(gbmp, globalSettings.getDSOdrawingSizes())
         gGraphics.SetGraphicsObject(gbmp)
+        If oldBmp IsNot Nothing Then oldBmp.Dispose()
         gGraphics.GraphicsObject.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
         Dim altStep As Integer = 10
@@ -140,10 +142,10 @@ Public Class frmTestSterographicProjection
         ' c is the angular distance from the centre, since ro = 2R tan(c/2). For example ro = 2R
         ' gives c = 90 degrees.
         c = 2 * Math.Atan(ro / (2 * pR))
-        pLat = Math.Asin(Math.Cos(c) * Math.Sin(pLatCentral) + pY * Math.Sin(c) * Math.Cos(pLatCentral) / ro)
-        ' Math.Atan returns only -90 to +90 degrees, so pLong stays within 90 degrees of
+        pLat = Math.Asin(Math.Cos(c) * Math.Sin(pLatCentral) + If(ro = 0, 0, pY * Math.Sin(c) * Math.Cos(pLatCentral) / ro))
+        ' Math.Atan2 uses the signs of both parts, so pLong may lie more than 90 degrees from
         ' pLongCentral.
-        pLong = pLongCentral + Math.Atan((pX * Math.Sin(c)) / (ro * Math.Cos(pLatCentral) * Math.Cos(c) - pY * Math.Sin(pLatCentral) * Math.Sin(c)))
+        pLong = pLongCentral + Math.Atan2(pX * Math.Sin(c), ro * Math.Cos(pLatCentral) * Math.Cos(c) - pY * Math.Sin(pLatCentral) * Math.Sin(c))
 
         pLat = pLat * (180 / Math.PI)
         pLong = pLong * (180 / Math.PI)
