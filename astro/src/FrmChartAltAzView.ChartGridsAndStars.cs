@@ -695,7 +695,7 @@ namespace astro
                 int X = 0;
                 int Y = 0;
                 int daylightSaving = 0;
-                if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+                if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                     daylightSaving = 1;
                 double decimalTime = gCalc.HmsToDecimal(dtpTimeLocal.Value.Hour, dtpTimeLocal.Value.Minute, dtpTimeLocal.Value.Second);
                 EvroRio.RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(pRA, pDec, gObserversLongitude, gCalc.DegreesToRads(gObserversLatitude), dtpDateLocal.Value.Day, dtpDateLocal.Value.Month, dtpDateLocal.Value.Year, decimalTime, daylightSaving, globalSettings.UserTZ.Hours);
@@ -860,10 +860,10 @@ namespace astro
                 int currSecs = dtpTimeLocal.Value.Second;
                 double currTime = (float)gCalc.HmsToDecimal(currHours, currMins, currSecs);
                 // Only the whole-hour part of the user's UTC offset is passed on. Daylight saving
-                // is a separate 0/1 flag taken for the chosen date.
+                // is a separate 0/1 flag taken for the chosen date and time.
                 int currTZ = globalSettings.UserTZ.Hours;
                 int currDS = 0;
-                if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+                if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                     currDS = 1;
                 calcRADecFromAltAz(pAltitude, pAzimuth, (float)globalSettings.UserLatitude, (float)globalSettings.UserLongitude, dtpDateLocal.Value.Date, currTime, currDS, currTZ, ref currRA, ref currDec);
                 gCurrRA = currRA;

@@ -33,9 +33,9 @@ public partial class FrmChartAltAzView : Form
         {
             int timeZone = globalSettings.UserTZ.Hours;
             int daylightSaving = 0;
-            // Daylight saving is passed on as 1 or 0, decided by the selected date in the user's
-            // time zone.
-            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+            // Daylight saving is passed on as 1 or 0, decided by the selected date and time in the
+            // user's time zone.
+            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                 daylightSaving = 1;
             // Catalogue tables are 1-based; index 0 is never read. This applies to every loop in
             // this file.
@@ -155,7 +155,7 @@ public partial class FrmChartAltAzView : Form
         {
             int timeZone = globalSettings.UserTZ.Hours;
             int daylightSaving = 0;
-            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                 daylightSaving = 1;
             double latitude = globalSettings.UserLatitude;
             double longitude = globalSettings.UserLongitude;
@@ -384,7 +384,7 @@ public partial class FrmChartAltAzView : Form
             double az = 0d;
             Sun sun = new Sun();
             int ptIndx = 0;
-            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                 daylightSaving = 1;
             // The outer loop runs over the 12 months and the inner loop over days 1, 6, 11, 16, 21
             // and 26. That gives 72 samples of the Sun's noon position along the ecliptic; for
@@ -474,7 +474,7 @@ public partial class FrmChartAltAzView : Form
             double az = 0.0D;
             Sun sun = new Sun();
             TimeZoneInfo localZone = TimeZoneInfo.FindSystemTimeZoneById(globalSettings.UserTZInfo.Id);
-            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+            if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                 daylightSaving = 1;
             // Date and time come from two separate pickers. They are joined as invariant-format
             // text so that ParseExact reads them the same way under any user culture.

@@ -301,8 +301,8 @@ namespace astro
 				// get the daylight saving status for the comp
 				int isDST = 0;
 
-				// DST is judged on the selected date, not on today's date.
-				if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
+				// DST is judged at the selected date and time, not on today's date.
+				if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
 				{
 					isDST = 1;
 				}

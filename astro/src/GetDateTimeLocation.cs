@@ -55,9 +55,9 @@ namespace astro
                 // are lost.
                 pdtll.timeZone = globalSettings.UserTZ.Hours;
 
-                // Daylight saving is tested at midnight of the given date in the user's time zone,
+                // Daylight saving is tested at the given date and time in the user's time zone,
                 // and stored as 1 or 0.
-                if (globalSettings.UserTZInfo.IsDaylightSavingTime(pdate.Date))
+                if (globalSettings.UserTZInfo.IsDaylightSavingTime(pdate.Date + pTime.TimeOfDay))
                     pdtll.daylightSaving = 1;
                 else
                     pdtll.daylightSaving = 0;

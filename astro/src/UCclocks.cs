@@ -46,8 +46,8 @@ namespace astro
                 int tz = globalSettings.UserTZ.Hours;
                 int IsDST = 0;
 
-                // IsDST is passed on as 0 or 1 and is judged for today's date in the user's zone.
-                if (globalSettings.UserTZInfo.IsDaylightSavingTime(DateTime.Today)) IsDST = 1;
+                // IsDST is passed on as 0 or 1 and is judged for the current time in the user's zone.
+                if (globalSettings.UserTZInfo.IsDaylightSavingTime(DateTime.Now)) IsDST = 1;
 
                 day = DateTime.Now.Day;
                 month = DateTime.Now.Month;

@@ -310,6 +310,17 @@ namespace AstroTests
         }
 
         [Fact]
+        public void OnTheDayTheClocksGoForwardTheHoursAfterTheChangeAreSummerTime()
+        {
+            // 12:00 BST on 29 March 2026 is 11:00 UTC, so the sky of 11:00 on a UTC chart.
+            SetChartTime(new DateTime(2026, 3, 29, 11, 0, 0));
+            var utc = Place(SiriusRA, SiriusDec);
+            globalSettings.UserTZInfo = TimeZoneInfo.FindSystemTimeZoneById("Europe/London");
+            SetChartTime(new DateTime(2026, 3, 29, 12, 0, 0));
+            Assert.Equal(utc, Place(SiriusRA, SiriusDec));
+        }
+
+        [Fact]
         public void SyncToSystemPutsTheChartOnTheClock()
         {
             Get<CheckBox>("chkSyncTimeToNow").Checked = true;
