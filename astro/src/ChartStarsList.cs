@@ -39,10 +39,9 @@ namespace astro
             calc.DecimalToHMS(dec, ref decDeg, ref decMin, ref decSec);
 
             raStr = rahr.ToString("00") + ":" + raMin.ToString("00") + ":" + Math.Floor(raSec).ToString("00");
-            decStr = decDeg.ToString("00") + ":" + decMin.ToString("00") + ":" + Math.Floor(decSec).ToString("00");
-            // A "+" is added only for dec >= 0; the minus sign of a negative value comes from the
-            // formatted degrees.
-            if (dec >= 0) { decStr = "+" + decStr; }
+            decStr = Math.Abs(decDeg).ToString("00") + ":" + decMin.ToString("00") + ":" + Math.Floor(decSec).ToString("00");
+            // The sign comes from dec itself, because the degrees are 0 between 0 and -1 degree.
+            decStr = (dec < 0 ? "-" : "+") + decStr;
         }
         public string id
         {
