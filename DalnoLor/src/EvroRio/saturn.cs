@@ -99,6 +99,7 @@ namespace EvroRio
             S = 9.554747;
             EP8 = 23.43928 * D;
 
+            result.satdata = new SatelliteData[9];
             result.satdata[0].Satellitename = "Mimas";
             result.satdata[1].Satellitename = "Enceladus";
             result.satdata[2].Satellitename = "Tethys";
@@ -167,13 +168,13 @@ namespace EvroRio
 
 
 
-            if (NYEAR <= 1585)
+            if (NYEAR < 1582 || (NYEAR == 1582 && (NMONTH < 10 || (NMONTH == 10 && NDAY < 15))))
             {
                 C = 0;
             }
 
-            // Julian Date from a civil date; C=0 for years up to 1585 drops the Gregorian century
-            // correction, so dates before then are treated as Julian calendar.
+            // Julian Date from a civil date; C=0 before 15 October 1582 drops the Gregorian
+            // century correction, so dates before then are treated as Julian calendar.
             Z = (-1) * System.Math.Floor(7 * (System.Math.Floor((NMONTH + 9) / 12.0) + NYEAR) / 4);
             Z0 = Math.Sign(NMONTH - 9);
             Z1 = Math.Abs(NMONTH - 9);
