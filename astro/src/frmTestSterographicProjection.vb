@@ -165,7 +165,9 @@ Public Class frmTestSterographicProjection
     End Sub
 
     Private Sub pbChart_Resize(sender As Object, e As EventArgs) Handles pbChart.Resize
-        drawchart()
+        If pbChart.Width > 0 AndAlso pbChart.Height > 0 Then
+            drawchart()
+        End If
     End Sub
 
     Private Sub pbChart_MouseMove(sender As Object, e As MouseEventArgs) Handles pbChart.MouseMove
