@@ -28,6 +28,9 @@ namespace astro.My
         [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
         internal static void Main(global::System.String[] Args)
         {
+            // DAL/ and the help file are read relative to the working folder, so a start from
+            // another folder works from the program's own folder.
+            global::System.IO.Directory.SetCurrentDirectory(global::System.AppDomain.CurrentDomain.BaseDirectory);
             global::System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(global::Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase.UseCompatibleTextRendering);
             global::astro.My.MyProject.Application.Run(Args);
         }
