@@ -541,10 +541,10 @@ Public Class DrawConstObject
                 spSubType = ""
             End If
             GetRGBforSpectralType(spType, spSubType, rgb)
-            Dim spectralBmp As New Bitmap(starBmp)
-            ChangStarImageToSpectralColour(spectralBmp, rgb)
-            mGraphics.DrawImage(spectralBmp, pX - xOrg, pY - yOrg)
-            spectralBmp.Dispose()
+            Using spectralBmp As New Bitmap(starBmp)
+                ChangStarImageToSpectralColour(spectralBmp, rgb)
+                mGraphics.DrawImage(spectralBmp, pX - xOrg, pY - yOrg)
+            End Using
             Return
         End If
 
