@@ -85,10 +85,16 @@ namespace astro
 
             try
             {
-                // The result is not normalised, so a negative difference is returned as is with
-                // pSpan360 false.
+                // A difference within 180 degrees either way is returned as is, with pSpan360
+                // false. A larger one is the short way round across 0/360, returned positive with
+                // pSpan360 true: 10 and 350 give 20, as 350 and 10 do.
                 int angle = pAngle1 - pAngle2;
 
+                if (angle < -180)
+                {
+                    pSpan360 = true;
+                    return 360 + angle;
+                }
                 if (angle <= 180)
                 {
                     pSpan360 = false;

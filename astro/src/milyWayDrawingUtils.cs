@@ -338,10 +338,10 @@ namespace astro
 
             // add the according to direction of travel between two points
             increment =  topEndAz<bottomEndAz ? 1 : -1;
-              // When the shorter way round is counter-clockwise, the arc steps downward even
-              // though the end azimuth is numerically larger.
-              if ((topEndAz < bottomEndAz)&bottomCcw  ) 
-                    increment = -1;
+              // When the shorter way round crosses 0/360, the arc steps the other way, through
+              // north.
+              if (bottomCcw) 
+                    increment = -increment;
             step = topEndAz;
             for (int z = 0; z <= degreestotalbottom; z++)
             {
@@ -353,10 +353,8 @@ namespace astro
                     JoinedPoints[ptct].Y = tempy;
                     ptct++;
                 step = step + increment;
-                // Wraps from 0 to 359 so a counter-clockwise arc crosses north without producing
-                // negative azimuths.
-                if ((step == 0) && (bottomCcw))  // if we change direction go back the other direction 359 back to 0
-                        step = 359;
+                // Keeps the azimuth in 0..359 as the arc crosses north either way.
+                step = (step + 360) % 360;
                 }
 
 
@@ -372,8 +370,8 @@ namespace astro
 
             // add line according to direction of travel between two points
             increment = bottomStartAz< topStartAz ? 1 : -1;
-            if ((bottomStartAz < topStartAz) & topCcw)
-                increment = -1;
+            if (topCcw)
+                increment = -increment;
 
             // The second arc runs from the bottom line's start back to the top line's start,
             // closing the polygon.
@@ -386,8 +384,7 @@ namespace astro
                     JoinedPoints[ptct].Y = tempy;
                     ptct++;
                     step = step + increment;
-                if ((step == 0) && (topCcw))  // if we change direction go back the other direction 359 back to 0
-                    step = 359;
+                step = (step + 360) % 360;
             }
                     return JoinedPoints;
         }
