@@ -207,8 +207,8 @@ namespace astro
                     break;
 
                 case CatalogueType.NGCFinest:
-                    ltempImage = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
-                    titleStr = "NGC " + currentDSOobject.nbr;
+                    ltempImage = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
+                    titleStr = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
                     lObtainImagefromFolder = true;
                     break;
 
@@ -347,7 +347,7 @@ namespace astro
                         break;
 
                     case CatalogueType.NGCFinest:
-                        lslewedObject = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
+                        lslewedObject = (scopeTargetObject.LastObjectSelected.NGCorIC == "N" ? "NGC " : "IC ") + scopeTargetObject.LastObjectSelected.nbr;
                         break;
 
                     case CatalogueType.Planet:
@@ -998,7 +998,7 @@ namespace astro
                     img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
                     break;
                 case ChartObjectsDataSets.CatalogueType.NGCFinest:
-                    img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
+                    img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
                     break;
             }
 

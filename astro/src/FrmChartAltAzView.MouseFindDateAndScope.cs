@@ -842,7 +842,7 @@ namespace astro
 
 					case ChartObjectsDataSets.CatalogueType.NGCFinest:
 						{
-							returnValue = "NGC " + currentDSOobject.nbr;
+							returnValue = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
 							break;
 						}
 

@@ -291,8 +291,8 @@ namespace astro
                         case RalroMex.ChartObjectsDataSets.CatalogueType.NGC2021:// NGC catalogue, IC objects included
                             name = currentDSOobject.NGCorIC == "I" ? "IC " : "NGC ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest:// NGC catalogue
-                            name = "NGC ";
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest:// NGC best, IC objects included
+                            name = currentDSOobject.NGCorIC == "I" ? "IC " : "NGC ";
                             break;
                         case RalroMex.ChartObjectsDataSets.CatalogueType.Planet:// Planets
                             name = "Planet ";

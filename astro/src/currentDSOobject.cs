@@ -246,7 +246,7 @@ public sealed class currentDSOobject
                     xmlh.setRADecStrValues(RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].RA, RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].Dec, ref raStr, ref decStr);
                     raDouble = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].RA;
                     decDouble = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].Dec;
-                    NGCorIC = "N";
+                    NGCorIC = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].ngcoric;
                     NGCSubType = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].chartObjectType;
                     fullDescription = RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].remarks;
                     // A magnitude of exactly 0 is treated as "no magnitude" and is left out of the
@@ -276,7 +276,7 @@ public sealed class currentDSOobject
                             optionalExtra = "Also C " + RalroMex.ChartObjectsDataSets.NGCFinest.pos[objectIndex].CaldwellNbr;
                         }
                     }
-                    (oneLineDescription, magAndSize) = constructOneLineDescription("NGC ",
+                    (oneLineDescription, magAndSize) = constructOneLineDescription(NGCorIC == "N" ? "NGC " : "IC ",
                                                                                    nbr,
                                                                                    chartObjectType,
                                                                                    commonName,

@@ -715,7 +715,7 @@ namespace astro
 
                     case ChartObjectsDataSets.CatalogueType.NGCFinest:
                         {
-                            sCurrObjectName = "NGC " + currentDSOobject.nbr;
+                            sCurrObjectName = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
                             break;
                         }
 

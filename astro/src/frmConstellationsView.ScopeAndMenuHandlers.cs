@@ -66,7 +66,7 @@ namespace astro
 
                         case CatalogueType.NGCFinest:
                             {
-                                tgt = "NGC " + scopeTargetObject.LastObjectSelected.nbr;
+                                tgt = (scopeTargetObject.LastObjectSelected.NGCorIC == "N" ? "NGC " : "IC ") + scopeTargetObject.LastObjectSelected.nbr;
                                 break;
                             }
 

@@ -464,8 +464,8 @@ namespace astro
                         }
                     case CatalogueType.NGCFinest:
                         {
-                            currOjectImg = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
-                            fullDesc = "NGC " + currentDSOobject.nbr;
+                            currOjectImg = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
+                            fullDesc = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
                             MagAndSize = currentDSOobject.magAndSize;
                             found = true;
                             break;

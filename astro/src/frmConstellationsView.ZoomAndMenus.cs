@@ -583,8 +583,8 @@ namespace astro
 
                     case ChartObjectsDataSets.CatalogueType.NGCFinest:
                         {
-                            temp_image = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
-                            temp_title = "NGC " + currentDSOobject.nbr;
+                            temp_image = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
+                            temp_title = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
                             show_image = true;
                             break;
                         }

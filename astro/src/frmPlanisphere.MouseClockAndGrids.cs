@@ -211,8 +211,8 @@ public partial class frmPlanisphere : Form
                     break;
 
                 case ChartObjectsDataSets.CatalogueType.NGCFinest:
-                    Img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.ngc);
-                    objName = "NGC " + currentDSOobject.nbr + ": " + currentDSOobject.commonName;
+                    Img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
+                    objName = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr + ": " + currentDSOobject.commonName;
                     objMagAndSize = currentDSOobject.magAndSize;
                     objExists = true;
                     break;
