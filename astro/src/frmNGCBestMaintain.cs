@@ -409,8 +409,9 @@ namespace astro
                 }
 
                 // Deleting the bound row takes it from the in-memory table only. The file
-                // keeps the record until Save.
+                // keeps the record until Save, which closing the form then offers.
                 ((DataRowView)dgvNGCBest.CurrentRow.DataBoundItem).Delete();
+                DGVAnyChanges = true;
             }
             catch (Exception ex)
             {
