@@ -470,14 +470,13 @@ public partial class frmPlanisphere : Form
                     }
                 }
 
-                // A curve needs more than 2 points. When there are fewer, nPointsNum is not reset,
-                // so those few points carry over into the next line's buffer. The count passed is
-                // nPointsNum - 2.
+                // A curve needs more than 2 points. Fewer are dropped, so that they are not joined
+                // into the next line's curve. The count passed is nPointsNum - 2.
                 if (nPointsNum > 2)
                 {
                     gGraphics.ValrilinDrawCurve(points, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), nPointsNum - 2, 1, 0.5f);
-                    nPointsNum = 0;
                 }
+                nPointsNum = 0;
             }
 
             nPointsNum = 0;
@@ -500,8 +499,8 @@ public partial class frmPlanisphere : Form
                 if (nPointsNum > 2)
                 {
                     gGraphics.ValrilinDrawCurve(points, Color.FromArgb(128, globalSettings.ColourChartGridRADecLines), nPointsNum - 2, 1, 0.5f);
-                    nPointsNum = 0;
                 }
+                nPointsNum = 0;
             }
 
             // Dec labels are placed at the midpoint between RA lines. Beyond ±75° the labels crowd
