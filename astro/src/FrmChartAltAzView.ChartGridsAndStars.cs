@@ -300,10 +300,10 @@ namespace astro
                     for (int dec = -75; gridIncreaseStep >= 0 ? dec <= 75 : dec >= 75; dec += gridIncreaseStep)
                     {
                         calcXYfromRADec(I, dec, ref X, ref Y, ref az, ref alt);
-                        // Only the very first point sets the pen position. After that, each point
-                        // either draws to itself or just moves there, so segments below the
+                        // The first point of each line sets the pen position. After that, each
+                        // point either draws to itself or just moves there, so segments below the
                         // horizon leave gaps instead of crossing the chart.
-                        if (I == 0d & dec == -75)
+                        if (dec == -75)
                         {
                             // MOVE to start point 
                             gGraphics.VALRILINCurrentX = X;
@@ -349,16 +349,15 @@ namespace astro
                     // closes.
                     for (double ra = 0.0d, loopTo3 = 24d; raInc >= 0d ? ra <= loopTo3 : ra >= loopTo3; ra += raInc)
                     {
-                        // At the start of this loop X and Y still hold the last point of the RA
-                        // pass, so the pen starts from there.
-                        if (ra == 0d & dec == -75)
+                        // The pen starts each circle at its own first point.
+                        calcXYfromRADec(ra, dec, ref X, ref Y, ref az, ref alt);
+                        if (ra == 0d)
                         {
                             // MOVE to start point 
                             gGraphics.VALRILINCurrentX = X;
                             gGraphics.VALRILINCurrentY = Y;
                         } 
                         
-                        calcXYfromRADec(ra, dec, ref X, ref Y, ref az, ref alt);
                         if (alt > 0)
                         {
                             gGraphics.ValrilinDrawLineTo(X, Y, System.Drawing.Color.FromArgb(128, globalSettings.ColourChartGridRADecLines));
