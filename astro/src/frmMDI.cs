@@ -6,6 +6,7 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Drawing.Printing;
 using System.Globalization;
+using System.Linq;
 using System.Reflection;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
@@ -1238,12 +1239,14 @@ namespace astro
             // Determine the form to be printed and obtain its image
             try
             {
-                // OpenForms also counts this form and any top-level form that is not an MDI child.
-                // If no child is active, ActiveMdiChild is null, the next lines end in the catch
-                // block, and the method returns false.
+                // OpenForms also counts this form and any top-level form that is not an MDI child,
+                // such as a chart view. With no MDI child active, the shown form opened last is
+                // printed, brought to the front and given the events to show itself there first.
                 if (Application.OpenForms.Count > 1)
                 {
-                    Form frmActiveChild = ActiveMdiChild;
+                    Form frmActiveChild = ActiveMdiChild ?? Application.OpenForms.Cast<Form>().Last(f => f != this && f.Visible);
+                    frmActiveChild.BringToFront();
+                    Application.DoEvents();
                     var objGraphics = frmActiveChild.CreateGraphics();
                     Size sFormSize = frmActiveChild.Size;
                     // Takes its resolution from the child's Graphics, so the capture matches the
@@ -1255,7 +1258,7 @@ namespace astro
                     // closing menu covered is left stale; a part off the screen stays blank.
                     // pd_PrintPage draws prtFormImage only after this method has returned true.
                     frmActiveChild.Refresh();
-                    Rectangle window = new Rectangle(frmActiveChild.Parent.PointToScreen(frmActiveChild.Location), sFormSize);
+                    Rectangle window = new Rectangle(frmActiveChild.Parent?.PointToScreen(frmActiveChild.Location) ?? frmActiveChild.Location, sFormSize);
                     Rectangle shown = Rectangle.Intersect(window, Screen.FromControl(frmActiveChild).Bounds);
                     using (var g = Graphics.FromImage(prtFormImage))
                         g.CopyFromScreen(shown.Location, new Point(shown.X - window.X, shown.Y - window.Y), shown.Size);
