@@ -20,7 +20,7 @@ namespace astro
         public constViewConstObjectList(string psource, string pnbr, string ptype, string pmagnitude,
                                         int praHr, int praMins, double praSecs,
                                         int pdecDeg, int pdecMIns, double pdecSecs,
-                                        string pnotes)
+                                        string pnotes, double pdec)
         {
             var calc = new Calculatiions();
             source = psource;
@@ -30,10 +30,8 @@ namespace astro
             notes = pnotes;
 
             raStr = praHr.ToString("00") + ":" + praMins.ToString("00") + ":" + Math.Floor(praSecs).ToString("00");
-            decStr = pdecDeg.ToString("00") + ":" + pdecMIns.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
-            // The sign comes only from pdecDeg, so a declination between 0 and -1 degree, whose
-            // degrees part is 0, is shown with "+".
-            if (pdecDeg >= 0) { decStr = "+" + decStr; }
+            // The sign comes from pdec itself, because the degrees are 0 between 0 and -1 degree.
+            decStr = (pdec < 0 ? "-" : "+") + Math.Abs(pdecDeg).ToString("00") + ":" + pdecMIns.ToString("00") + ":" + Math.Floor(pdecSecs).ToString("00");
         }
         public string source
         {

@@ -157,7 +157,7 @@ namespace astro
                             // invariant culture, so 4.27 shows as "4.3".
                             constViewConstObjectList r = new constViewConstObjectList("Bright Star", displayedName, "STAR"
                                      , ChartObjectsDataSets.brightStars.pos[i].MagVisual.ToString("F1", CultureInfo.InvariantCulture), raH, raMin
-                                    , raSec, decD, decMin, decSec, "Spectral type: " + ChartObjectsDataSets.brightStars.pos[i].SpectralType);
+                                    , raSec, decD, decMin, decSec, "Spectral type: " + ChartObjectsDataSets.brightStars.pos[i].SpectralType, ChartObjectsDataSets.brightStars.pos[i].Dec);
                             myData.Add(r);
                         }
                     }
@@ -176,7 +176,7 @@ namespace astro
                                                                                       , ChartObjectsDataSets.messier[i].no.ToString(CultureInfo.InvariantCulture)
                                                                                       , ChartObjectsDataSets.messier[i].chartObjectType
                                                                                       , ChartObjectsDataSets.messier[i].Mag.ToString(CultureInfo.InvariantCulture)
-                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.messier[i].description);
+                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.messier[i].description, ChartObjectsDataSets.messier[i].Dec);
                             myData.Add(r);
                         }
                     }
@@ -194,7 +194,7 @@ namespace astro
                                                                                       , ChartObjectsDataSets.caldwell[i].no.ToString(CultureInfo.InvariantCulture)
                                                                                       , ChartObjectsDataSets.caldwell[i].chartObjectType
                                                                                       , ChartObjectsDataSets.caldwell[i].Mag.ToString()
-                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.caldwell[i].description);
+                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.caldwell[i].description, ChartObjectsDataSets.caldwell[i].Dec);
 
                             myData.Add(r);
                         }
@@ -218,7 +218,7 @@ namespace astro
                                                                                       , ChartObjectsDataSets.NGCFinest.pos[i].id.ToString(CultureInfo.InvariantCulture)
                                                                                       , ChartObjectsDataSets.NGCFinest.pos[i].chartObjectType
                                                                                       , ChartObjectsDataSets.NGCFinest.pos[i].Magnitude.ToString("F1")
-                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.NGCFinest.pos[i].remarks);
+                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.NGCFinest.pos[i].remarks, ChartObjectsDataSets.NGCFinest.pos[i].Dec);
 
                             myData.Add(r);
                         }
@@ -240,7 +240,7 @@ namespace astro
                                                                                       , ChartObjectsDataSets.NGC2021.pos[i].no.ToString(CultureInfo.InvariantCulture)
                                                                                       , ChartObjectsDataSets.NGC2021.pos[i].chartObjectType
                                                                                       , ChartObjectsDataSets.NGC2021.pos[i].VMAG.ToString("F1")
-                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.NGC2021.pos[i].ID);
+                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.NGC2021.pos[i].ID, ChartObjectsDataSets.NGC2021.pos[i].Dec);
 
                             myData.Add(r);
                         }
@@ -260,7 +260,7 @@ namespace astro
                                                                                       , ChartObjectsDataSets.NGC2021.pos[i].no.ToString(CultureInfo.InvariantCulture)
                                                                                       , ChartObjectsDataSets.NGC2021.pos[i].chartObjectType
                                                                                       , ChartObjectsDataSets.NGC2021.pos[i].VMAG.ToString("F1")
-                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.NGC2021.pos[i].ID);
+                                                                                      , raH, raMin, raSec, decD, decMin, decSec, ChartObjectsDataSets.NGC2021.pos[i].ID, ChartObjectsDataSets.NGC2021.pos[i].Dec);
 
                             myData.Add(r);
                         }
