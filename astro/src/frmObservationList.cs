@@ -402,6 +402,7 @@ namespace astro
                 }
                 if (Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) < 0 | Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) > 23)
                 {
+                    cell.ErrorText = "RA hours must be between 0 and 23";
                     MyObjectsDataGridView.Rows[cell.RowIndex].ErrorText = "RA hours must be between 0 and 23";
                     return false;
                 }
@@ -442,6 +443,7 @@ namespace astro
                 }
                 if (Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) < 0 | Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) > 59)
                 {
+                    cell.ErrorText = "RA minutes must be between 0 and 59";
                     MyObjectsDataGridView.Rows[cell.RowIndex].ErrorText = "RA minutes must be between 0 and 59";
                     return false;
                 }
@@ -481,6 +483,7 @@ namespace astro
                 }
                 if (Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) < 0 | Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) > 59)
                 {
+                    cell.ErrorText = "RA seconds must be between 0 and 59";
                     MyObjectsDataGridView.Rows[cell.RowIndex].ErrorText = "RA seconds must be between 0 and 59";
                     return false;
                 }
@@ -551,6 +554,7 @@ namespace astro
                 }
                 if (Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) < 0 | Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) > 90)
                 {
+                    cell.ErrorText = "Dec degrees must be between 0 and 90";
                     MyObjectsDataGridView.Rows[cell.RowIndex].ErrorText = "Dec degrees must be between 0 and 90";
                     return false;
                 }
@@ -590,6 +594,7 @@ namespace astro
                 }
                 if (Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) < 0 | Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) > 59)
                 {
+                    cell.ErrorText = "Dec minutes must be between 0 and 59";
                     MyObjectsDataGridView.Rows[cell.RowIndex].ErrorText = "Dec minutes must be between 0 and 59";
                     return false;
                 }
@@ -629,6 +634,7 @@ namespace astro
                 }
                 if (Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) < 0 | Convert.ToInt16(cell.Value.ToString(), CultureInfo.InvariantCulture) > 59)
                 {
+                    cell.ErrorText = "Dec seconds must be between 0 and 59";
                     MyObjectsDataGridView.Rows[cell.RowIndex].ErrorText = "Dec seconds must be between 0 and 59";
                     return false;
                 }
