@@ -959,13 +959,13 @@ namespace astro
                 {
                     if (xmlh.isObservationRecordValid(f.mDesignation, f.mConstCode, f.mType, f.mRaHrs.ToString(),
                         f.mRaMins.ToString(), f.mRASecs.ToString(), f.mDecSign, f.mDecDegs.ToString(),
-                        f.mDecMins.ToString(), f.mDecSecs.ToString(), f.mMag.ToString(), f.mSize,
+                        f.mDecMins.ToString(), f.mDecSecs.ToString(), f.mMag.ToString(CultureInfo.InvariantCulture), f.mSize,
                         f.mDistance, f.mImagingNotes, f.mObservationNotes))
                     {
                         xmlh.addMyObjectsRectoXMLFile(f.mDesignation, f.mConstCode, f.mType, f.mRaHrs.ToString(),
                                                      f.mRaMins.ToString(), f.mRASecs.ToString(), f.mDecSign,
                                                      f.mDecDegs.ToString(), f.mDecMins.ToString(), f.mDecSecs.ToString(),
-                                                     f.mMag.ToString(), f.mSize, f.mDistance, f.mImagingNotes, f.mObservationNotes);
+                                                     f.mMag.ToString(CultureInfo.InvariantCulture), f.mSize, f.mDistance, f.mImagingNotes, f.mObservationNotes);
 
                         dal.getAllObservationList(true);
                     }
@@ -1065,7 +1065,7 @@ namespace astro
                 if (strMag.Length == 0)
                     f.mMag = 0.0;
                 else
-                    f.mMag = Math.Round(Convert.ToSingle(strMag), 2);
+                    f.mMag = Math.Round(Convert.ToSingle(strMag, CultureInfo.InvariantCulture), 2);
                 f.ShowDialog();
                 // - Save User changes
                 if ((bool)f.mOK)
@@ -1084,8 +1084,9 @@ namespace astro
                     dgvMyObjectsRow.Cells["size"].Value = f.mSize;
                     dgvMyObjectsRow.Cells["ImagingNotes"].Value = f.mImagingNotes;
                     dgvMyObjectsRow.Cells["ObservationNotes"].Value = f.mObservationNotes;
-                    // Magnitude is written back as text rounded to two decimal places.
-                    dgvMyObjectsRow.Cells["magV"].Value = Math.Round(f.mMag, 2).ToString();
+                    // Magnitude is written back as text rounded to two decimal places, with the "."
+                    // of the file on every locale.
+                    dgvMyObjectsRow.Cells["magV"].Value = Math.Round(f.mMag, 2).ToString(CultureInfo.InvariantCulture);
                 }
                 f.Dispose();
                 dal.getAllObservationList(true);
