@@ -37,10 +37,10 @@ Public Class Calculatiions
 
     ''' <summary>
     ''' pTime must hold the hour in its first two characters and the minutes in characters 4 and 5,
-    ''' as in "14:30". A positive Ptz is subtracted, so it counts whole hours east of Greenwich. Any
+    ''' as in "14:30". A positive Ptz is subtracted, so it counts hours east of Greenwich. Any
     ''' time part of pDate is ignored.
     ''' </summary>
-    Public Sub LocalTimeToUT(pDate As Date, pTime As String, Ptz As Integer, ByRef pGMTHour As Double, ByRef pGMTMinute As Integer,
+    Public Sub LocalTimeToUT(pDate As Date, pTime As String, Ptz As Double, ByRef pGMTHour As Double, ByRef pGMTMinute As Integer,
    ByRef pGMTMonth As Integer, ByRef pGMTDay As Double, ByRef pGMTYear As Integer)
         Dim jtemp As Double = 0
         pGMTMonth = pDate.Month
@@ -52,7 +52,7 @@ Public Class Calculatiions
         ' When the shifted hour leaves 0 to 24, one day is taken off or added through the Julian
         ' day number.
         If Ptz > 0 Then
-            pGMTHour = pGMTHour - CDbl(Ptz)
+            pGMTHour = pGMTHour - Ptz
             If pGMTHour < 0 Then
                 pGMTHour = pGMTHour + 24
                 jtemp = cal.JulianIAUDate(pGMTDay, pGMTMonth, pGMTYear)

@@ -7,7 +7,7 @@ namespace EvroRio
     public class RADecToAltAzType
     {
         // Given RA and date/time, day and place calculate altitude and azimuth from South
-        public RADecResult RADecToAltAz(double pRA, double pDec, double pLongitudeDegs, double pLatitudeRads, int pDy, int pMn, int pYr, double pTm, int pDS, int pTZ)
+        public RADecResult RADecToAltAz(double pRA, double pDec, double pLongitudeDegs, double pLatitudeRads, int pDy, int pMn, int pYr, double pTm, int pDS, double pTZ)
         {
             RADecResult rst = new RADecResult();
             double HA, Dec;

@@ -24,7 +24,7 @@ namespace EvroRio
         /// pRA in hours, pDec and pHorizonShift in degrees; the object rises when its altitude
         /// reaches minus pHorizonShift (0.56666 allows for refraction).
         /// </summary>
-        public void CalcObjectRiseSetTimes(double pLongitude, double pLatitude, int pDS, int pTZ, DateTime pDate,
+        public void CalcObjectRiseSetTimes(double pLongitude, double pLatitude, int pDS, double pTZ, DateTime pDate,
                                            double pRA, double pDec, double pHorizonShift)
         {
             RiseLCT = SetLCT = TransitLCT = RiseAzimuth = SetAzimuth = 0;

@@ -40,7 +40,7 @@ namespace EvroRio
         /// <param name="pUT">Reference parameter: Universal Time</param>
         /// <param name="pGST">Reference parameter: Greenwich Sidereal Time</param>
         /// <param name="pLST">Reference parameter: Local Sidereal Time</param>
-        public void ConvertLocalTimeToLST(int pDs, int pTz, double pLongitude, int pDy, int pMn, int pYr, double pLocalTm, ref double pUT, ref double pGST, ref double pLST)
+        public void ConvertLocalTimeToLST(int pDs, double pTz, double pLongitude, int pDy, int pMn, int pYr, double pLocalTm, ref double pUT, ref double pGST, ref double pLST)
         {
             // day receives the -1, 0 or +1 carry from wrapping UT into 0-24 hours.
             double day = 0D;

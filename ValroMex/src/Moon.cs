@@ -197,7 +197,7 @@ namespace ValroMex
 		/// Runs the rise/set search, MoonInfo and CalcMoonParams for one date. pUT is in hours and
 		/// is used only for distance and phase.
 		/// </summary>
-		public MoonData CalcMoonData(int pDy, int pMn, int Pyr, int pTZ, int pDS, double pLatitude, double pLongitude, double pUT)
+		public MoonData CalcMoonData(int pDy, int pMn, int Pyr, double pTZ, int pDS, double pLatitude, double pLongitude, double pUT)
 		{
 			MoonData pMD;
 			double pPhase = default;
@@ -283,7 +283,7 @@ namespace ValroMex
 		/// Hour-by-hour search of one UT day for horizon crossings. Times are converted to local
 		/// time with pTZ and pDS.
 		/// </summary>
-		private MoonRiseSetEvents MoonRiseSet(int pDy, int pMn, int Pyr, int pTZ, int pDS,
+		private MoonRiseSetEvents MoonRiseSet(int pDy, int pMn, int Pyr, double pTZ, int pDS,
 											  double pLatitude, double pLongitude)
 		{
 			MoonRiseSetEvents pMoonRS = default;

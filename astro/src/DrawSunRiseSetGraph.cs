@@ -125,7 +125,7 @@ namespace astro
                     // all midnight.
                     var DateTimeLatLong = GetDateTimeLocation.GetCurrentDateTimeLatLong(datetime, datetime);
                     sun.SunRiseSet(DateTimeLatLong.localDate, DateTimeLatLong.daylightSaving,
-                             (double)DateTimeLatLong.timeZone, DateTimeLatLong.longitudeDegrees, DateTimeLatLong.latitudeDegrees);
+                             DateTimeLatLong.timeZone, DateTimeLatLong.longitudeDegrees, DateTimeLatLong.latitudeDegrees);
 
                     // Only the day rows this month reaches are rewritten; later rows keep values
                     // from an earlier, longer month.

@@ -697,7 +697,7 @@ namespace astro
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                     daylightSaving = 1;
                 double decimalTime = gCalc.HmsToDecimal(dtpTimeLocal.Value.Hour, dtpTimeLocal.Value.Minute, dtpTimeLocal.Value.Second);
-                EvroRio.RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(pRA, pDec, gObserversLongitude, gCalc.DegreesToRads(gObserversLatitude), dtpDateLocal.Value.Day, dtpDateLocal.Value.Month, dtpDateLocal.Value.Year, decimalTime, daylightSaving, globalSettings.UserTZ.Hours);
+                EvroRio.RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(pRA, pDec, gObserversLongitude, gCalc.DegreesToRads(gObserversLatitude), dtpDateLocal.Value.Day, dtpDateLocal.Value.Month, dtpDateLocal.Value.Year, decimalTime, daylightSaving, globalSettings.UserTZ.TotalHours);
                 pAlt = result.Alt;
                 pAz = result.Az;
                 // The projection takes the azimuth from the chart's centre line, in -180..180, so
@@ -858,9 +858,9 @@ namespace astro
                 int currMins = dtpTimeLocal.Value.Minute;
                 int currSecs = dtpTimeLocal.Value.Second;
                 double currTime = (float)gCalc.HmsToDecimal(currHours, currMins, currSecs);
-                // Only the whole-hour part of the user's UTC offset is passed on. Daylight saving
+                // The user's UTC offset is passed on in hours, minutes included. Daylight saving
                 // is a separate 0/1 flag taken for the chosen date and time.
-                int currTZ = globalSettings.UserTZ.Hours;
+                double currTZ = globalSettings.UserTZ.TotalHours;
                 int currDS = 0;
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                     currDS = 1;
@@ -886,7 +886,7 @@ namespace astro
         /// Works out local sidereal time from the local date, time, time zone and DST flag, then
         /// converts alt/az to RA/Dec at the given latitude.
         /// </summary>
-        private void calcRADecFromAltAz(double pAlt, double pAz, double pLatitude, double pLongitude, DateTime pDate, double pTm, int pDS, int pTZ, ref double pRA, ref double pDec)
+        private void calcRADecFromAltAz(double pAlt, double pAz, double pLatitude, double pLongitude, DateTime pDate, double pTm, int pDS, double pTZ, ref double pRA, ref double pDec)
         {
             try
             {

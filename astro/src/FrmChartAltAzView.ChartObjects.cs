@@ -31,7 +31,7 @@ public partial class FrmChartAltAzView : Form
         double az = 0;
         try
         {
-            int timeZone = globalSettings.UserTZ.Hours;
+            double timeZone = globalSettings.UserTZ.TotalHours;
             int daylightSaving = 0;
             // Daylight saving is passed on as 1 or 0, decided by the selected date and time in the
             // user's time zone.
@@ -153,7 +153,7 @@ public partial class FrmChartAltAzView : Form
         Calculatiions gCalc = new Calculatiions();
         try
         {
-            int timeZone = globalSettings.UserTZ.Hours;
+            double timeZone = globalSettings.UserTZ.TotalHours;
             int daylightSaving = 0;
             if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value.Date + dtpTimeLocal.Value.TimeOfDay))
                 daylightSaving = 1;
@@ -365,7 +365,7 @@ public partial class FrmChartAltAzView : Form
     {
         try
         {
-            int timeZone = globalSettings.UserTZ.Hours;
+            double timeZone = globalSettings.UserTZ.TotalHours;
             int daylightSaving = 0;
             double latitude = gCalc.DegreesToRads(globalSettings.UserLatitude);
             int d = dtpDateLocal.Value.Day;
@@ -394,7 +394,7 @@ public partial class FrmChartAltAzView : Form
                 for (int mth = 1; mth <= 26; mth += 5)
                 {
                     // mid day
-                    sun.SunRADec(mth, yr, y, 12, 0, globalSettings.UserTZ.Hours, daylightSaving, ref ra, ref dec, ref longDgr);
+                    sun.SunRADec(mth, yr, y, 12, 0, globalSettings.UserTZ.TotalHours, daylightSaving, ref ra, ref dec, ref longDgr);
                     RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(ra, dec, globalSettings.UserLongitude, latitude, d, m, y, decimalTime, daylightSaving, timeZone);
                     az = (int)Math.Round(result.Az);
                     calcXYfromRADec(ra, dec, ref outX, ref outY, ref az, ref result.Alt);
@@ -455,7 +455,7 @@ public partial class FrmChartAltAzView : Form
     {
         try
         {
-            int timeZone = globalSettings.UserTZ.Hours;
+            double timeZone = globalSettings.UserTZ.TotalHours;
             int daylightSaving = 0;
             double lat = gCalc.DegreesToRads(globalSettings.UserLatitude);
             int d = dtpDateLocal.Value.Day;
@@ -480,10 +480,10 @@ public partial class FrmChartAltAzView : Form
             // text so that ParseExact reads them the same way under any user culture.
             DateTime dtLocal = DateTime.ParseExact(dtpDateLocal.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) + " " + dtpTimeLocal.Value.ToString("HH:mm:ss", CultureInfo.InvariantCulture), "dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture);
             TimeZoneInfo.ConvertTimeToUtc(dtLocal, localZone);
-            sun.SunRiseSet(dtLocal, daylightSaving, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+            sun.SunRiseSet(dtLocal, daylightSaving, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
             // The Sun's RA and Dec are taken for 12:00 of the selected day, not for the selected
             // time.
-            sun.SunRADec(dtLocal.Day, dtLocal.Month, dtLocal.Year, 12, 0, globalSettings.UserTZ.Hours, daylightSaving, ref ra, ref dec, ref longDgr);
+            sun.SunRADec(dtLocal.Day, dtLocal.Month, dtLocal.Year, 12, 0, globalSettings.UserTZ.TotalHours, daylightSaving, ref ra, ref dec, ref longDgr);
             RADecToAltAzType.RADecResult result = gradec.RADecToAltAz(ra, dec, globalSettings.UserLongitude, lat, d, m, y, decimalTime, daylightSaving, timeZone);
             az = (int)Math.Round(result.Az);
             calcXYfromRADec(ra, dec, ref outX, ref outY, ref az, ref alt);

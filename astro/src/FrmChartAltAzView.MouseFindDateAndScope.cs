@@ -296,8 +296,8 @@ namespace astro
 
 				localDateLat = gCalc.DegreesToRads(globalSettings.UserLatitude);     // convert from degrees to radians
 
-				// get the timezone the comp is currently set for, and put it into a temp int
-				int compTimeZone = (int)globalSettings.UserTZ.Hours;
+				// get the timezone the comp is currently set for, and put it into a temp double
+				double compTimeZone = globalSettings.UserTZ.TotalHours;
 				// get the daylight saving status for the comp
 				int isDST = 0;
 

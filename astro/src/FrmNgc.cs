@@ -512,7 +512,7 @@ namespace astro
                     decDouble = Convert.ToDouble(GrdNGC.Rows[e.RowIndex].Cells["dec"].Value);
                     // The result replaces the whole array held by the form. It is computed for the
                     // picked local date, using the UTC offset hours and a 0 or 1 daylight flag.
-                    _altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, julianDay, decDouble, globalSettings.UserTZ.Hours, dst, globalSettings.UserLatitude, globalSettings.UserLongitude);
+                    _altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, julianDay, decDouble, globalSettings.UserTZ.TotalHours, dst, globalSettings.UserLatitude, globalSettings.UserLongitude);
                     // hours alt az
                     _drawAltAzGraph.PlotXYPoints = _altAzarray;
                     _drawAltAzGraph.Title = "Altitude & Azimuth for " + GrdNGC.Rows[e.RowIndex].Cells["nbr"].Value.ToString() + " on " + dtpDateLocal.Value.ToLongDateString();
@@ -556,9 +556,9 @@ namespace astro
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(pDate))
                     dst = 1;
 
-                // The offset is passed as whole hours plus a separate 0 or 1 daylight flag, not as
+                // The offset is passed in hours plus a separate 0 or 1 daylight flag, not as
                 // a combined offset.
-                sun.SunRiseSet(pDate, dst, (double)globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+                sun.SunRiseSet(pDate, dst, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
                 f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", sun.RiseHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.RiseMinsHorizon);
                 f_sun_set.Text = string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.SetHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture,"{0:00}", sun.SetMinsHorizon);
             }

@@ -117,7 +117,7 @@ namespace astro
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDate.Value))
                     daylightSavings = 1;
                 // calc the Sun info so we can graph only between Sunset and SunRise
-                sun.SunRiseSet(dtpDate.Value, daylightSavings, globalSettings.UserTZ.Hours,
+                sun.SunRiseSet(dtpDate.Value, daylightSavings, globalSettings.UserTZ.TotalHours,
                     globalSettings.UserLongitude, globalSettings.UserLatitude);
                 // The Sun times used here come from the date at load, because initAllCharts runs
                 // once. Each redraw passes fresh times to DrawAltAzChart.
@@ -205,7 +205,7 @@ namespace astro
                 double currDec = 0;
                 double currLastLST = 0;
                 // calc the Sun info so we can graph only between Sunset and SunRise
-                sun.SunRiseSet(pDate, daylightSavings, globalSettings.UserTZ.Hours,
+                sun.SunRiseSet(pDate, daylightSavings, globalSettings.UserTZ.TotalHours,
                     globalSettings.UserLongitude, globalSettings.UserLatitude);
                 // Set comes before Rise because the chart is centred on midnight: the evening set
                 // is followed by the next morning's rise.
@@ -214,7 +214,7 @@ namespace astro
                 sun.SunRADec(
                     pDate.Day,
                     pDate.Month, pDate.Year, 0, 0,
-                    globalSettings.UserTZ.Hours,
+                    globalSettings.UserTZ.TotalHours,
                     daylightSavings,
                     ref currRa, ref currDec, ref currLastLST);
                 // get the local alt az from ra and dec
@@ -230,7 +230,7 @@ namespace astro
                 _sunAltAzGraph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false,
                     true, false, false);
                 // get the current date's planet's info
-                planets.CalcPlanetPositions(pDate, daylightSavings, currDateTime.timeZone,
+                planets.CalcPlanetPositions(pDate, currDateTime.timeZone, daylightSavings,
                                                        currDateTime.latitudeDegrees,
                                                        currDateTime.longitudeDegrees);
                 //Now get the rise/set and graph AltAz for each planet

@@ -38,7 +38,7 @@ namespace astro
                 // date, otherwise 0.
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(this.dtpDate.Value))
                     daylightSaving = 1;
-                sun.SunRiseSet(this.dtpDate.Value, daylightSaving, (double)globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+                sun.SunRiseSet(this.dtpDate.Value, daylightSaving, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
                 _drawAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false);
                 _drawAltAzGraph.ShowAzimuthLabels = true;
                 this.drawSunGraph();

@@ -19,7 +19,7 @@ namespace astro
             public int localMonth;
             public int localYear;
 
-            public int timeZone;
+            public double timeZone;
             public int daylightSaving;
 
             public double latitudeDegrees;
@@ -51,9 +51,9 @@ namespace astro
                 pdtll.localSecs = pTime.Second;
                 pdtll.localTime = calc.HmsToDecimal(pdtll.localHr, pdtll.localMin, pdtll.localSecs);
 
-                // Only whole hours of the UTC offset are kept, so the minutes of a half-hour zone
-                // are lost.
-                pdtll.timeZone = globalSettings.UserTZ.Hours;
+                // The UTC offset is kept in hours with its minutes as a fraction, so a half-hour
+                // zone such as +09:30 gives 9.5.
+                pdtll.timeZone = globalSettings.UserTZ.TotalHours;
 
                 // Daylight saving is tested at the given date and time in the user's time zone,
                 // and stored as 1 or 0.

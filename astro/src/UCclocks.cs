@@ -42,8 +42,8 @@ namespace astro
                 double lat = globalSettings.UserLatitude;
                 double lng = globalSettings.UserLongitude;
 
-                // Hours keeps only the whole-hour part of the offset, so +05:30 passes 5.
-                int tz = globalSettings.UserTZ.Hours;
+                // TotalHours keeps the minutes of the offset, so +05:30 passes 5.5.
+                double tz = globalSettings.UserTZ.TotalHours;
                 int IsDST = 0;
 
                 // IsDST is passed on as 0 or 1 and is judged for the current time in the user's zone.

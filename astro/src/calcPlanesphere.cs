@@ -197,7 +197,7 @@ namespace astro
         }
 
         public static void calcRADecFromAltAz(double pAlt, double pAz, double pLatitudeDegs, double pLongitudeDegs,
-            System.DateTime pDate, double pTm, int pDS, int pTZ, ref double pRA, ref double pDec)
+            System.DateTime pDate, double pTm, int pDS, double pTZ, ref double pRA, ref double pDec)
         {
             try
             {

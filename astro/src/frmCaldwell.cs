@@ -1196,7 +1196,7 @@ namespace astro
           double dec = Convert.ToDouble(this.GrdCaldwell2.Rows[e.RowIndex].Cells["dec"].Value);
           // This replaces the 24x3 array created in the field initialiser with the data for this
           // object and date.
-          this._altAzarray = this.altAzData.GetRADec12to12AltAz(this.dtpDateLocal.Value, ra, dec, globalSettings.UserTZ.Hours, num, globalSettings.UserLatitude, globalSettings.UserLongitude);
+          this._altAzarray = this.altAzData.GetRADec12to12AltAz(this.dtpDateLocal.Value, ra, dec, globalSettings.UserTZ.TotalHours, num, globalSettings.UserLatitude, globalSettings.UserLongitude);
           this._drawAltAzGraph.PlotXYPoints = this._altAzarray;
           this._drawAltAzGraph.Title = "Altitude & Azimuth for C" + this.GrdCaldwell2.Rows[e.RowIndex].Cells["nbr"].Value.ToString() + " on " + this.dtpDateLocal.Value.ToLongDateString();
         }
@@ -1227,7 +1227,7 @@ namespace astro
         int num = 0;
         if (globalSettings.UserTZInfo.IsDaylightSavingTime(pDate))
           num = 1;
-        this.sun.SunRiseSet(pDate, num, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+        this.sun.SunRiseSet(pDate, num, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
         // Invariant "00" formatting pads each part to two digits. For example, 6 and 5 give
         // "06:05".
         this.f_sun_rise.Text = string.Format(CultureInfo.InvariantCulture, "{0:00}", this.sun.RiseHrsHorizon) + ":" + string.Format(CultureInfo.InvariantCulture, "{0:00}", this.sun.RiseMinsHorizon);

@@ -430,7 +430,7 @@ namespace astro
                     int nIDST = 0;
                     if (globalSettings.UserTZInfo.IsDaylightSavingTime(dtpDateLocal.Value))
                         nIDST = 1;
-                    sun.SunRiseSet(dtpDateLocal.Value, nIDST, globalSettings.UserTZ.Hours,  globalSettings.UserLongitude,  globalSettings.UserLatitude);
+                    sun.SunRiseSet(dtpDateLocal.Value, nIDST, globalSettings.UserTZ.TotalHours,  globalSettings.UserLongitude,  globalSettings.UserLatitude);
                     // Sunrise and sunset are turned into decimal hours for the chart; 06:30, for
                     // example, gives 6.5.
                     double dblSunRise = calc.HmsToDecimal(sun.RiseHrsHorizon,sun.RiseMinsHorizon, 0);
@@ -443,7 +443,7 @@ namespace astro
                     gCometAltAzGraph.Init12to12AltAzChart(calc.HmsToDecimal(sun.RiseHrsHorizon,sun.RiseMinsHorizon, 0),calc.HmsToDecimal(sun.SetHrsHorizon,sun.SetMinsHorizon, 0),includeDawnDates: false, includeHalfHrs: true, showAllDay: false);
                     // This replaces the 24x3 array created with the field, so that array's shape
                     // does not constrain this result.
-                    _altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, RAFORUTC, DecFORUTC, globalSettings.UserTZ.Hours,nIDST,globalSettings.UserLatitude,globalSettings.UserLongitude);
+                    _altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, RAFORUTC, DecFORUTC, globalSettings.UserTZ.TotalHours,nIDST,globalSettings.UserLatitude,globalSettings.UserLongitude);
                     gCometAltAzGraph.PlotXYPoints = _altAzarray;
                     gCometAltAzGraph.ShowAltitudeValues = false;
                     gCometAltAzGraph.BorderSize = 0;

@@ -938,13 +938,13 @@ namespace astro
             // Calculate the moon rise set and phase
 
             var obMoon = new ValroMex.Moon();
-            int TZ = 0;
+            double TZ = 0;
             int DS = 0;
             try
             {
-                // Only the whole-hour part of the offset is passed on. TimeSpan.Hours of 5:30 is
-                // 5, and of -3:30 is -3.
-                TZ = globalSettings.UserTZ.Hours;
+                // The offset is passed on in hours, minutes included. TimeSpan.TotalHours of 5:30
+                // is 5.5, and of -3:30 is -3.5.
+                TZ = globalSettings.UserTZ.TotalHours;
                 // DS is 0 or 1, worked out for pDate rather than for today.
                 if (globalSettings.UserTZInfo.IsDaylightSavingTime(pDate))
                     DS = 1;
@@ -991,7 +991,7 @@ namespace astro
                 // Latitude uses "00.0##", so 5 shows as "05.0".
                 strStatus = "Longitude: " + globalSettings.UserLongitude.ToString("000.0##", System.Globalization.CultureInfo.InvariantCulture);
                 strStatus = strStatus + ", Latitude: " + globalSettings.UserLatitude.ToString("00.0##", System.Globalization.CultureInfo.InvariantCulture);
-                strStatus = strStatus + ", TZ: " + globalSettings.UserTZ.Hours.ToString();
+                strStatus = strStatus + ", TZ: " + globalSettings.UserTZ.TotalHours.ToString(System.Globalization.CultureInfo.InvariantCulture);
                 strStatus = strStatus + ", DS (for today): " + iDS.ToString(System.Globalization.CultureInfo.InvariantCulture);
 
                 StatusStripLongLatTZDS.Text = strStatus;

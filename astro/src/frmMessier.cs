@@ -1257,7 +1257,7 @@ namespace astro
 					decSng = Convert.ToDouble(GrdMessier2.Rows[e.RowIndex].Cells["dec"].Value);
 					// Argument order here is latitude, then longitude. SunRiseSet takes them the
 					// other way round.
-					_altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, raSng, decSng, globalSettings.UserTZ.Hours, isDST, globalSettings.UserLatitude, globalSettings.UserLongitude);
+					_altAzarray = altAzData.GetRADec12to12AltAz(dtpDateLocal.Value, raSng, decSng, globalSettings.UserTZ.TotalHours, isDST, globalSettings.UserLatitude, globalSettings.UserLongitude);
 					_drawAltAzGraph.PlotXYPoints = _altAzarray;
 					_drawAltAzGraph.Title = "Altitude & Azimuth for M" + GrdMessier2.Rows[e.RowIndex].Cells["nbr"].Value.ToString() + " on " + dtpDateLocal.Value.ToLongDateString();
 				}
@@ -1289,7 +1289,7 @@ namespace astro
 					isDST = 1;
 				}
 				// Longitude is passed before latitude here, the reverse of GetRADec12to12AltAz.
-				sun.SunRiseSet(pDate, isDST, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+				sun.SunRiseSet(pDate, isDST, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
 				// "{0:00}" pads each part to two digits under the invariant culture, so 6 h 5 min
 				// shows as "06:05".
 				f_sun_rise.Text = String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.RiseHrsHorizon) + ":" + String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:00}", sun.RiseMinsHorizon);

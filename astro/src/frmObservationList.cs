@@ -46,7 +46,7 @@ namespace astro
                 int sunDst = 0;
                 if ((bool)globalSettings.UserTZInfo.IsDaylightSavingTime(DateTime.Today))
                     sunDst = 1;
-                sun.SunRiseSet(DateTime.Today, sunDst, (double)globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+                sun.SunRiseSet(DateTime.Today, sunDst, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
                 // The graph must exist before displayAllObservationList binds the grid. Binding
                 // makes a row current, which raises RowEnter, and RowEnter draws on
                 // _drawAltAzGraph.
@@ -1019,7 +1019,7 @@ namespace astro
                 }
                 // The result replaces the whole points array. The sunrise and sunset used to draw
                 // it are the ones computed when the form loaded.
-                _altAzarray = altAzData.GetRADec12to12AltAz(DateTime.Today, curObjRAdeciHrs, curObjDecDeg, (int)globalSettings.UserTZ.Hours, 
+                _altAzarray = altAzData.GetRADec12to12AltAz(DateTime.Today, curObjRAdeciHrs, curObjDecDeg, globalSettings.UserTZ.TotalHours, 
                                                            sunDst, globalSettings.UserLatitude, globalSettings.UserLongitude);
                 _drawAltAzGraph.PlotXYPoints = _altAzarray;
                 _drawAltAzGraph.Title = "Alt & Az for " + MyObjectsDataGridView.Rows[e.RowIndex].Cells["name"].Value.ToString() + " on " + DateTime.Today.ToShortDateString();

@@ -524,7 +524,7 @@ namespace astro
                         // The Sun's position is taken at local noon on each sample day, so the
                         // ecliptic is traced by the Sun's RA/Dec. It is then projected for the
                         // chart's current date and time, not the sample day.
-                        sun.SunRADec(day, month, localcoords.localYear, 12, 0, (double)localcoords.timeZone, localcoords.daylightSaving, ref rAdegs, ref decDegs, ref radii);
+                        sun.SunRADec(day, month, localcoords.localYear, 12, 0, localcoords.timeZone, localcoords.daylightSaving, ref rAdegs, ref decDegs, ref radii);
                         EvroRio.RADecToAltAzType.RADecResult posPt = this.radec.RADecToAltAz(rAdegs, decDegs, localcoords.longitudeDegrees, localcoords.latitudeRads, localcoords.localDay, localcoords.localMonth, localcoords.localYear, localcoords.localTime, localcoords.daylightSaving, localcoords.timeZone);
 						(int X, int Y) = this.calcPlanesphereXYfromAltAZ(posPt.Alt, posPt.Az);
 						this.gSunEclipticPts[ecPtsArrayCtr] = new Point(X, Y);

@@ -711,7 +711,7 @@ namespace astro
             {
                 int ds = globalSettings.UserTZInfo.IsDaylightSavingTime(DateTime.Today) ? 1 : 0;
                 Sun sun = new Sun();
-                sun.SunRiseSet(DateTime.Today, ds, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+                sun.SunRiseSet(DateTime.Today, ds, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
 
                 Image old = picAltAzDemo.Image;
                 PictureBox pic = picAltAzDemo;
@@ -719,7 +719,7 @@ namespace astro
                     btnAltAzColourBorderLine.BackColor, btnAltAzColourBackground.BackColor, btnAltAzColour3DBorder.BackColor,
                     btnAltAzColourDataLines.BackColor, btnAltAzColourGradientStart.BackColor, btnAltAzColourGradientEnd.BackColor,
                     btnAltAzColourNight.BackColor, btnAltAzColourLabels.BackColor);
-                graph.PlotXYPoints = new AltAzData().GetRADec12to12AltAz(DateTime.Today, 18.6156, 38.7837, globalSettings.UserTZ.Hours, ds,
+                graph.PlotXYPoints = new AltAzData().GetRADec12to12AltAz(DateTime.Today, 18.6156, 38.7837, globalSettings.UserTZ.TotalHours, ds,
                     globalSettings.UserLatitude, globalSettings.UserLongitude);
                 graph.DrawAltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, false, false, false);
                 if (old != null && old != picAltAzDemo.Image)

@@ -99,7 +99,7 @@ namespace astro
                     nightTime = 1;
                 // This must run before the chart calls, which read its HorizonSunRise and
                 // HorizonSunSet times.
-                sun.SunRiseSet(DateTime.Now, nightTime, globalSettings.UserTZ.Hours, globalSettings.UserLongitude, globalSettings.UserLatitude);
+                sun.SunRiseSet(DateTime.Now, nightTime, globalSettings.UserTZ.TotalHours, globalSettings.UserLongitude, globalSettings.UserLatitude);
                 _drawAltAzGraph = new ObneFen.AltAzGraph(ref picAltAzGraph, "",
                     globalSettings.ColourAltAzGraphBorderLine,
                     globalSettings.ColourAltAzGphBackground,
@@ -110,7 +110,7 @@ namespace astro
                     globalSettings.ColourAltAzGraphNight,
                     globalSettings.ColourAltAzAltGraphLabel);
                 _drawAltAzGraph.Init12to12AltAzChart(sun.RiseDblHorizon, sun.SetDblHorizon, false, true, true);
-                _altAzarray = altAzData.GetRADec12to12AltAz(DateTime.Now, objectRAValue, objectDecValue, globalSettings.UserTZ.Hours, nightTime, globalSettings.UserLatitude, globalSettings.UserLongitude);
+                _altAzarray = altAzData.GetRADec12to12AltAz(DateTime.Now, objectRAValue, objectDecValue, globalSettings.UserTZ.TotalHours, nightTime, globalSettings.UserLatitude, globalSettings.UserLongitude);
                 // Points are assigned before DrawAltAzChart so that the draw call has data to
                 // plot.
                 _drawAltAzGraph.PlotXYPoints = _altAzarray;

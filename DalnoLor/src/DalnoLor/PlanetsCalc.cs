@@ -29,7 +29,7 @@ namespace DalnoLor
         readonly RiseSet rs = new RiseSet();
 
         public void CalcPlanetPositions(DateTime pDate, 
-                                        int pTZ, 
+                                        double pTZ, 
                                         int pDS, 
                                         double pLatitudeDegs, 
                                         double pLongitudeDegs)

@@ -15,12 +15,12 @@ namespace EvroRio
         private readonly MoonPoistion moon = new MoonPoistion();
         private readonly Calculatiions calc = new Calculatiions();
 
-        public Array GetRADec12to12AltAz(DateTime pDate, double pRA, double pDec, int pTZ, int pDS, double pLatitude, double pLongitude)
+        public Array GetRADec12to12AltAz(DateTime pDate, double pRA, double pDec, double pTZ, int pDS, double pLatitude, double pLongitude)
         {
             return Get12to12AltAz(pDate, pTZ, pDS, pLatitude, pLongitude, (DateTime d, int hr, ref double ra, ref double dec) => { ra = pRA; dec = pDec; });
         }
 
-        public Array GetMoon12to12AltAz(DateTime pDate, int pDS, int pTZ, double pLatitude, double pLongitude)
+        public Array GetMoon12to12AltAz(DateTime pDate, int pDS, double pTZ, double pLatitude, double pLongitude)
         {
             return Get12to12AltAz(pDate, pTZ, pDS, pLatitude, pLongitude, (DateTime d, int hr, ref double ra, ref double dec) =>
             {
@@ -31,7 +31,7 @@ namespace EvroRio
 
         private delegate void PositionAt(DateTime pLocalDate, int pLocalHr, ref double pRA, ref double pDec);
 
-        private Array Get12to12AltAz(DateTime pDate, int pTZ, int pDS, double pLatitude, double pLongitude, PositionAt pPosition)
+        private Array Get12to12AltAz(DateTime pDate, double pTZ, int pDS, double pLatitude, double pLongitude, PositionAt pPosition)
         {
             float[,] points = new float[Points, 3];
             for (int i = 0; i < Points; i++)
