@@ -321,6 +321,18 @@ namespace AstroTests
         }
 
         [Fact]
+        public void InAHalfHourZoneTheChartKeepsTheMinutesOfTheOffset()
+        {
+            // 12:00 in Adelaide (+09:30, no summer time in June) on 15 June 2026 is 02:30 UTC.
+            SetChartTime(new DateTime(2026, 6, 15, 2, 30, 0));
+            var utc = Place(SiriusRA, SiriusDec);
+            globalSettings.UserTZInfo = TimeZoneInfo.FindSystemTimeZoneById("Australia/Adelaide");
+            globalSettings.UserTZ = globalSettings.UserTZInfo.BaseUtcOffset;
+            SetChartTime(new DateTime(2026, 6, 15, 12, 0, 0));
+            Assert.Equal(utc, Place(SiriusRA, SiriusDec));
+        }
+
+        [Fact]
         public void SyncToSystemPutsTheChartOnTheClock()
         {
             Get<CheckBox>("chkSyncTimeToNow").Checked = true;
