@@ -280,15 +280,34 @@ namespace AstroTests
         }
 
         [Fact]
+        public void PointingAtAnICObjectOfTheNGCBestListNamesItIC()
+        {
+            var frm = OpenView();
+            ChartObjectsDataSets.NGCFinest.pos = new ChartObjectsDataSets.AllNGCFinestPositions[2];
+            ChartObjectsDataSets.NGCFinest.pos[1] = new ChartObjectsDataSets.AllNGCFinestPositions
+            {
+                ngcoric = "I", id = "1747", ConstCode = "AND", name = "", chartObjectType = "PN", MsrNbr = "", CaldwellNbr = "", RA = 1.12, Dec = 40.5, Magnitude = 12, size = "0.2", remarks = ""
+            };
+            objectImages.imagesElemList = new System.Xml.XmlDocument().SelectNodes("images");
+            currentDSOobject.setValues(ChartObjectsDataSets.CatalogueType.NGCFinest, 1, 0, 0);
+            Call(frm, "showCurrentObjectImage");
+
+            Assert.Equal("IC 1747", Field<GroupBox>(frm, "gbDSOImage").Text);
+            Assert.Contains("IC 1747", currentDSOobject.oneLineDescription);
+        }
+
+        [Fact]
         public void TheObjectListShowsTheConstellationsMessierObjects()
         {
+            // A Dec between 0 and -1 degree keeps its sign.
+            ChartObjectsDataSets.messier[2] = Messier(2, "AND", 21.558, -0.8233, "Globular");
             var list = new frmConstViewObjectList { constCode = "AND", constname = "Andromeda" };
             forms.Add(list);
             list.Show();
 
             var rows = Field<DataGridView>(list, "dgrdConstObjects").Rows.Cast<DataGridViewRow>()
-                .Select(r => r.Cells["source"].Value + " " + r.Cells["nbr"].Value + " " + r.Cells["magV"].Value).ToList();
-            Assert.Equal(new[] { "Messier 31 3.4" }, rows);
+                .Select(r => r.Cells["source"].Value + " " + r.Cells["nbr"].Value + " " + r.Cells["magV"].Value + " " + r.Cells["decStr"].Value).ToList();
+            Assert.Equal(new[] { "Messier 2 3.4 -00:49:23", "Messier 31 3.4 +41:16:12" }, rows);
             Assert.Equal("Andromeda Objects", list.Text);
         }
     }

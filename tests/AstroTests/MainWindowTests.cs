@@ -367,6 +367,19 @@ namespace AstroTests
         }
 
         [Fact]
+        public void PrintPreviewCapturesAChartOpenOnItsOwn()
+        {
+            frmMDI mdi = StartMain();
+            frmChartEclipticView chart = OpenEcliptic(mdi);
+            Assert.Null(mdi.ActiveMdiChild);
+
+            Click(Item(mdi, "MenuItemPrintPreview"));
+            Assert.Contains(dialogs, d => d.StartsWith("PrintPreviewDialog"));
+            Assert.Equal(chart.Size, Field<Bitmap>(mdi, "prtFormImage").Size);
+            Assert.Empty(boxes);
+        }
+
+        [Fact]
         public void HelpOpensTheHelpFileOfTheWorkingFolder()
         {
             frmMDI mdi = StartMain();

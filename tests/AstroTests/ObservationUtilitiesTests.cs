@@ -319,6 +319,19 @@ namespace AstroTests
         }
 
         [Fact]
+        public void ADeleteAloneAsksToSaveWhenTheNGCBestListCloses()
+        {
+            WriteNGCBest();
+            var frm = OpenFromMenu<frmNGCBestMaintain>("mAintainNGCBestObjectsListToolStripMenuItem_Click");
+            SelectRow(frm.dgvNGCBest, "name", "Owl Cluster");
+            Call(frm, "btnDelete_Click");
+            frm.Close();
+
+            Assert.Contains("Save changes?", messages);
+            Assert.Equal(new[] { "4755" }, FileColumn(UserFile("NGC_finest.xml"), "nbr"));
+        }
+
+        [Fact]
         public void AnObjectAddedToAnEmptyNGCBestFileIsInTheRowsTheChartsRead()
         {
             File.WriteAllText(UserFile("NGC_finest.xml"), "<ngcfinest_table />");
@@ -445,6 +458,23 @@ namespace AstroTests
         }
 
         [Fact]
+        public void AnRAHourOutOfRangeFoundByTheRowCheckStopsTheSave()
+        {
+            WriteMyObjects();
+            var frm = OpenFromMenu<frmObservationList>("MenuItemMaintainMyObservationList_Click");
+            SelectRow(frm.MyObjectsDataGridView, "name", "Pleiades");
+            DataGridViewCell ra = frm.MyObjectsDataGridView.CurrentRow.Cells["RAhrs"];
+            ra.Value = "25";
+
+            Assert.False((bool)Call(frm, "isRaHrsGood", ra));
+            Call(frm, "btnSave_Click");
+
+            Assert.Equal("RA hours must be between 0 and 23", ra.ErrorText);
+            Assert.Contains("Correct errors before attempting a save", messages);
+            Assert.Equal(new[] { "3", "12" }, FileColumn(UserFile("MyObjects.xml"), "RAhrs"));
+        }
+
+        [Fact]
         public void TheObservationListEditsThroughItsDialogExportsAndImportsAndRefusesAFileOfOtherRows()
         {
             WriteMyObjects();
@@ -458,6 +488,26 @@ namespace AstroTests
             });
             Call(frm, "btnEdit_Click");
             Assert.Equal("1.6", frm.MyObjectsDataGridView.CurrentRow.Cells["magV"].Value);
+
+            // On a comma locale the dialog gets the stored 1.6, and the grid keeps its ".".
+            CultureInfo culture = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new CultureInfo("de-DE");
+            try
+            {
+                double shown = 0;
+                dialogs.Enqueue(d =>
+                {
+                    shown = ((frmAddNewMyObject)d).mMag;
+                    Call(d, "btnOK_Click");
+                });
+                Call(frm, "btnEdit_Click");
+                Assert.Equal(1.6, shown, 5);
+                Assert.Equal("1.6", frm.MyObjectsDataGridView.CurrentRow.Cells["magV"].Value);
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = culture;
+            }
 
             string export = Path.Combine(home, "export.xml");
             AnswerFileDialog(export);

@@ -404,6 +404,22 @@ namespace AstroTests
             Assert.Equal(2, count);
         }
 
+        [Fact]
+        public void MilkyWayOutline_JoinsHorizonEndsTheShortWayAcrossNorth()
+        {
+            var milkyWay = new milyWayDrawingUtils();
+            ChartObjectsDataSets.MilkyWayPointsType[] At(int az) => new[] { new ChartObjectsDataSets.MilkyWayPointsType { Az = az, PointXY = new Point(500, 100) } };
+
+            // Edges ending at azimuth 350 and 10, either way round: each arc is the 20 degrees
+            // across north, at the top of a chart centred on (500, 400).
+            foreach (var (top, bottom) in new[] { (350, 10), (10, 350) })
+            {
+                Point[] outline = milkyWay.combineAndJoinTopAndBottomLines(At(top), 1, At(bottom), 1, 0, 300, 500, 400);
+                Assert.Equal(1 + 20 + 1 + 20 + 2, outline.Length);
+                Assert.All(outline, p => Assert.InRange(p.Y, 100, 110));
+            }
+        }
+
         // ---- the chart, its data and its settings ----
 
         /// <summary>
