@@ -66,10 +66,10 @@ namespace astro
                 // hr, mt and sc are reused as outputs here, so the local-time text must be built
                 // before this call overwrites them.
                 calc.DecimalToHMS(UTdecimalhour, ref hr, ref mt, ref sc);
-                txtClocksLUTC.Text = hr.ToString("00", CultureInfo.InvariantCulture) + ":" + mt.ToString("00", CultureInfo.InvariantCulture) + ":" + sc.ToString("00", CultureInfo.InvariantCulture);
+                txtClocksLUTC.Text = hr.ToString("00", CultureInfo.InvariantCulture) + ":" + mt.ToString("00", CultureInfo.InvariantCulture) + ":" + Math.Floor(sc).ToString("00", CultureInfo.InvariantCulture);
 
                 calc.DecimalToHMS(LSTdecimalhour, ref hr, ref mt, ref sc);
-                txtClocksLST.Text = hr.ToString("00", CultureInfo.InvariantCulture) + ":" + mt.ToString("00", CultureInfo.InvariantCulture) + ":" + sc.ToString("00", CultureInfo.InvariantCulture);
+                txtClocksLST.Text = hr.ToString("00", CultureInfo.InvariantCulture) + ":" + mt.ToString("00", CultureInfo.InvariantCulture) + ":" + Math.Floor(sc).ToString("00", CultureInfo.InvariantCulture);
             }
             catch (Exception ex)
             {
