@@ -333,6 +333,34 @@ namespace AstroTests
         }
 
         [Fact]
+        public void FromASouthernSiteNoRADecGridLineIsJoinedToTheOneBefore()
+        {
+            // At 34 S dec -75 never sets and dec +75 never rises, so each RA line starts above the
+            // horizon just after the one before ended below it.
+            typeof(FrmChartAltAzView).GetField("gObserversLatitude", Any).SetValue(frm, -34d);
+            Get<ToolStripButton>("showRADecGrid").Checked = true;
+            Color gridColour = globalSettings.ColourChartGridRADecLines;
+            globalSettings.ColourChartGridRADecLines = Color.Black;
+            Call("drawChart", false);
+            globalSettings.ColourChartGridRADecLines = gridColour;
+
+            var bmp = Get<Bitmap>("gbmp");
+            var (x0, y0, _, _) = Place(0d, 75d);
+            var (x1, y1, _, _) = Place(1d, -75d);
+            int inside = 0, drawn = 0;
+            for (int i = 10; i <= 90; i++)
+            {
+                int x = x0 + (x1 - x0) * i / 100, y = y0 + (y1 - y0) * i / 100;
+                if (x < 0 || y < 0 || x >= bmp.Width || y >= bmp.Height)
+                    continue;
+                inside++;
+                if (bmp.GetPixel(x, y).ToArgb() != Color.White.ToArgb())
+                    drawn++;
+            }
+            Assert.True(inside > 20 && drawn < inside / 2, drawn + " of " + inside + " points drawn");
+        }
+
+        [Fact]
         public void SyncToSystemPutsTheChartOnTheClock()
         {
             Get<CheckBox>("chkSyncTimeToNow").Checked = true;
