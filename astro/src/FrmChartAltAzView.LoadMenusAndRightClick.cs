@@ -995,8 +995,6 @@ namespace astro
                     img = objectImages.getImage(currentDSOobject.nbr, objectImages.imageType.caldwell);
                     break;
                 case ChartObjectsDataSets.CatalogueType.NGC2021:
-                    img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
-                    break;
                 case ChartObjectsDataSets.CatalogueType.NGCFinest:
                     img = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
                     break;

@@ -826,6 +826,7 @@ namespace astro
 						}
 
 					case ChartObjectsDataSets.CatalogueType.NGC2021:
+					case ChartObjectsDataSets.CatalogueType.NGCFinest:
 						{
 							// IC-type entries with an "N" flag are titled as NGC.
 							if (currentDSOobject.NGCorIC == "N")
@@ -837,12 +838,6 @@ namespace astro
 								returnValue = "IC " + currentDSOobject.nbr;
 							}
 
-							break;
-						}
-
-					case ChartObjectsDataSets.CatalogueType.NGCFinest:
-						{
-							returnValue = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
 							break;
 						}
 

@@ -288,10 +288,8 @@ namespace astro
                         case RalroMex.ChartObjectsDataSets.CatalogueType.Messier:// Messier catalogue
                             name = "M ";
                             break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGC2021:// NGC catalogue, IC objects included
-                            name = currentDSOobject.NGCorIC == "I" ? "IC " : "NGC ";
-                            break;
-                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest:// NGC best, IC objects included
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGC2021:// NGC catalogue and NGC best, IC objects included
+                        case RalroMex.ChartObjectsDataSets.CatalogueType.NGCFinest:
                             name = currentDSOobject.NGCorIC == "I" ? "IC " : "NGC ";
                             break;
                         case RalroMex.ChartObjectsDataSets.CatalogueType.Planet:// Planets

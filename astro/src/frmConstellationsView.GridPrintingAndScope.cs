@@ -704,18 +704,13 @@ namespace astro
                         }
 
                     case ChartObjectsDataSets.CatalogueType.NGC2021:
+                    case ChartObjectsDataSets.CatalogueType.NGCFinest:
                         {
                             // The NGCorIC value "N" marks NGC; any other value is shown as IC.
                             if (currentDSOobject.NGCorIC == "N")
                                 sCurrObjectName = "NGC " + currentDSOobject.nbr;
                             else
                                 sCurrObjectName = "IC " + currentDSOobject.nbr;
-                            break;
-                        }
-
-                    case ChartObjectsDataSets.CatalogueType.NGCFinest:
-                        {
-                            sCurrObjectName = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
                             break;
                         }
 

@@ -445,6 +445,7 @@ namespace astro
                             break;
                         }
                     case CatalogueType.NGC2021:
+                    case CatalogueType.NGCFinest:
                         {
                             if (currentDSOobject.NGCorIC == "N")
                             {
@@ -460,14 +461,6 @@ namespace astro
                                 MagAndSize = currentDSOobject.magAndSize;
                                 found = true;
                             }
-                            break;
-                        }
-                    case CatalogueType.NGCFinest:
-                        {
-                            currOjectImg = objectImages.getImage(currentDSOobject.nbr, currentDSOobject.NGCorIC == "N" ? objectImages.imageType.ngc : objectImages.imageType.ic);
-                            fullDesc = (currentDSOobject.NGCorIC == "N" ? "NGC " : "IC ") + currentDSOobject.nbr;
-                            MagAndSize = currentDSOobject.magAndSize;
-                            found = true;
                             break;
                         }
 
